@@ -1,0 +1,191 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Threading;
+using System.Threading.Tasks;
+using System.Windows.Forms;
+using PluginFrameWork.Ads;
+using Engine;
+using Engine.Chromium;
+using Engine.Database;
+using Engine.LiteDb;
+using Engine.Database.Factory;
+
+namespace BelvaVel
+{
+    public partial class MainformContainer : Form
+    {
+        public static string[] Args { get; set; }
+        public static List<Form> forms = new List<Form>();
+        /// <summary>
+        /// PowerArgs returns as soon as an async void action reaches its first await. Actions that
+        /// do async work set this so MainAsync waits for them. It stays null for synchronous
+        /// actions.
+        /// </summary>
+        public static TaskCompletionSource<bool> WaitObject;
+        
+        public MainformContainer()
+        {
+            this.InitializeComponent();
+        }
+
+        /// <summary>
+        /// The form is kept off-screen and out of the taskbar, and the ShowBrowser option moves it
+        /// to Left 0. It must be in forms before MainAsync runs, because ResolveGlobals and
+        /// SwitchBrowser use forms.First().
+        /// </summary>
+        private async void Mainform_Load(object sender, EventArgs e)
+        {
+            forms.Add(this);
+            // Manual placement is needed for the Left value to take effect.
+            StartPosition = FormStartPosition.Manual;
+            Left = -10000; //Move it off the screen
+            // The runners later fetch this view with GetView("default").
+            var sc = await ChromiumEngine.CreateView("default");
+            Controls.Add(sc);
+            sc.Dock = DockStyle.Fill;
+            await sc.NavigateAsync("start-page.example", CancellationToken.None);
+            ShowInTaskbar = false;
+
+            await MainAsync(Args);
+            Close();
+        }
+
+        public static async Task<int> MainAsync(string[] args)
+        {
+            await TryUpdate();
+            PowerArgs.Args.InvokeAction<ConsoleActions.LorvimexArgs>(args);
+
+            if (WaitObject != null) 
+                await WaitObject.Task;
+
+            System.Console.WriteLine("Done");
+            System.Diagnostics.Process.GetCurrentProcess().Kill();
+            ChromiumEngine.Shutdown();
+            System.Windows.Forms.Application.Exit();
+            return 0;
+        }
+
+        /// <summary>
+        /// Only the connection string is kept from the file. The database type is set to Sqlite and
+        /// the key comes from the argument.
+        /// </summary>
+        public static void CreateDatabaseConnection(string database, string key)
+        {
+            var connectioninfo = Common.GetLicenseConnectionInfoFromSqliteFile(database);
+            connectioninfo = new LicenseConnectionInfo()
+                {ConnectionString = connectioninfo.ConnectionString, DbType = DatabaseType.Sqlite, LicenseKey = key};
+            DatabaseController.SetupConnection(connectioninfo, null);
+            DatabaseController.Identify(key);
+        }
+
+        /// <summary>
+        /// A null view falls back to the default one. It replaces all controls on the first form,
+        /// and the view must be a CefBrowser.
+        /// </summary>
+        public static void SwitchBrowser(PluginFrameWork.IWebView browser)
+        {
+            if (browser == null)
+                browser = ChromiumEngine.GetView("default");
+            forms.First().Controls.Clear();
+            forms.First().Controls.Add(browser as CefBrowser);
+            (browser as CefBrowser).Visible = true;
+            (browser as CefBrowser).Dock = DockStyle.Fill;
+        }
+
+        public static void ContentCallBack(Engine.ContentResult result)
+        {
+            // Start notifications are skipped, so only finished items print a line with their
+            // marker.
+            if (result.Starting) return;
+            
+            var text = $"{result.Content.Template.Title} ({result.Reason})";
+            ConsoleHelper.PrintResult(text, () => result.Result);
+        }
+        public static async Task<bool> DeleteGroup(List<string> groupNames)
+        {
+            // Each Progress<T> takes the synchronisation context current at construction. Here
+            // that is the form's thread, so SwitchBrowser and ContentCallBack run on it.
+            var browser = new Progress<PluginFrameWork.IWebView>(SwitchBrowser);
+            var resultProgress = new Progress<ContentResult>(ContentCallBack);
+            // Names must match exactly, because Equals is case-sensitive. An unknown name throws
+            // from First. Only items with Place set are deleted.
+            var content = groupNames.SelectMany(x => DatabaseController.GetGroupContent(DatabaseController.GetGroups().First(xx => xx.Name.Equals(x)), true)).Where(x => x.Place).ToList();
+            var browsers = new List<PluginFrameWork.IWebView>() {ChromiumEngine.GetView("default")};
+            
+            await Engine.Runner.DeleteContent(browser, content, browsers, resultProgress, CancellationToken.None);
+            return true;
+        }
+
+        public static async Task<bool> PlaceGroup(List<string> groupNames, ConsoleActions.AutoDeleteMode? autoDeleteMode)
+        {
+            DatabaseController.AddPlaceLog(new PlaceLog());
+            var content = groupNames.SelectMany(x => DatabaseController.GetGroupContent(DatabaseController.GetGroups().First(xx => xx.Name.Equals(x)), true)).Where(x => x.Place).ToList();
+            var resultProgress = new Progress<ContentResult>(ContentCallBack);
+            var browsers = new List<PluginFrameWork.IWebView>() {ChromiumEngine.GetView("default")};
+            IProgress<ContentProgress> progress = new Progress<ContentProgress>((ContentProgress contentProgress) =>
+            {
+                // For example "3 out of 10".
+                Console.Title = $"{contentProgress.Current} out of {contentProgress.Max}";
+            });
+
+            IProgress<PluginFrameWork.IWebView> browser = new Progress<PluginFrameWork.IWebView>(SwitchBrowser);
+            var waitTask = new TaskCompletionSource<bool>();
+
+            waitTask.SetResult(await Engine.Runner.PlaceContent(content, browsers, resultProgress, progress, browser, (int?)autoDeleteMode, CancellationToken.None));
+
+
+            await waitTask.Task;
+
+            // Eight digits, year then month then day, the same on any machine culture.
+            DatabaseController.SaveSetting("PlayerLastRun",
+                DateTime.Now.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture), false);
+            return true;
+        }
+
+        /// <summary>
+        /// Any update failure is swallowed, and startup always continues.
+        /// </summary>
+        private static async Task<bool> TryUpdate()
+        {
+            try
+            {
+                // Squirrel auto-updater, eat exceptions
+                var restartNeeded = false;
+
+                try
+                {
+                    using (var mgr = new Squirrel.UpdateManager("https://updates.example/releases"))
+                    {
+                        var releases = await mgr.CheckForUpdate();
+                        // A restart is needed only when releases were actually applied.
+                        var doUpdate = releases.ReleasesToApply.Any();
+                        if (doUpdate)
+                        {
+                            ConsoleHelper.Success(() => System.Console.WriteLine("Updating..."));
+                            await mgr.UpdateApp(perc => System.Console.WriteLine(perc));
+                            restartNeeded = true;
+                        }
+                    }
+                }
+                catch (Exception)
+                {
+                }
+                
+                if (restartNeeded)
+                {
+                    // The browser engine is shut down and given a moment before the app restarts
+                    // into the new version.
+                    ChromiumEngine.Shutdown();
+                    await Task.Delay(500);
+                    Squirrel.UpdateManager.RestartApp();
+                }
+            }
+            catch (Exception)
+            {
+            }
+
+            return true;
+        }
+    }
+}

@@ -1,0 +1,173 @@
+Imports System
+Imports System.Collections.Generic
+Imports System.Linq
+Imports System.Runtime.InteropServices
+Imports System.ComponentModel
+
+''' <summary>
+''' Reads a command line as executable, optional action, "-name value..." arguments and "/name=bool"
+''' switches.
+''' </summary>
+Public Class CommandLineParser
+    Private _args As List(Of String)
+
+    Private ReadOnly _commandOperator As String = "-"
+    Private ReadOnly _switchOperator As String = "/"
+
+    <DllImport("shell32.dll", SetLastError:=True)>
+    Private Shared Function CommandLineToArgvW(<MarshalAs(UnmanagedType.LPWStr)> ByVal lpCmdLine As String, ByRef pNumArgs As Integer) As IntPtr
+    End Function
+
+    <DllImport("kernel32.dll")>
+    Private Shared Function LocalFree(ByVal hMem As IntPtr) As IntPtr
+    End Function
+
+    Public Property Action() As String
+
+    Public Property Arguments() As New List(Of CommandlineArgument)
+
+    Public Property Switches() As New List(Of CommandlineSwitch)
+
+    Public Property Executable() As String
+
+    Private _commandLine As String
+    Public Property CommandLine As String
+        Get
+            ' If nothing was set, the process command line is used, so the first token is the
+            ' executable.
+            If String.IsNullOrEmpty(_commandLine) Then
+                Return Environment.CommandLine
+            Else
+                Return _commandLine
+            End If
+        End Get
+        Set(value As String)
+            _commandLine = value
+        End Set
+    End Property
+
+    Private Function SplitArgs(ByVal unsplitArgumentLine As String) As String()
+        Dim numberOfArgs As Integer
+        Dim ptrToSplitArgs As IntPtr = CommandLineToArgvW(unsplitArgumentLine, numberOfArgs)
+
+        ' CommandLineToArgvW returns NULL upon failure.
+        If ptrToSplitArgs = IntPtr.Zero Then
+            Throw New ArgumentException("Unable to split argument.", New Win32Exception())
+        End If
+
+        ' Make sure the memory ptrToSplitArgs to is freed, even upon failure.
+        Try
+
+            ' When numberOfArgs is zero this gives an empty array.
+            Dim splitArgsResult As String() = New String(numberOfArgs - 1) {}
+
+            ' ptrToSplitArgs is an array of pointers to null terminated Unicode strings.
+            ' Copy each of these strings into our split argument array.
+            Dim i As Integer = 0
+            While i < numberOfArgs
+                ' Each entry is a pointer IntPtr.Size bytes wide, so entry i is at offset i *
+                ' IntPtr.Size.
+                splitArgsResult(i) = Marshal.PtrToStringUni(Marshal.ReadIntPtr(ptrToSplitArgs, i * IntPtr.Size))
+                i = i + 1
+            End While
+
+            Return splitArgsResult
+        Finally
+            LocalFree(ptrToSplitArgs)
+        End Try
+    End Function
+
+    Sub New()
+    End Sub
+
+    Sub New(ByVal commandOperator As String, ByVal switchOperator As String)
+        _commandOperator = commandOperator
+        _switchOperator = switchOperator
+    End Sub
+
+    Sub Parse()
+        ' _args keeps only the remainder after a call, so a second Parse starts from that
+        ' remainder and adds to the same lists.
+        If _args Is Nothing Then
+            _args = SplitArgs(CommandLine).ToList
+        End If
+        Executable = _args(0)
+
+        If _args.Count > 1 Then
+            ' The second token is the action only if it is neither a command nor a switch:
+            ' "app.exe run -file a.txt" gives Action "run".
+            If Not (IsCommand(_args(1)) Or IsSwitch(_args(1))) Then
+                Action = _args(1)
+                _args = _args.Skip(2).ToList
+            Else
+                _args = _args.Skip(1).ToList
+            End If
+        Else
+            _args = _args.Skip(1).ToList
+        End If
+
+        For Each arg In _args
+            If IsCommand(arg) Then
+                Arguments.Add(New CommandlineArgument With {
+                              .Name = New String(arg.Skip(_commandOperator.Length).ToArray)})
+            ElseIf IsSwitch(arg) Then
+                ' The value is the text after the first '=': "/debug=true" gives True, while
+                ' "/debug" or "/debug=yes" gives Nothing.
+                Dim switchValue As Boolean? = False
+                Dim switchName As String = New String(arg.SkipWhile(Function(x) Not x.Equals("="c)).Skip(1).ToArray())
+                If Not Boolean.TryParse(switchName, switchValue) Then
+                    switchValue = Nothing
+                End If
+                Switches.Add(New CommandlineSwitch With {
+                                .Name = New String(arg.Skip(_switchOperator.Length).TakeWhile(Function(x) Not x.Equals("="c)).ToArray),
+                                .Value = switchValue})
+            Else
+                ' A plain token is a value of the latest argument, and a doubled operator
+                ' collapses to one, so "--x" passes the literal value "-x".
+                Arguments.Last.Values.Add(arg.Replace(New String(_switchOperator, 2), _switchOperator).Replace(New String(_commandOperator, 2), _commandOperator))
+            End If
+
+        Next
+    End Sub
+
+    Private Function IsSwitch(ByVal arg As String) As Boolean
+        ' A doubled operator does not count as a switch, so it can be used to escape values.
+        Return arg.StartsWith(_switchOperator) And Not arg.StartsWith(New String(_switchOperator, 2))
+    End Function
+
+    Private Function IsCommand(ByVal arg As String) As Boolean
+        Return arg.StartsWith(_commandOperator) And Not arg.StartsWith(New String(_commandOperator, 2))
+    End Function
+
+    Public Function GetArgument(ByVal name As String) As CommandlineArgument
+        ' Matching ignores case and takes the first hit; returns Nothing when the name is absent.
+        Return Arguments.Where(Function(x) x.Name.Equals(name, StringComparison.CurrentCultureIgnoreCase)).FirstOrDefault
+    End Function
+
+    Public Function GetSingleArgumentValue(ByVal name As String) As String
+        Dim arg = Arguments.Where(Function(x) x.Name.Equals(name, StringComparison.CurrentCultureIgnoreCase)).FirstOrDefault
+        Return arg.Values.FirstOrDefault
+    End Function
+
+    Public Function ContainsSwitch(ByVal name As String) As Boolean
+        ' Only presence is checked, so "/x=false" still counts as contained.
+        Dim sw = Switches.Where(Function(x) x.Name.Equals(name, StringComparison.CurrentCultureIgnoreCase)).FirstOrDefault
+        Return Not IsNothing(sw)
+    End Function
+
+End Class
+
+Public Class CommandlineArgument
+
+    Public Property Name() As String
+    Public Property Values() As New List(Of String)
+
+End Class
+
+Public Class CommandlineSwitch
+
+    Public Property Name() As String
+
+    Public Property Value() As Boolean?
+
+End Class

@@ -1,0 +1,52 @@
+Partial Class Mainform
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents groupLinkToInvisibleAd As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup14 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents iScrapeMarktplaats As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iMijnWebWinkelScraper As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents groupHelpModules As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Public WithEvents navBarControl As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents BarButtonItem9 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem10 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iSynchronizeGroupItems As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnMagento As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ToolTipController1 As DevExpress.Utils.ToolTipController
+    Public WithEvents Template1 As Pages.Template
+    Private WithEvents WaitScreen As DevExpress.XtraSplashScreen.SplashScreenManager
+    Friend WithEvents WizardManager As DevExpress.Utils.VisualEffects.AdornerUIManager
+    Friend WithEvents Wizard As DevExpress.Utils.VisualEffects.Badge
+    Friend WithEvents iFixTemplateHTML As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ImportMenu As DevExpress.XtraBars.PopupMenu
+    Friend WithEvents iImportTemplateButton As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iCSVImport As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iCSVImportTitle As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iAutoLinkBareAds As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents BackstageViewClientControl3 As DevExpress.XtraBars.Ribbon.BackstageViewClientControl
+    Friend WithEvents BackstageViewTabItem3 As DevExpress.XtraBars.Ribbon.BackstageViewTabItem
+    Friend WithEvents gridProfiles As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gridViewProfiles As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents colProfileId As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colProfileName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents FolderBrowserDialog1 As FolderBrowserDialog
+    Friend WithEvents BackstageViewClientControl4 As DevExpress.XtraBars.Ribbon.BackstageViewClientControl
+    Friend WithEvents Label5 As Label
+    Friend WithEvents txtBackupCount As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents txtBackupFrequency As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents btnBackup As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents txtBackupPath As TextBox
+    Friend WithEvents chkAutoBackup As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents BackstageViewTabItem4 As DevExpress.XtraBars.Ribbon.BackstageViewTabItem
+    Friend WithEvents btnRestoreBackup As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents lstBackups As ListBox
+    Friend WithEvents SimpleButton1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnBackupSaveAs As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents AutoBackupTimer As Timer
+    Friend WithEvents ToolTipController2 As DevExpress.Utils.ToolTipController
+    Friend WithEvents btnLog As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents EmptySpaceItem2 As DevExpress.XtraLayout.EmptySpaceItem
+End Class

@@ -1,0 +1,57 @@
+Partial Class Mainform
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+    Friend WithEvents iContentRemoveAccount As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iCreateAd As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iNavAccount As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents navItemAds As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iEditAd As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem3 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem4 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents repAccounts As DevExpress.XtraEditors.Repository.RepositoryItemComboBox
+    Friend WithEvents dropDownAccount As DevExpress.XtraBars.Ribbon.GalleryDropDown
+    Friend WithEvents Toast As DevExpress.XtraBars.Alerter.AlertControl
+    Friend WithEvents iUpdates As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents siCancel As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BackstageViewControl1 As DevExpress.XtraBars.Ribbon.BackstageViewControl
+    Friend WithEvents BackstageViewClientControl1 As DevExpress.XtraBars.Ribbon.BackstageViewClientControl
+    Friend WithEvents BackstageViewTabItem1 As DevExpress.XtraBars.Ribbon.BackstageViewTabItem
+    Friend WithEvents cmdExit As DevExpress.XtraBars.Ribbon.BackstageViewButtonItem
+    Friend WithEvents cmdSQL As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents SqlControl As SQL
+    Public WithEvents RadialMenu1 As DevExpress.XtraBars.Ribbon.RadialMenu
+    Friend WithEvents pageCatAdsTools As DevExpress.XtraBars.Ribbon.RibbonPageCategory
+    Friend WithEvents RibbonPage1 As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RibbonPageGroup4 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents iCopy As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iDeleteAd As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iBackupDatabase As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents MaintenancePageGroup As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents iRestart As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iReportTicket As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItem5 As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iPasteText As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iCutText As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iCopyText As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents pageCatGroupTools As DevExpress.XtraBars.Ribbon.RibbonPageCategory
+    Friend WithEvents pageGroupsCreateItems As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents GridGenerateGroup As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents repGenerateGroup As DevExpress.XtraEditors.Repository.RepositoryItemGridLookUpEdit
+    Friend WithEvents repGenerateGroupView As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridGenerateAd As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents repGenerateAd As DevExpress.XtraEditors.Repository.RepositoryItemGridLookUpEdit
+    Friend WithEvents iGenerate As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents grpGenerateItems As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents GridColumn1 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents repGenerateAdView As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents groupName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn2 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn3 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn4 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents iImportTemplate As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iExportTemplate As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroup6 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents iGenerateTask As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents iImportAd As DevExpress.XtraBars.BarButtonItem
+End Class

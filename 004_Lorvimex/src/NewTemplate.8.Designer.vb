@@ -1,0 +1,51 @@
+Partial Class NewTemplate
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents Extra As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents Group As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents SimpleButton1 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents ButtonEdit1 As DevExpress.XtraEditors.ButtonEdit
+    Friend WithEvents bntPrevious As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnNext As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnAll As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview20 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image20 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear20 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview9 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image9 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear9 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview11 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image11 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear11 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview12 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image12 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear12 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview13 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image13 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear13 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview14 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image14 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear14 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview10 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image10 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear10 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview15 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Image15 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents Clear15 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview16 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear16 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview18 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear18 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview17 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear17 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview19 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear19 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview22 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear22 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview23 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear23 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview24 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear24 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Preview21 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents Clear21 As DevExpress.XtraEditors.SimpleButton
+End Class

@@ -1,0 +1,4 @@
+Partial Class NewTemplate
+    Inherits System.Windows.Forms.UserControl
+
+End Class

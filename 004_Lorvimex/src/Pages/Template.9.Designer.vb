@@ -1,0 +1,76 @@
+Namespace Pages
+Partial Class Template
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents GridColumn50 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn51 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn52 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents LayoutControlGroup24 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem14 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup25 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlGroup26 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem15 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup27 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem16 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup28 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlGroup29 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem17 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup30 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem44 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem45 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem46 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents SplitterItem8 As DevExpress.XtraLayout.SplitterItem
+    Friend WithEvents SplitterItem9 As DevExpress.XtraLayout.SplitterItem
+    Friend WithEvents LayoutControlGroup31 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem47 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem18 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents PictureBox2 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents PictureBox3 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents PictureBox4 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents PictureBox5 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents PictureBox6 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents PictureBox7 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents PictureBox8 As DevExpress.XtraEditors.PictureEdit
+    Friend WithEvents LayoutControlItem48 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControl11 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents GridControl7 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView10 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumn53 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn54 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn55 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn56 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn57 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn58 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn59 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn60 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents XtraTabControl4 As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTabPage7 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents LayoutControl12 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents SimpleButton7 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents RichEditControl4 As DevExpress.XtraRichEdit.RichEditControl
+    Friend WithEvents LayoutControlGroup32 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem14 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents SplitterItem10 As DevExpress.XtraLayout.SplitterItem
+    Friend WithEvents LayoutControlItem50 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents XtraTabPage8 As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents LayoutControl13 As DevExpress.XtraLayout.LayoutControl
+    Friend WithEvents TextEdit5 As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents ComboBoxEdit9 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents SimpleButton8 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents SimpleButton9 As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents GridControl8 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView11 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumn61 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemComboBox5 As DevExpress.XtraEditors.Repository.RepositoryItemComboBox
+    Friend WithEvents GridColumn62 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemComboBox6 As DevExpress.XtraEditors.Repository.RepositoryItemComboBox
+    Friend WithEvents GridColumn63 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents ComboBoxEdit10 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents CheckEdit3 As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents TextEdit6 As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents ComboBoxEdit11 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents ComboBoxEdit12 As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlGroup33 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem51 As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

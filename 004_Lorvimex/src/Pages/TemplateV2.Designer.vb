@@ -1,0 +1,74 @@
+Namespace Pages
+Partial Class Template
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents LayoutControlItem52 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem53 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem54 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem55 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem56 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem57 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem58 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents SimpleSeparator4 As DevExpress.XtraLayout.SimpleSeparator
+    Friend WithEvents SimpleLabelItem3 As DevExpress.XtraLayout.SimpleLabelItem
+    Friend WithEvents EmptySpaceItem19 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlItem59 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem60 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LabelControl4 As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents GridControl9 As DevExpress.XtraGrid.GridControl
+    Friend WithEvents GridView12 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumn64 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn65 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents RepositoryItemSearchLookUpEdit3 As DevExpress.XtraEditors.Repository.RepositoryItemSearchLookUpEdit
+    Friend WithEvents GridView13 As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents GridColumn66 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn67 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn68 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn69 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn70 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn71 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn72 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GridColumn73 As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents LayoutControlGroup34 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem20 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup35 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlGroup36 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem21 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup37 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem22 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup38 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlGroup39 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents EmptySpaceItem23 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents LayoutControlGroup40 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem61 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem62 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents LayoutControlItem63 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents SplitterItem11 As DevExpress.XtraLayout.SplitterItem
+    Friend WithEvents SplitterItem12 As DevExpress.XtraLayout.SplitterItem
+    Friend WithEvents LayoutControlGroup41 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents LayoutControlItem64 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EmptySpaceItem24 As DevExpress.XtraLayout.EmptySpaceItem
+    Friend WithEvents cmbCondition As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem2 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents cmbPrice As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem3 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents cmbDelivery As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents LayoutControlItem8 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents txtUrl As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlItem5 As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents txtSKU As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents SKU As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents colCatSpeurders As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colGroupName As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colCatMarktnet As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colCatTweedehandsNet As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents BehaviorManager1 As DevExpress.Utils.Behaviors.BehaviorManager
+    Friend WithEvents colCatMarktplazaNl As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colCatMarktplazaBe As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colCatTweedehandsBe As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents colCatAdmarkt As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents GroupControl1 As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents PreviewBrowser As System.Windows.Forms.WebBrowser
+    Friend WithEvents LayoutControlItem6 As DevExpress.XtraLayout.LayoutControlItem
+End Class
+End Namespace

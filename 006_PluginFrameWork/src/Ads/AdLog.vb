@@ -1,0 +1,27 @@
+Imports PluginFrameWork.Ads
+
+Namespace Ads
+    Public Class AdLog
+        Public Property Id As Long
+        Public Property PlaceLogId As Long
+        Public Property GroupName As String
+        Public Property Header As String
+        Public Property Name As String
+        Public Property Template As String
+        Public Property Plugin As String
+        Public Property Status As Boolean
+        Public Property Message As String
+        Public Property Placed As Date?
+        Public Property TraceLogId As Long
+        Public Property LorvimexGroupId As Integer
+
+        ''' <summary>
+        ''' content, its Category and its Template must not be Nothing. The entry takes the last
+        ''' placement time from the content, and Id, PlaceLogId and TraceLogId stay zero.
+        ''' </summary>
+        Public Shared Function CreateNew(content As GroupContents, status As Boolean, message As String) As AdLog
+            Dim result As New AdLog With {.GroupName = content.GroupId, .Header = content.Category.Header, .Name = content.Category.Name, .Template = content.Template.Title, .Plugin = content.Category.Plugin, .Status = status, .Message = message, .Placed = content.LastPlaced, .LorvimexGroupId = content.GroupId}
+            Return result
+        End Function
+    End Class
+End Namespace

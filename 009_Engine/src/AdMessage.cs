@@ -1,0 +1,46 @@
+using System;
+using System.Reflection;
+using System.Security.Cryptography;
+using System.Text;
+using PluginFrameWork.Ads;
+
+namespace Engine
+{
+    [Obfuscation(Exclude = true, ApplyToMembers = false)]
+    public class AdMessage
+    {
+        public AppAd Ad { get; set; }
+        public string PublicKey { get; set; }
+        public string Signature { get; set; }
+
+        public bool Verify()
+        {
+            using (var csp = new RSACryptoServiceProvider())
+            {
+                csp.FromXmlString(PublicKey);
+
+                if (csp.VerifyData(Encoding.UTF8.GetBytes(Ad.ToString()), "SHA1", Convert.FromBase64String(Signature)))
+                {
+                    return true;
+                }
+
+                Console.WriteLine("Signature faulted");
+
+                return false;
+            }
+        }
+
+        private void Sign(string privateKey)
+        {
+            using (var csp = new RSACryptoServiceProvider())
+            {
+                csp.FromXmlString(privateKey);
+
+                var data = Encoding.UTF8.GetBytes(Ad.ToString());
+                var signed = csp.SignData(data, "SHA1");
+
+                Signature = Convert.ToBase64String(signed);
+            }
+        }
+    }
+}

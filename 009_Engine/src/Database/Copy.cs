@@ -1,0 +1,9 @@
+namespace Engine.Database
+{
+    public class Copy
+    {
+        public static void CopyDatabase(string source, string target)
+        {
+        }
+    }
+}
