@@ -112,8 +112,8 @@ Public Module ExtensionMethods
     Public Function TryParseCurrency(value As Double, val As String) As String
         Dim d As Double
         If Double.TryParse(val.Replace("€", ""),
-            Globalization.NumberStyles.Currency,
-            New Globalization.CultureInfo("nl"), d) Then
+            System.Globalization.NumberStyles.Currency,
+            New System.Globalization.CultureInfo("nl"), d) Then
 
 
             Return d.ToString
