@@ -9,7 +9,7 @@ using Engine;
 using Engine.Chromium;
 using Engine.Database;
 using Engine.LiteDb;
-using Engine.Database.Factory;
+using static Engine.Database.Factory;
 
 namespace BelvaVel
 {
@@ -141,6 +141,143 @@ namespace BelvaVel
             DatabaseController.SaveSetting("PlayerLastRun",
                 DateTime.Now.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture), false);
             return true;
+        }
+
+        /// <summary>
+        /// Logs the active profile's Marktplaats account (the one named by -account when given) in
+        /// on the default view and finds the seller the importer browses: the id and name stored
+        /// with the Marktplaats plug-in or set on MarktplaatsImporter, else the user id of the
+        /// logged-in page, read the way the player wizard reads it. Null when that fails.
+        /// </summary>
+        private static async Task<(Account account, string id, string name)?> MarktplaatsSeller(string accountName)
+        {
+            var account = DatabaseController.GetAccounts(0)
+                .FirstOrDefault(x => x.Plugin == "Marktplaats" && (accountName == null || x.Name == accountName));
+            if (account == null)
+            {
+                ConsoleHelper.Fail(() => Console.WriteLine("No Marktplaats account"));
+                return null;
+            }
+
+            var view = ChromiumEngine.GetView("default");
+            if (!await Runner.Login(account, view, Runner.CancelToken))
+            {
+                ConsoleHelper.Fail(() => Console.WriteLine($"Login failed: {account.Name}"));
+                return null;
+            }
+
+            var storage = new PluginPersistentStorage("Marktplaats");
+            var id = storage.GetPluginSettingObject("sellerid", "");
+            var name = storage.GetPluginSettingObject("sellername", "");
+            if (Core.MarktplaatsImporter.Id != 0 && !string.IsNullOrEmpty(Core.MarktplaatsImporter.Name))
+            {
+                id = Core.MarktplaatsImporter.Id.ToString();
+                name = Core.MarktplaatsImporter.Name;
+            }
+
+            if (string.IsNullOrEmpty(id))
+            {
+                await view.ExecuteJavascriptWithResult(Core.NavigationAsync.Marktplaats.Helpers.GetUserId(), true, Runner.CancelToken);
+                id = await view.ExecuteJavascriptWithResult("GetUserId()", true, Runner.CancelToken);
+            }
+
+            if (string.IsNullOrEmpty(id) || id == "0")
+            {
+                ConsoleHelper.Fail(() => Console.WriteLine($"Not logged in on Marktplaats: {account.Name}"));
+                return null;
+            }
+
+            return (account, id, name);
+        }
+
+        /// <summary>
+        /// Takes the seller's ads on Marktplaats into the database as templates and synchronises
+        /// them into groups, as the player wizard does. Prints a line per scraped ad.
+        /// </summary>
+        public static async Task<bool> Scrape(string accountName)
+        {
+            try
+            {
+                var seller = await MarktplaatsSeller(accountName);
+                if (seller == null) return false;
+                var (account, id, name) = seller.Value;
+                using (var importer = new Core.MarktplaatsImporter(ChromiumEngine.GetView("default"), Runner.CancelToken))
+                {
+                    importer.Report += (type, time, routine, message, exception, info) =>
+                    {
+                        if (type == Core.MarktplaatsImporter.EReportType.Error) ConsoleHelper.Fail(() => Console.WriteLine(message));
+                    };
+                    var ids = new List<string>();
+                    if (await importer.GotoHome(id, name))
+                    {
+                        var lastPage = await importer.GetLastPage();
+                        for (var page = 1; page <= lastPage; page++)
+                        {
+                            if (page > 1) await importer.GotoPage(id, name, page);
+                            var found = await importer.GetAdIdTitlesFromPage() ?? new List<Core.MarktplaatsImporter.IdTitle>();
+                            ids.AddRange(found.Select(x => x.Id).Where(x => !ids.Contains(x)).ToList());
+                        }
+                    }
+
+                    var templates = await importer.ScrapeListRetriesFromUi(ids);
+                    foreach (var template in templates)
+                        ConsoleHelper.PrintResult($"{template.Title} ({template.MarktplaatsId})", () => true);
+                    var groups = Core.Synchronize.SynchronizeGroupItems(templates.Cast<Template>().ToList(), false, null);
+                    ConsoleHelper.PrintResult($"{templates.Count} of {ids.Count} ads scraped, {groups.Count} groups",
+                        () => templates.Count == ids.Count);
+                }
+                return true;
+            }
+            catch (Exception ex)
+            {
+                ConsoleHelper.Fail(() => Console.WriteLine(ex.Message));
+                return false;
+            }
+        }
+
+        /// <summary>
+        /// Finds the seller's ads that stand more than once on Marktplaats and deletes the later
+        /// copies by their id through the plug-in's DeleteAsync; a copy already gone (NotFound)
+        /// counts as deleted. Prints a line per copy.
+        /// </summary>
+        public static async Task<bool> DeleteDupes(string accountName)
+        {
+            try
+            {
+                var seller = await MarktplaatsSeller(accountName);
+                if (seller == null) return false;
+                var (account, id, name) = seller.Value;
+                var view = ChromiumEngine.GetView("default");
+                List<Core.MarktplaatsImporter.ScrapedTemplate> dupes;
+                using (var importer = new Core.MarktplaatsImporter(view, Runner.CancelToken))
+                    dupes = await importer.FindDupes(id, name, text => ConsoleHelper.Info(() => Console.WriteLine(text)), false);
+
+                var plugin = Plugins.CreateInstance(account.Plugin, view);
+                foreach (var dupe in dupes)
+                {
+                    var content = new GroupContents
+                        {Account = account, Template = dupe, LastPlacedUrl = $"https://www.marktplaats.nl/m{dupe.MarktplaatsId}"};
+                    await ConsoleHelper.PrintResult($"{dupe.Title} ({dupe.MarktplaatsId})", async () =>
+                    {
+                        try
+                        {
+                            var result = await plugin.DeleteAsync(content, false, Runner.CancelToken);
+                            return result == PluginFrameWork.DeleteResult.Deleted || result == PluginFrameWork.DeleteResult.NotFound;
+                        }
+                        catch (Exception)
+                        {
+                            return false;
+                        }
+                    });
+                }
+                Plugins.TryDestroyInstance(view);
+                return true;
+            }
+            catch (Exception ex)
+            {
+                ConsoleHelper.Fail(() => Console.WriteLine(ex.Message));
+                return false;
+            }
         }
 
         /// <summary>

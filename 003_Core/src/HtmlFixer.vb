@@ -20,6 +20,7 @@ Public Class HtmlFixer
 
     ' IDisposable
     Protected Overridable Sub Dispose(disposing As Boolean)
+        If disposing AndAlso Not Me._disposedValue Then _textBox.Dispose()
         Me._disposedValue = True
     End Sub
 

@@ -1,3 +1,6 @@
+' Engine holds the one built copy of Translate, StyleItem, HtmlStyle and HtmlConverter, and
+' PluginFrameWork the one HtmlHelper; Core's callers use those, so these copies are not built.
+#If False Then
 ''' <summary>
 ''' A Translation has a from and too. The from string is found within the html orginal and should be replaced by the too string 
 ''' when the addclosetag is true the translated must get an closing token
@@ -300,6 +303,7 @@ Public Class HtmlHelper
 
 
 End Class
+#End If
 
 Public Class Feature
     Property Name As String

@@ -21,8 +21,8 @@ Public Class Synchronize
 
         Dim allGroups As List(Of Group) = DatabaseController.GetGroups()
 
-        Dim templateCategories = CreateTypedList(New With {.Template = New Template, .Ads = New List(Of PluginCategory)})
-        Dim categoryGroups = CreateTypedList(New With {.Template = New Template, .Ad = New PluginCategory, .Group = ""})
+        Dim templateCategories = PluginFrameWork.ExtensionMethods.CreateTypedList(New With {.Template = New Template, .Ads = New List(Of PluginCategory)})
+        Dim categoryGroups = PluginFrameWork.ExtensionMethods.CreateTypedList(New With {.Template = New Template, .Ad = New PluginCategory, .Group = ""})
 
         ' Example: Group "A", Header "B", Name "C", Plugin "P" gives "A > B > C (P)". Header equal
         ' to Name gives "A > B (P)". An empty Group always gives "C (P)".

@@ -53,7 +53,7 @@ Public Class DynamicModuleUserControl
         Me.Close()
     End Sub
 
-    Public Overridable Sub Load() Implements IMainRibbonListener.Load
+    Public Overridable Sub IMainRibbonListener_Load() Implements IMainRibbonListener.Load
 
     End Sub
     Public Overridable Function ButtonClicked(button As Commands) As Task(Of Boolean) Implements IMainRibbonListener.ButtonClicked

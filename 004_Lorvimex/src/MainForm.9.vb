@@ -99,7 +99,7 @@ Partial Public Class Mainform
         If (doRestart) Then
             ' CefSharp must be shut down before RestartApp ends this process.
             Engine.Chromium.ChromiumEngine.Shutdown()
-            Await Task.Delay(500)
+            Await Threading.Tasks.Task.Delay(500)
             ' Optionally restart the app in non-update mode
             UpdateManager.RestartApp(Nothing, Nothing)
         End If

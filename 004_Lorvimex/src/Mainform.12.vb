@@ -78,7 +78,7 @@ Partial Public Class Mainform
             End If
 
             'create account
-            If Engine.Database.DatabaseController.GetAccounts(0).FirstOrDefault(Function(x) x.Plugin = "PluginMarktplaats" AndAlso x.Username = account.Username) Is Nothing Then
+            If Engine.Database.DatabaseController.GetAccounts(0).FirstOrDefault(Function(x) x.Plugin = "PluginMarktplaats" AndAlso x.Name = account.Name) Is Nothing Then
                 Engine.Database.DatabaseController.AddAccount(account)
             End If
 

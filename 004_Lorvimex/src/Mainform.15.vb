@@ -133,6 +133,15 @@ Public Class StatusBar
         Mainform.siStatus.Refresh()
     End Sub
 
+    ''' <summary>
+    ''' Progress of a database backup (pages copied, pages left, total pages): shown as a percentage.
+    ''' True lets the backup go on.
+    ''' </summary>
+    Function OnProgressChanged(pages As Integer, remainingPages As Integer, totalPages As Integer) As Boolean
+        SetText("Backup: {0}%", If(totalPages = 0, 100, (totalPages - remainingPages) * 100 \ totalPages))
+        Return True
+    End Function
+
     Protected Overridable Sub Dispose(disposing As Boolean)
         ' Only the first Dispose restores the caption, and nothing restores it without
         ' Dispose.
@@ -308,7 +317,7 @@ Public Module DevexpressExtensionMethods
     End Function
 
     <Extension>
-    Public Function AsTask(cancellationToken As Threading.CancellationToken) As Task
+    Public Function AsTask(cancellationToken As Threading.CancellationToken) As Threading.Tasks.Task
         Dim task = New Threading.Tasks.TaskCompletionSource(Of Object)()
         ' A token that is already cancelled runs the callback at once, so the task comes back
         ' cancelled. A token that can never be cancelled gives a task that never completes.

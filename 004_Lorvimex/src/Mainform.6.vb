@@ -152,11 +152,11 @@ Partial Public Class Mainform
         ' Sort the list so that marktplaats accounts are on top
         accounts.Sort(New MpOnTopComparer())
         ' Group all the accounts together
-        Dim accountsGrouped = From a In accounts Select pluginName = a.PluginName(), Name = a.WebsiteUsername(), account = a
+        Dim accountsGrouped = From a In accounts Select pluginName = a.Plugin, Name = a.Name, account = a
         For Each entry In accountsGrouped
             ' Accounts whose website name contains no loaded plugin file name (without ".dll") are
             ' logged and left out. The match is case-sensitive.
-            If Not Plugins.GetPluginNames().Any(Function(d) entry.account.WebsiteName.Contains(d.Replace(".dll", ""))) Then
+            If Not Plugins.GetPluginNames().Any(Function(d) entry.account.Plugin.Contains(d.Replace(".dll", ""))) Then
                 _log.Error("Plugin Not found: {0}", entry.pluginName)
                 Continue For
             End If

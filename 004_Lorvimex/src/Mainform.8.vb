@@ -146,9 +146,9 @@ Partial Public Class Mainform
                                 ' handler.
                                 Select Case attr.ControlType
                                     Case DynamicModuleControlType.Form
-                                        AddHandler btn.ItemClick, AddressOf Me.StartForm
+                                        AddHandler btn.ItemClick, AddressOf Me.MenuItemFormClick
                                     Case DynamicModuleControlType.UserControl
-                                        AddHandler btn.ItemClick, AddressOf StartUserControl
+                                        AddHandler btn.ItemClick, AddressOf MenuItemPageClick
                                     Case DynamicModuleControlType.Runner
                                         AddHandler btn.ItemClick, AddressOf StartDefaultUserControl
                                 End Select
@@ -174,9 +174,9 @@ Partial Public Class Mainform
                                 NavBar.Tag = t
                                 Select Case attr.ControlType
                                     Case DynamicModuleControlType.Form
-                                        AddHandler NavBar.LinkClicked, AddressOf Me.StartFormFromNavBar
+                                        AddHandler NavBar.LinkClicked, AddressOf Me.NavLinkFormClick
                                     Case DynamicModuleControlType.UserControl
-                                        AddHandler NavBar.LinkClicked, AddressOf StartUserControlFromNavBar
+                                        AddHandler NavBar.LinkClicked, AddressOf NavLinkPageClick
                                     Case DynamicModuleControlType.Runner
                                         AddHandler NavBar.LinkClicked, AddressOf StartDefaultUserControlFromNavBar
                                 End Select
@@ -261,10 +261,10 @@ Partial Public Class Mainform
         ' The language is taken from clipboard text first. Failing that, it comes from the first
         ' two letters of the current culture, so "nl-NL" gives "nl". SingleOrDefault leaves
         ' nothing selected when neither matches.
-        cmbLanguage.SelectedItem = tee.Where(Function(x) x.ID = Clipboard.GetText()).SingleOrDefault()
+        cmbLanguage.SelectedItem = tee.Where(Function(x) x.Code = Clipboard.GetText()).SingleOrDefault()
 
         If cmbLanguage.SelectedItem Is Nothing Then
-            cmbLanguage.SelectedItem = tee.Where(Function(x) x.ID = Threading.Thread.CurrentThread.CurrentCulture.Name.Substring(0, 2)).SingleOrDefault()
+            cmbLanguage.SelectedItem = tee.Where(Function(x) x.Code = Threading.Thread.CurrentThread.CurrentCulture.Name.Substring(0, 2)).SingleOrDefault()
         End If
 
         Dim debugMode = False

@@ -114,7 +114,7 @@ Partial Public Class NewTemplate
             ' A picker is only built when at least one account from GetAccounts(0) belongs to this
             ' plugin.
             If data IsNot Nothing AndAlso
-               DatabaseController.GetAccounts(0).Where(Function(x) x.PluginName = pluginName).Count > 0 Then
+               DatabaseController.GetAccounts(0).Where(Function(x) x.Plugin = pluginName).Count > 0 Then
 
                 comboxbox.Properties.NullText = "[Koppel hier uw rubriek]"
 

@@ -42,7 +42,7 @@ Partial Public Class NewTemplate
                     If Not String.IsNullOrEmpty(pluginCategory.Name) Then
                         txt.Add(pluginCategory.Name)
                     End If
-                    e.DisplayText = Strings.Join(txt.ToArray, " > ")
+                    e.DisplayText = Microsoft.VisualBasic.Strings.Join(txt.ToArray, " > ")
                 Else
                     If CType(e.Value, PluginCategory).Name.Equals(My.Resources.MultipleRows) Then
                         e.DisplayText = My.Resources.MultipleRows
@@ -181,7 +181,7 @@ Partial Public Class NewTemplate
                 Dim targetCategory As PluginCategory = lookup.EditValue
                 If Not targetCategory.Name.Equals(My.Resources.MultipleRows) Then
                     Dim remove = template.PluginCategories.Where(
-                            Function(t) t.CategoryId.Equals(targetCategory.CategoryId)).FirstOrDefault()
+                            Function(t) t.Id.Equals(targetCategory.Id)).FirstOrDefault()
                     If remove IsNot Nothing Then
                         template.PluginCategories.Remove(remove)
                     End If
@@ -191,7 +191,7 @@ Partial Public Class NewTemplate
                 End If
             Else
                 Dim remove = template.PluginCategories.Where(
-                            Function(t) t.CategoryId.Equals(lookup.Properties.NullText)).FirstOrDefault()
+                            Function(t) t.Id.Equals(lookup.Properties.NullText)).FirstOrDefault()
                 If remove IsNot Nothing Then
                     template.PluginCategories.Remove(remove)
                 End If

@@ -207,8 +207,8 @@ Partial Class NewTemplate
     Friend WithEvents DailyBudget As DevExpress.XtraEditors.TextEdit
     Friend WithEvents CPC As DevExpress.XtraEditors.TextEdit
     Friend WithEvents chkPlacePaidAds As DevExpress.XtraEditors.CheckEdit
-    Friend WithEvents Vervoerder As DevExpress.XtraEditors.MemoEdit
-    Friend WithEvents PakketGrootte As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents Vervoerder As DevExpress.XtraEditors.ComboBoxEdit
+    Friend WithEvents PakketGrootte As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents ComboBoxEdit1 As DevExpress.XtraEditors.ComboBoxEdit
     Friend WithEvents txtShippingCosts As DevExpress.XtraEditors.TextEdit
     Friend WithEvents LayoutControlItem46 As DevExpress.XtraLayout.LayoutControlItem

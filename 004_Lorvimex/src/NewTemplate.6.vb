@@ -53,14 +53,14 @@ Partial Public Class NewTemplate
                 DatabaseController.DeleteEmptyGroups()
                 Synchronize.SynchronizeGroupItems(Me.Templates, True, Sub(progress As String) Mainform.SetSplashText(progress), "")
                 If Not Me.OnClose Is Nothing Then
-                    Me.OnClose(True)
+                    Me.OnClose.Invoke(True)
                 End If
                 ' -1 marks that no template is current after the screen closes.
                 _currentTemplate = -1
                 Mainform.CloseSplash()
             Case Commands.Cancel
                 If Not Me.OnClose Is Nothing Then
-                    Me.OnClose(False)
+                    Me.OnClose.Invoke(False)
                 End If
                 _currentTemplate = -1
             Case Commands.LayoutBold, Commands.LayoutItalic, Commands.LayoutUnderline

@@ -19,7 +19,7 @@ Public Class SelectDatabase
         If files IsNot Nothing Then
             files.Reverse()
 
-            If Database.Factory.GetDatabaseType = Database.Factory.DatabaseType.SqlServer Then
+            If Database.Factory.GetDatabaseType = Database.Factory.DatabaseType.MySql Then
                 SelectedDatabase = Database.Factory.Connectionstring
             Else
                 SelectedDatabase = Database.DatabaseController.DatabaseFile()
@@ -78,7 +78,7 @@ Public Class SelectDatabase
             ' Unlike GetConnectionInfo, this test is case-sensitive and knows only SQL Server.
             ' Anything else is read as an SQLite file.
             If filename.StartsWith("server=") Then
-                value = New Engine.LiteDb.LicenseConnectionInfo With {.ConnectionString = filename, .DbType = Database.Factory.DatabaseType.SqlServer, .LicenseKey = licenseKey}
+                value = New Engine.LiteDb.LicenseConnectionInfo With {.ConnectionString = filename, .DbType = Database.Factory.DatabaseType.MySql, .LicenseKey = licenseKey}
             Else
                 value = Database.Common.GetLicenseConnectionInfoFromSqliteFile(filename)
             End If
@@ -105,7 +105,7 @@ Public Class SelectDatabase
     Private Shared Function GetConnectionInfo(filename As String, licenseKey As String) As Engine.LiteDb.LicenseConnectionInfo
         Dim value As Engine.LiteDb.LicenseConnectionInfo
         If filename.ToLower.StartsWith("server=") Then
-            value = New Engine.LiteDb.LicenseConnectionInfo With {.ConnectionString = filename, .DbType = Database.Factory.DatabaseType.SqlServer, .LicenseKey = licenseKey}
+            value = New Engine.LiteDb.LicenseConnectionInfo With {.ConnectionString = filename, .DbType = Database.Factory.DatabaseType.MySql, .LicenseKey = licenseKey}
         ElseIf filename.ToLower.StartsWith("host=") Then
             value = New Engine.LiteDb.LicenseConnectionInfo With {.ConnectionString = filename, .DbType = Database.Factory.DatabaseType.PostgreSql, .LicenseKey = licenseKey}
         Else
@@ -221,7 +221,7 @@ Public Class SelectDatabase
                     returnvalue = aes.Decrypt(returnvalue.Substring(3))
                 End If
                 If returnvalue.ToLower.StartsWith("server") Then
-                    Database.Factory.CurrentDatabaseType = Database.Factory.DatabaseType.SqlServer
+                    Database.Factory.CurrentDatabaseType = Database.Factory.DatabaseType.MySql
                     Database.Factory.Connectionstring = returnvalue
                 ElseIf returnvalue.ToLower.StartsWith("host") Then
                     Database.Factory.CurrentDatabaseType = Database.Factory.DatabaseType.PostgreSql

@@ -11,7 +11,7 @@ Public Class Update57
       <!--
 
 ALTER TABLE Templates
-  ' Existing templates get NULL. The later Templates rebuilds copy this column across.
+  /* Existing templates get NULL. The later Templates rebuilds copy this column across. */
   ADD COLUMN SKU text;
       
 

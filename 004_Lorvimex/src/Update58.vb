@@ -11,7 +11,7 @@ Public Class Update58
       <!--
 
 ALTER TABLE AdLog
-  ' Nullable with no default, so existing log rows get NULL.
+  /* Nullable with no default, so existing log rows get NULL. */
   ADD COLUMN LorvimexGroupId integer;
       
 

@@ -13,9 +13,9 @@ Public Class Update60
 delete 
 from templates 
 where
-  ' Keeps only the lowest id of each (title, description, profileid) group. For example, ids 4, 9
-  ' and 12 with equal keys leave only 4. This must run before the rebuild, or the copy into the
-  ' UNIQUE table fails.
+  /* Keeps only the lowest id of each (title, description, profileid) group. For example, ids 4, 9 */
+  /* and 12 with equal keys leave only 4. This must run before the rebuild, or the copy into the */
+  /* UNIQUE table fails. */
   id not in ( select 
     min(id) 
   from templates 
@@ -24,8 +24,8 @@ where
     description,
     profileid 
   having count(*) > 1 
-  ' The union of both halves is exactly min(id) per group, since for a single-row group min(id) is
-  ' that row's id.
+  /* The union of both halves is exactly min(id) per group, since for a single-row group min(id) is */
+  /* that row's id. */
   union
   select 
     id 
@@ -36,11 +36,11 @@ where
     profileid 
   having count(*) = 1);
 
-' Keeps foreign-key checks and cascade actions from firing while Templates is dropped and
-' reloaded.
+/* Keeps foreign-key checks and cascade actions from firing while Templates is dropped and */
+/* reloaded. */
 PRAGMA foreign_keys=OFF;
 
-' Untyped holding table with no constraints, so every row copies over unchanged.
+/* Untyped holding table with no constraints, so every row copies over unchanged. */
 CREATE TABLE Templates01 (
   Id,
   "Group",
@@ -100,7 +100,7 @@ FROM Templates;
 
 DROP TABLE Templates;
 
-' Recreated because SQLite cannot add a UNIQUE constraint to an existing table.
+/* Recreated because SQLite cannot add a UNIQUE constraint to an existing table. */
 CREATE TABLE Templates (
   Id              integer NOT NULL PRIMARY KEY,
   "Group"         text,
@@ -129,7 +129,7 @@ CREATE TABLE Templates (
   SKU             text,
   /* Keys */
   CONSTRAINT Templates_IndexUnique
-    ' Rows with a NULL Title or Description never collide under this constraint.
+    /* Rows with a NULL Title or Description never collide under this constraint. */
     UNIQUE (Title, Description,ProfileId),
   /* Foreign keys */
   CONSTRAINT Foreign_key01
@@ -235,7 +235,7 @@ FROM Templates01;
 
 DROP TABLE Templates01;
 
-' Dropping Templates dropped its indexes, so they are rebuilt here.
+/* Dropping Templates dropped its indexes, so they are rebuilt here. */
 CREATE UNIQUE INDEX Templates_Id
   ON Templates
   (Id);
@@ -272,7 +272,7 @@ CREATE INDEX Templates_Image8
   ON Templates
   (Image8);
   
-  ' There is no Try here, so a failure reaches the caller.
+  /* There is no Try here, so a failure reaches the caller. */
   PRAGMA foreign_keys=ON;
 
 

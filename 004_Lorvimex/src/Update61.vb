@@ -13,16 +13,16 @@ Public Class Update61
   <!--
 
 ALTER TABLE Templates
-  ' Added before the copy so Templates01 can select it. Nothing fills it here, so existing rows
-  ' keep NULL. SQLite treats NULLs in a UNIQUE constraint as distinct, so those rows never
-  ' conflict.
+  /* Added before the copy so Templates01 can select it. Nothing fills it here, so existing rows */
+  /* keep NULL. SQLite treats NULLs in a UNIQUE constraint as distinct, so those rows never */
+  /* conflict. */
   ADD COLUMN DescriptionSha256 text;
 
-  ' Keeps foreign-key checks and cascade actions from firing while Templates is dropped and
-  ' reloaded.
+  /* Keeps foreign-key checks and cascade actions from firing while Templates is dropped and */
+  /* reloaded. */
   PRAGMA foreign_keys=OFF;
 
-        ' Untyped holding table with no constraints, so every row copies over unchanged.
+        /* Untyped holding table with no constraints, so every row copies over unchanged. */
         CREATE TABLE Templates01 (
   Id,
   "Group",
@@ -84,7 +84,7 @@ FROM Templates;
 
 DROP TABLE Templates;
 
-' SQLite cannot change a table's UNIQUE constraint in place, so the table is recreated.
+/* SQLite cannot change a table's UNIQUE constraint in place, so the table is recreated. */
 CREATE TABLE Templates (
   Id                 integer NOT NULL PRIMARY KEY,
   "Group"            text,
@@ -114,7 +114,7 @@ CREATE TABLE Templates (
   DescriptionSha256  text,
   /* Keys */
   CONSTRAINT Templates_IndexUnique
-    ' The key moves from (Title, Description, ProfileId) to (Title, ProfileId, DescriptionSha256).
+    /* The key moves from (Title, Description, ProfileId) to (Title, ProfileId, DescriptionSha256). */
     UNIQUE (Title, ProfileId, DescriptionSha256),
   /* Foreign keys */
   CONSTRAINT Foreign_key09
@@ -222,7 +222,7 @@ FROM Templates01;
 
 DROP TABLE Templates01;
 
-' Dropping Templates dropped its indexes, so they are rebuilt here.
+/* Dropping Templates dropped its indexes, so they are rebuilt here. */
 CREATE UNIQUE INDEX Templates_Id
   ON Templates
   (Id);

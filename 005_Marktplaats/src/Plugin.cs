@@ -1181,7 +1181,7 @@ namespace Marktplaats
             }
 
             _log.Debug($"Starting to place {images?.Count ?? 0} pictures");
-            Helpers mpHelper = new Helpers(_webView, cancellationToken);
+            Core.NavigationAsync.Marktplaats.Helpers mpHelper = new Core.NavigationAsync.Marktplaats.Helpers(_webView, cancellationToken);
             var imageNr = 0;
 
             // images must not be null, because this loop sits outside any try.
@@ -1331,10 +1331,10 @@ namespace Marktplaats
 
             try
             {
-                bool hasNewFree  = await _webView.ElementExistsAsyncNative(freeAdNew, cancellationToken.CreateChild(millisecondsTimeout: 5000));
+                bool hasNewFree  = await _webView.ElementExistsAsyncNative(freeAdNew, cancellationToken.CreateChild(milliseconds: 5000));
                 // The old free id is only looked up when the new one is missing, so at most two
                 // 5-second lookups are spent here.
-                bool hasOldFree  = !hasNewFree && await _webView.ElementExistsAsyncNative(freeAdOld, cancellationToken.CreateChild(millisecondsTimeout: 5000));
+                bool hasOldFree  = !hasNewFree && await _webView.ElementExistsAsyncNative(freeAdOld, cancellationToken.CreateChild(milliseconds: 5000));
                 string freeAdSel = hasNewFree ? freeAdNew : freeAdOld;
 
                 if (hasNewFree || hasOldFree)
@@ -1342,7 +1342,7 @@ namespace Marktplaats
                     errorcode = "free";
                     _log.Debug("Clicking on free ad option (" + (hasNewFree ? "bundle-FREE" : "feature-FREE") + ")");
 
-                    await _webView.ClickAsyncNative(freeAdSel, cancellationToken.CreateChild(millisecondsTimeout: 5000));
+                    await _webView.ClickAsyncNative(freeAdSel, cancellationToken.CreateChild(milliseconds: 5000));
                 }
                 else
                 {
@@ -1352,13 +1352,13 @@ namespace Marktplaats
                     const string paidAdNew = "document.querySelector('#bundle-BASIC')";
                     const string paidAdOld = "document.querySelector('#feature-BASIC')";
 
-                    if (await _webView.ElementExistsAsyncNative(paidAdNew, cancellationToken.CreateChild(millisecondsTimeout: 5000)))
+                    if (await _webView.ElementExistsAsyncNative(paidAdNew, cancellationToken.CreateChild(milliseconds: 5000)))
                     {
-                        await _webView.ClickAsyncNative(paidAdNew, cancellationToken.CreateChild(millisecondsTimeout: 5000));
+                        await _webView.ClickAsyncNative(paidAdNew, cancellationToken.CreateChild(milliseconds: 5000));
                     }
                     else
                     {
-                        await _webView.ClickAsyncNative(paidAdOld, cancellationToken.CreateChild(millisecondsTimeout: 5000));
+                        await _webView.ClickAsyncNative(paidAdOld, cancellationToken.CreateChild(milliseconds: 5000));
                     }
                     paidAd = true;
                 }
@@ -1882,13 +1882,13 @@ FindTitle(titletofind);
             var url = Protocol + Domain + "/seller/view/m" + id;
             try
             {
-                await _webView.NavigateAsync(url, token.CreateChild(millisecondsTimeout: 10000));
+                await _webView.NavigateAsync(url, token.CreateChild(milliseconds: 10000));
                 await Task.Delay(200, token).Log();
                 var js = _webView.GetJavascript(Resources.delete_helper, "deletehelper");
-                await _webView.ExecuteJavascriptWithResult(js, false, token.CreateChild(millisecondsTimeout: 10000));
+                await _webView.ExecuteJavascriptWithResult(js, false, token.CreateChild(milliseconds: 10000));
                 await Task.Delay(200, token).Log();
 
-                var result = await _webView.ExecuteJavascriptWithResult("AdExistsNew();", true, token.CreateChild(millisecondsTimeout: 10000)).Log();
+                var result = await _webView.ExecuteJavascriptWithResult("AdExistsNew();", true, token.CreateChild(milliseconds: 10000)).Log();
                 // Only "true" counts; any other answer treats the ad as absent.
                 if (result.Trim().ToLower().Equals("true"))
                 {

@@ -128,8 +128,8 @@ Public Module ExtensionMethods
     End Function
 
     <Extension()> _
-    Public Function CreateChild(token As Threading.CancellationToken, timeout As Integer) As Threading.CancellationToken
-        Return CreateChild(token, TimeSpan.FromMilliseconds(timeout))
+    Public Function CreateChild(token As Threading.CancellationToken, milliseconds As Integer) As Threading.CancellationToken
+        Return CreateChild(token, TimeSpan.FromMilliseconds(milliseconds))
     End Function
 
     <Extension()> _
@@ -159,7 +159,7 @@ Public Module ExtensionMethods
     End Function
 
     <Extension()>
-    Public Async Function CatchException(Of TResult)(task As Threading.Tasks.Task(Of TResult), ignoreException As Boolean) As Threading.Tasks.Task(Of TResult)
+    Public Async Function CatchException(Of TResult)(task As Threading.Tasks.Task(Of TResult), Optional ignoreException As Boolean = True) As Threading.Tasks.Task(Of TResult)
         Try
             Return Await task.Log()
         Catch e As Exception
@@ -182,7 +182,7 @@ Public Module ExtensionMethods
     End Function
 
     <Extension()>
-    Public Async Function CatchException(task As Threading.Tasks.Task, ignoreException As Boolean) As Threading.Tasks.Task(Of Threading.Tasks.Task)
+    Public Async Function CatchException(task As Threading.Tasks.Task, Optional ignoreException As Boolean = True) As Threading.Tasks.Task(Of Threading.Tasks.Task)
         Try
             Await task
         Catch e As Exception

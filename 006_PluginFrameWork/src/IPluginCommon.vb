@@ -15,6 +15,7 @@ Public Enum PluginStatus
     ''' The plugin thinks it will not recover
     ''' </summary>
     [Broken]
+    DefaultValue = Ok
 End Enum
 ''' <summary>
 ''' Indicates the result of a delete action
@@ -32,4 +33,8 @@ Public Enum DeleteResult
     ''' Deletion Failed
     ''' </summary>
     Failed
+    Success = Deleted
+    NotPlaced = NotFound
+    VerifyError = Failed
+    Exception = Failed
 End Enum

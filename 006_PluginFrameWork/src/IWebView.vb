@@ -40,7 +40,7 @@ Public Interface IWebView
     ''' <summary>
     ''' The token comes first in both WaitForFinishAsync overloads but last in most other members.
     ''' </summary>
-    Function WaitForFinishAsync(cancelToken As CancellationToken, url As String, action As Action(Of String)) As Task(Of Boolean)
+    Function WaitForFinishAsync(cancelToken As CancellationToken, url As String, Optional action As Action(Of String) = Nothing) As Task(Of Boolean)
 
     Function ExecuteJavascriptWithResult(script As String, avoidUndefined As Boolean, token As CancellationToken) As Task(Of String)
 

@@ -373,9 +373,9 @@ namespace Tweedehands.net
             cancellationToken.ThrowIfCancellationRequested();
             
             var templateDescription = _webView.GetAdText(description, footer);
-            Core.HtmlConverter conv = new Core.HtmlConverter();
+            Engine.HtmlConverter conv = new Engine.HtmlConverter();
             conv.TagsToKeep = new List<string>() {"UL", "LI"}.ToList();
-            conv.ReplaceList = new List<Translate>() {new Translate("P", "P", false)};
+            conv.ReplaceList = new List<Engine.Translate>() {new Engine.Translate("P", "P", false)};
             conv.HmtlString = templateDescription;
             conv.convert();
             var convertedHtml = conv.ConvertedHtml;

@@ -7,7 +7,7 @@ namespace Engine
 {
     public class Translate
     {
-        public Translate(string from, string too, bool AddCloseTag)
+        public Translate(string from, string too, bool AddCloseTag = false)
         {
             From = from;
             Too = too;
@@ -175,8 +175,8 @@ namespace Engine
             var s = "";
             if (StyleLine.Length > 0)
             {
-                if (Strings.InStr(StyleLine, "{") > 1)
-                    s = StyleLine.Substring(0, Strings.InStr(StyleLine, "{") - 1);
+                if (Microsoft.VisualBasic.Strings.InStr(StyleLine, "{") > 1)
+                    s = StyleLine.Substring(0, Microsoft.VisualBasic.Strings.InStr(StyleLine, "{") - 1);
                 if (s.StartsWith(".")) s = s.Substring(1);
             }
             return s;
@@ -185,14 +185,14 @@ namespace Engine
         private List<StyleItem> GetStyleAttributes(string StyleLine)
         {
             var s = new List<StyleItem>();
-            var p1 = Strings.InStr(StyleLine, "{");
-            var p2 = Strings.InStr(StyleLine, "}") - 1;
+            var p1 = Microsoft.VisualBasic.Strings.InStr(StyleLine, "{");
+            var p2 = Microsoft.VisualBasic.Strings.InStr(StyleLine, "}") - 1;
             if (p1 > 0 & p2 > 0 & p2 > p1)
             {
                 StyleLine = StyleLine.Substring(p1, p2 - p1);
-                foreach (var item in Strings.Split(StyleLine, ";"))
+                foreach (var item in Microsoft.VisualBasic.Strings.Split(StyleLine, ";"))
                 {
-                    var Split = Strings.Split(item, ":");
+                    var Split = Microsoft.VisualBasic.Strings.Split(item, ":");
                     if (Split.Length == 2)
                     {
                         var Item = new StyleItem(Split[0], Split[1]);
@@ -209,17 +209,17 @@ namespace Engine
             StyleString = StyleString.Replace("\t", "");
             StyleString = StyleString.Replace("  ", " ");
             StyleString = StyleString.Replace("}", "}|");
-            StyleString = Strings.UCase(StyleString);
+            StyleString = Microsoft.VisualBasic.Strings.UCase(StyleString);
             return StyleString;
         }
 
         private void ExtractStyles(string StyleString)
         {
             StyleString = CleanupStyleString(StyleString);
-            foreach (var item in Strings.Split(StyleString, "|"))
+            foreach (var item in Microsoft.VisualBasic.Strings.Split(StyleString, "|"))
             {
                 var s = item;
-                s = Strings.Trim(item);
+                s = Microsoft.VisualBasic.Strings.Trim(item);
                 if (item.Length > 0)
                 {
                     var StyleName = GetStyleName(s);
@@ -248,11 +248,11 @@ namespace Engine
             if (string.IsNullOrEmpty(_convertedHtml)) _convertedHtml = _hmtlString;
             if (IgnoreStyles)
             {
-                _convertedHtml = Strings.Replace(_convertedHtml, "<P>", "\r\n\r\n", 1, -1, CompareMethod.Binary);
-                _convertedHtml = Strings.Replace(_convertedHtml, "<BR>", "\r\n", 1, -1, CompareMethod.Binary);
-                _convertedHtml = Strings.Replace(_convertedHtml, "<BR/>", "\r\n", 1, -1, CompareMethod.Binary);
-                _convertedHtml = Strings.Replace(_convertedHtml, "</BR>", "", 1, -1, CompareMethod.Binary);
-                _convertedHtml = Strings.Replace(_convertedHtml, "&nbsp;", "", 1, -1, CompareMethod.Binary);
+                _convertedHtml = Microsoft.VisualBasic.Strings.Replace(_convertedHtml, "<P>", "\r\n\r\n", 1, -1, CompareMethod.Binary);
+                _convertedHtml = Microsoft.VisualBasic.Strings.Replace(_convertedHtml, "<BR>", "\r\n", 1, -1, CompareMethod.Binary);
+                _convertedHtml = Microsoft.VisualBasic.Strings.Replace(_convertedHtml, "<BR/>", "\r\n", 1, -1, CompareMethod.Binary);
+                _convertedHtml = Microsoft.VisualBasic.Strings.Replace(_convertedHtml, "</BR>", "", 1, -1, CompareMethod.Binary);
+                _convertedHtml = Microsoft.VisualBasic.Strings.Replace(_convertedHtml, "&nbsp;", "", 1, -1, CompareMethod.Binary);
             }
         }
     }

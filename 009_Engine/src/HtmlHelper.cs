@@ -11,8 +11,8 @@ namespace Engine
             StringBuilder sb = new StringBuilder();
             char[] characters = HttpUtility.HtmlEncode(value).ToCharArray();
             foreach (char c in characters)
-                if (Strings.AscW(c) > 127)
-                    sb.Append("&#" + Strings.AscW(c) + ";");
+                if (Microsoft.VisualBasic.Strings.AscW(c) > 127)
+                    sb.Append("&#" + Microsoft.VisualBasic.Strings.AscW(c) + ";");
                 else
                     sb.Append(c);
 

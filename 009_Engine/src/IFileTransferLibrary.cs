@@ -2,6 +2,7 @@ using System;
 using System.CodeDom.Compiler;
 using System.ServiceModel;
 
+namespace FileTransfer {
 [GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
 [ServiceContractAttribute(ConfigurationName="IFileTransferLibrary")]
 public interface IFileTransferLibrary
@@ -35,4 +36,5 @@ public interface IFileTransferLibrary
     
     [OperationContractAttribute(Action="http://tempuri.org/IFileTransferLibrary/SendNotification", ReplyAction="http://tempuri.org/IFileTransferLibrary/SendNotificationResponse")]
     System.Threading.Tasks.Task SendNotificationAsync(string Title, string Body);
+}
 }

@@ -8,6 +8,7 @@ using System.Threading;
 using System.Threading.Tasks;
 using Engine.Database;
 using ErrorReport;
+using FileTransfer;
 using ICSharpCode.SharpZipLib.Core;
 using ICSharpCode.SharpZipLib.Zip;
 using Newtonsoft.Json;
@@ -144,7 +145,7 @@ namespace Engine
                                 Total = total
                             });
                             
-                            Task.Delay(10);
+                            Task.Delay(10).Wait();
                             DatabaseController.AddTemplate(template);
                         }
                         catch (Exception)

@@ -159,7 +159,7 @@ namespace Engine
                 {
                     _log.Info($"Starting login for plugin: {plugin}, account: {account.Name}");
                     var pol = new Context("login"){{"account", account}, {"plugin", plugin}};
-                    await timeoutPolicy.ExecuteAsync(async (ctt) =>
+                    await timeoutPolicy.ExecuteAsync(async (ctx, ctt) =>
                     {
                         return await pluginInstance.LoginAsync(account, ctt).Log();
                     }, pol, cancellationToken);
@@ -394,7 +394,7 @@ namespace Engine
                                 if (CanPlaceAd(contentItem,timeSlotDays))
                                 {
                                     _log.Debug($"Starting ad placement for: {contentItem.Template.Title} ({contentItem.Category.Plugin})");
-                                    if (await pol.ExecuteAsync(async ct =>
+                                    if (await pol.ExecuteAsync(async (ctx, ct) =>
                                         {
                                             contentResultCallback?.Report(new ContentResult()
                                                 {Content = contentItem, Starting = true});
@@ -418,7 +418,7 @@ namespace Engine
                                             {
                                                 contentItem.Template.ShippingCost =
                                                     int.Parse(DatabaseController.GetSetting(
-                                                        "StandardShippingCosts", "", false));
+                                                        "StandardShippingCosts", "500", false));
                                             }
 
                                             if (contentItem.Template.PacketSize == PacketSize.Unknown)
@@ -430,7 +430,7 @@ namespace Engine
                                             {
                                                 contentItem.Template.DeliveryOption =
                                                     (DeliveryOption) Enum.Parse(typeof(DeliveryOption),
-                                                        DatabaseController.GetSetting("DefaultDelivery", "",
+                                                        DatabaseController.GetSetting("DefaultDelivery", "3",
                                                             false));
                                             }
 

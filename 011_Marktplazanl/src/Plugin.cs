@@ -8,14 +8,12 @@ using System.Threading;
 using System.Threading.Tasks;
 using Core;
 using Core.NavigationAsyncNative;
-using Engine.Misc;
 using Engine.Strings;
 using Marktplaza.nl.Properties;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
 using PluginFrameWork;
 using PluginFrameWork.Ads;
-using PluginFrameWork.HttpClient;
 using Console = System.Console;
 using Core.NavigationAsync;
 
@@ -310,7 +308,7 @@ namespace Marktplaza.nl
                 case DeliveryOption.None:
                     deliverString = "None";
                     break;
-                case DeliveryOption.PickUp:
+                case DeliveryOption.Pickup:
                     deliverString = "Pickup";
                     break;
                 case DeliveryOption.Ship:
@@ -336,12 +334,12 @@ namespace Marktplaza.nl
         {
             cancellationToken.ThrowIfCancellationRequested();            
             var html = _webView.GetAdText(description, footer);
-            var formatter = new HtmlConverter
+            var formatter = new Engine.HtmlConverter
             {
                 TagsToKeep = new[] {"UL","LI"}.ToList(),
-                ReplaceList = new List<Translate>
+                ReplaceList = new List<Engine.Translate>
                 {
-                    new Translate("P", "P")
+                    new Engine.Translate("P", "P")
                 },
                 HmtlString = html
             };

@@ -83,9 +83,19 @@ namespace BelvaVel.ConsoleActions
                 System.Console.WriteLine($"{++i} : {groupName}");
         }
 
+        /// <summary>
+        /// The scheduled tasks pass the Marktplaats account by name to DeleteDupes and Scrape.
+        /// </summary>
+        [ArgDescription("The Marktplaats account (by name) for DeleteDupes and Scrape; the first one when not given.")]
+        public string Account { get; set; }
+
         [ArgActionMethod, ArgDescription("Deletes duplicate ads online")]
-        public void DeleteDupes()
+        public async void DeleteDupes()
         {
+            ResolveGlobals(null);
+            MainformContainer.WaitObject = new TaskCompletionSource<bool>();
+            await MainformContainer.DeleteDupes(Account).ConfigureAwait(true);
+            MainformContainer.WaitObject.SetResult(true);
         }
 
         [ArgActionMethod, ArgDescription("Deletes ads in groups online")]
@@ -98,8 +108,12 @@ namespace BelvaVel.ConsoleActions
         }
 
         [ArgActionMethod, ArgDescription("Scrapes Marktplaats to the database")]
-        public void Scrape()
+        public async void Scrape()
         {
+            ResolveGlobals(null);
+            MainformContainer.WaitObject = new TaskCompletionSource<bool>();
+            await MainformContainer.Scrape(Account).ConfigureAwait(true);
+            MainformContainer.WaitObject.SetResult(true);
         }
 
         /// <summary>
@@ -114,7 +128,7 @@ namespace BelvaVel.ConsoleActions
                 _log.Debug("No database specified, reverting to default");
                 // When no database is given, the key stored with the last database replaces any
                 // key passed with -k.
-                Database = Engine.Database.Common.GetLastDatabase(ref connectionKey);
+                Database = Engine.Database.Common.GetLastDatabase(out connectionKey);
                 Key = connectionKey;
             }
 

@@ -61,10 +61,10 @@ Namespace NavigationAsync
 
         Shared Function GetAdText(text As String) As String
             Dim html As String = text
-            Dim htmlToText As New HtmlConverter()
+            Dim htmlToText As New Engine.HtmlConverter()
             Dim tagsTokeep As List(Of String) = {"UL", "LI"}.ToList
-            Dim reaplcewith As New List(Of Translate)
-            reaplcewith.Add(New Translate("P", "P", False))
+            Dim reaplcewith As New List(Of Engine.Translate)
+            reaplcewith.Add(New Engine.Translate("P", "P", False))
             htmlToText.TagsToKeep = tagsTokeep
             htmlToText.ReplaceList = reaplcewith
 

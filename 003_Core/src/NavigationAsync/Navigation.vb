@@ -7,8 +7,6 @@ Imports NLog
 Namespace NavigationAsync
 Public Class Navigation
 
-    Public Delegate Function DJavascriptCallback(Of T)(ByVal methodName As String, ByVal arguments As List(Of String)) As T
-
     Friend Property WebView As CefBrowser
 
     Private _CancelToken As CancellationToken

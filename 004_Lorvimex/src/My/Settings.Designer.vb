@@ -45,8 +45,7 @@ Namespace My
         End Property
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
-         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ApplicationVersion)>  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public ReadOnly Property ApplicationVersion() As String
             Get
                 Return CType(Me("ApplicationVersion"),String)
@@ -75,6 +74,66 @@ Namespace My
             Get
                 Return CType(Me("OLXAdTypes"),Global.System.Collections.Generic.List(Of System.String))
             End Get
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property Width() As Integer
+            Get
+                Return CType(Me("Width"),Integer)
+            End Get
+            Set
+                Me("Width") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property Height() As Integer
+            Get
+                Return CType(Me("Height"),Integer)
+            End Get
+            Set
+                Me("Height") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property Left() As Integer
+            Get
+                Return CType(Me("Left"),Integer)
+            End Get
+            Set
+                Me("Left") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property Top() As Integer
+            Get
+                Return CType(Me("Top"),Integer)
+            End Get
+            Set
+                Me("Top") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property Maximized() As Boolean
+            Get
+                Return CType(Me("Maximized"),Boolean)
+            End Get
+            Set
+                Me("Maximized") = value
+            End Set
         End Property
     End Class
 End Namespace

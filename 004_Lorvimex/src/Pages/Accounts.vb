@@ -24,7 +24,7 @@ Public Class Accounts
         _ribbon = Mainform
         Mainform.AddRibbonChild(Me)
 
-        _allAccounts = Database.GetAccounts(0)
+        _allAccounts = Database.DatabaseController.GetAccounts(0)
         ' Sorted before wrapping so the grid opens with "Marktplaats" first and the other sites in
         ' case-insensitive order.
         _allAccounts.Sort(New MpOnTopComparer)
@@ -44,7 +44,7 @@ Public Class Accounts
         LayoutManager.LoadGrid(GridViewAccounts, "accounts.gridViewAccounts")
 
         ' The same setting also decides whether the grid's context menu is shown.
-        GridViewAccounts.OptionsCustomization.AllowColumnMoving = (Database.GetSetting("customizablecontrols", "1", False) = "1")
+        GridViewAccounts.OptionsCustomization.AllowColumnMoving = (Database.DatabaseController.GetSetting("customizablecontrols", "1", False) = "1")
 
         CheckButtonStatus()
     End Sub
@@ -104,9 +104,9 @@ Public Class Accounts
     Private Sub ButtonDelete()
         Dim acc = GridViewAccounts.SelectedRow(Of Ads.Account)()
         ' Linked categories are removed after the account, then any groups this emptied.
-        Engine.Database.DeleteAccount(acc)
-        Engine.Database.DeleteLinkedCategories(acc)
-        Engine.Database.DeleteEmptyGroups()
+        Engine.Database.DatabaseController.DeleteAccount(acc)
+        Engine.Database.DatabaseController.DeleteLinkedCategories(acc)
+        Engine.Database.DatabaseController.DeleteEmptyGroups()
         _allAccountsBinded.Remove(GridViewAccounts.SelectedRow(Of Ads.Account)())
         CheckButtonStatus()
     End Sub
@@ -133,7 +133,7 @@ Public Class Accounts
 
             ' The database insert runs before the grid add, so a failing insert leaves the grid
             ' unchanged.
-            Engine.Database.AddAccount(newItem)
+            Engine.Database.DatabaseController.AddAccount(newItem)
             _allAccountsBinded.Add(newItem)
             ' The new item is always last in the list, so its list index is Count - 1.
             GridViewAccounts.FocusedRowHandle = GridViewAccounts.GetRowHandle(_allAccountsBinded.Count - 1)
@@ -144,7 +144,7 @@ Public Class Accounts
     End Sub
 
     Private Sub ButtonUpdate()
-        Engine.Database.UpdateAccount(GridViewAccounts.SelectedRow(Of Ads.Account)())
+        Engine.Database.DatabaseController.UpdateAccount(GridViewAccounts.SelectedRow(Of Ads.Account)())
     End Sub
 
     Sub VisiblePageChanged(page As IMainRibbonListener) Implements IMainRibbonListener.VisiblePageChanged
@@ -169,7 +169,7 @@ Public Class Accounts
     End Sub
 
     Private Sub GridViewAccounts_PopupMenuShowing(sender As Object, e As DevExpress.XtraGrid.Views.Grid.PopupMenuShowingEventArgs) Handles GridViewAccounts.PopupMenuShowing
-        e.Allow = (Database.GetSetting("customizablecontrols", "1", False) = "1")
+        e.Allow = (Database.DatabaseController.GetSetting("customizablecontrols", "1", False) = "1")
     End Sub
 
     Public Function ButtonClicked(button As Commands) As Task(Of Boolean) Implements IMainRibbonListener.ButtonClicked
@@ -235,7 +235,7 @@ Public Class Accounts
             ' Checked against the accounts in the database rather than the grid list. A site is
             ' rejected when any account already uses it, unless it equals the cell's current
             ' value, so re-picking the same site passes.
-            If (Database.GetAccounts(0).Any(Function(x) x.Plugin.Equals(e.Value)) AndAlso (Not e.Value.Equals(GridViewAccounts.FocusedValue))) Then
+            If (Database.DatabaseController.GetAccounts(0).Any(Function(x) x.Plugin.Equals(e.Value)) AndAlso (Not e.Value.Equals(GridViewAccounts.FocusedValue))) Then
                 Dim errormsg As String = "U kan maar 1 account per profiel per site gebruiken." & vbCrLf & "Dus maar 1 Marktplaats account, 1 2dehands account etc." & vbCrLf & "Heeft u toch meerdere accounts, zet deze dan in een ander profiel."
                 e.ErrorText = errormsg
                 e.Valid = False
@@ -243,8 +243,8 @@ Public Class Accounts
                 ' Runs before the new site is written to the row, so FocusedValue is still the old
                 ' site. This also runs when the same site is picked again. Only Plugin is set on
                 ' this account.
-                Database.DeleteLinkedCategories(New Ads.Account With {.Plugin = GridViewAccounts.FocusedValue})
-                Database.DeleteEmptyGroups()
+                Database.DatabaseController.DeleteLinkedCategories(New Ads.Account With {.Plugin = GridViewAccounts.FocusedValue})
+                Database.DatabaseController.DeleteEmptyGroups()
             End If
         End If
 

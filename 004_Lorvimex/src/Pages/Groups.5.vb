@@ -4,6 +4,8 @@ Imports Core.Utils
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.Grid
+Imports DevExpress.XtraGrid.Views.Base
+Imports Lorvimex.Extensions
 Imports DevExpress.XtraGrid.Views.Grid.ViewInfo
 Imports Engine
 Imports Engine.Database
@@ -49,7 +51,7 @@ Partial Public Class Groups
 			Runner.CancelToken = Mainform.CancelToken.Token
 			Dim ib As IWebView = Mainform.Browser2
 			Dim groupsToDelete As List(Of Ads.Group) = Me.GetSelectedGroups
-			Await Runner.DeleteContent(New Progress(Of IWebView)(AddressOf UpdateStatusMessage), Me.GetSelectedGroups.SelectMany(Function(group) group.Contents).ToList(), (New IWebView() {ib}).ToList(), New Progress(Of ContentResult)(AddressOf jc), Mainform.CancelToken.Token)
+			Await Runner.DeleteContent(New Progress(Of IWebView)(AddressOf ReplaceBrowser), Me.GetSelectedGroups.SelectMany(Function(group) group.Contents).ToList(), (New IWebView() {ib}).ToList(), New Progress(Of ContentResult)(AddressOf jc), Mainform.CancelToken.Token)
 		Catch ex As Exception
 			MsgBox(ex.Message)
 		Finally
@@ -154,7 +156,7 @@ Partial Public Class Groups
 			Dim group = DirectCast(e.Row, Ads.Group)
 			' Shows the first plugin, in GetPluginNames order, used by any of the group's ads. The
 			' cell stays empty when none matches.
-			Dim pluginname = Plugins.GetPluginNames.FirstOrDefault(Function(f) group.Contents.Any(Function(z) z.Plugin = f))
+			Dim pluginname = Plugins.GetPluginNames.FirstOrDefault(Function(f) group.Contents.Any(Function(z) z.Category.Plugin = f))
 			If pluginname IsNot Nothing Then
 				e.Value = pluginname
 			End If

@@ -59,7 +59,7 @@ Partial Public Class Groups
                 Case Commands.ReportAd
                     Try
                         Dim vol As Double = 0
-                        Dim templates As New List(Of Template)
+                        Dim templates As New List(Of PluginFrameWork.Ads.Template)
                         Dim selection = gridViewContents.SelectedRows(Of GroupContents)()
                         Dim selectedTemplates = selection.Select(Function(x) x.Template).ToList
 
@@ -81,7 +81,7 @@ Partial Public Class Groups
                             ' The comment dialog is shown modally before packing; its text box
                             ' content is sent along with the upload.
                             My.Forms.AdReport.ShowDialog(My.Forms.Mainform)
-                            Await ObjectSerializer.PackAds(templates, tempfile, New Progress(Of AdImportExportCallback)(Sub(e)
+                            Await Engine.ObjectSerializer.PackAds(templates, tempfile, New Progress(Of AdImportExportCallback)(Sub(e)
                                                                                                                             ' Example: Current 3 of Total 8 gives 37.5, shown as
                                                                                                                             ' "38%".
                                                                                                                             Dim percentage = e.Current / e.Total * 100
@@ -93,7 +93,7 @@ Partial Public Class Groups
                                                                                                                                 vol = Math.Round(percentage)
                                                                                                                             End If
                                                                                                                         End Sub), CancellationToken.None)
-                            ObjectSerializer.UploadAdPack(tempfile, My.Forms.AdReport.TextBox1.Text)
+                            Engine.ObjectSerializer.UploadAdPack(tempfile, My.Forms.AdReport.TextBox1.Text)
                         End Using
 
                         File.Delete(tempfile)

@@ -153,12 +153,12 @@ Partial Public Class Template
             </html>
               ").Value
 
-        Dim htmlConverter = New HtmlConverter()
+        Dim htmlConverter = New Engine.HtmlConverter()
         Dim tagsToKeep As New List(Of String)
         tagsToKeep.Add("UL")
         tagsToKeep.Add("LI")
-        Dim replaceList As New List(Of Translate)
-        replaceList.Add(New Translate("P", "P", False))
+        Dim replaceList As New List(Of Engine.Translate)
+        replaceList.Add(New Engine.Translate("P", "P", False))
 
         htmlConverter.TagsToKeep = tagsToKeep
         htmlConverter.ReplaceList = replaceList

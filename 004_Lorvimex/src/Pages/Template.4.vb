@@ -18,7 +18,7 @@ Imports Engine.LiteDb
 
 Namespace Pages
 Partial Public Class Template
-    Inherits UserControl
+    Inherits System.Windows.Forms.UserControl
     Implements IMainRibbonListener
 
 #Region "Public functions"

@@ -43,12 +43,12 @@ Partial Public Class Template
                         Mainform.ShowSplash(Nothing)
                         ' True selects the differential sync and False the mirror sync. No group
                         ' name is passed here, unlike the browser commands below.
-                        Core.Synchronize.SynchronizeGroupItems(gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template)(), True, AddressOf Mainform.SetSplashText, "")
+                        Core.Synchronize.SynchronizeGroupItems(gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template)(), True, AddressOf My.Forms.Mainform.SetSplashText, "")
                         Mainform.CloseSplash()
 
                     Case = Commands.SynchronizeGroupItemsMirror
                         Mainform.ShowSplash(Nothing)
-                        Core.Synchronize.SynchronizeGroupItems(gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template)(), False, AddressOf Mainform.SetSplashText, "")
+                        Core.Synchronize.SynchronizeGroupItems(gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template)(), False, AddressOf My.Forms.Mainform.SetSplashText, "")
                         Mainform.CloseSplash()
 
                     Case = Commands.ImportTemplate
@@ -197,10 +197,10 @@ Partial Public Class Template
                             Dim content = group.Content
 
                             Runner.CancelToken = Mainform.CancelToken.Token
-                            Dim browser = Mainform.Browser2
+                            Dim browser As PluginFrameWork.IWebView = Mainform.Browser2
                             Mainform.SetVisiblePage(Mainform.BrowserTabStrip, False)
                             Dim progress = New Progress(Of ContentResult)(AddressOf contentResultCallback)
-                            Dim result = Await Runner.DeleteContent(New Progress(Of PluginFrameWork.IWebView)(AddressOf newBrowserDelete), content, {browser}.ToList, progress, Mainform.CancelToken.Token)
+                            Dim result = Await Runner.DeleteContent(New Progress(Of PluginFrameWork.IWebView)(AddressOf Groups.ReplaceBrowser), content, {browser}.ToList, progress, Mainform.CancelToken.Token)
                             Mainform.SetVisiblePage(Me, False)
                         Catch ex As Exception
                             MsgBox(ex.Message)

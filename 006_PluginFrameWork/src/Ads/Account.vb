@@ -6,6 +6,15 @@ Namespace Ads
         Public Property Password As String
         Public Property Plugin As String
 
+        ''' <summary>
+        ''' Marktplaats accounts are the program's default accounts (they come first in its lists).
+        ''' </summary>
+        Public ReadOnly Property IsDefault As Boolean
+            Get
+                Return Plugin IsNot Nothing AndAlso Plugin.ToLower.Contains("marktplaats")
+            End Get
+        End Property
+
         Public Overrides Function Equals(obj As Object) As Boolean
             Dim objHashCode As Integer = obj.GetHashCode
             Return objHashCode.Equals(Me.Id.GetHashCode)

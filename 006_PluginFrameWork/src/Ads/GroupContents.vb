@@ -24,5 +24,14 @@ Namespace Ads
         Public Property SHA512Hash As String
         Public Property Message As String
 
+        ''' <summary>
+        ''' The id of this ad (content row) as text, as the placing log refers to it (AdLog.AdId).
+        ''' </summary>
+        Public ReadOnly Property RelatedAd As String
+            Get
+                Return Id.ToString()
+            End Get
+        End Property
+
     End Class
 End Namespace

@@ -40,6 +40,22 @@ Namespace Ads
         Public Property Paid As Boolean
         Public Property AlwaysPlacePaid As Boolean
 
+        ''' <summary>
+        ''' The category this template is linked to on the plug-in's site; Nothing when it has none there.
+        ''' </summary>
+        Public Function GetCategory(plugin As String) As PluginCategory
+            Return PluginCategories.FirstOrDefault(Function(c) c.Plugin = plugin)
+        End Function
+
+        ''' <summary>
+        ''' True when the template is linked to an Admarkt (paid Marktplaats) category.
+        ''' </summary>
+        Public ReadOnly Property SpecCategory As Boolean
+            Get
+                Return PluginCategories.Any(Function(c) c.Plugin = "Admarkt")
+            End Get
+        End Property
+
         Public Overrides Function Equals(obj As Object) As Boolean
             Dim objHashCode As Integer = obj.GetHashCode
             Return objHashCode.Equals(Me.Id.GetHashCode)

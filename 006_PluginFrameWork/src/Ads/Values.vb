@@ -9,6 +9,11 @@ Public Enum Condition
     [New]
     Used
     AsGoodAsNew
+    None = Undefined
+    AlmostNew = AsGoodAsNew
+    AsNew = AsGoodAsNew
+    Mint = AsGoodAsNew
+    Used_like_new = AsGoodAsNew
 End Enum
 
 Public Enum DeliveryOption
@@ -16,6 +21,14 @@ Public Enum DeliveryOption
     Recieve
     Send
     SendOrRecieve
+    None = Undefined
+    Unknown = Undefined
+    Pickup = Recieve
+    Shipping = Send
+    Ship = Send
+    Both = SendOrRecieve
+    PickupOrShipping = SendOrRecieve
+    PickupOrShip = SendOrRecieve
 End Enum
 
 Public Enum PriceOption
@@ -24,6 +37,20 @@ Public Enum PriceOption
     Fixed
     Other
     BidFrom
+    Donate
+    None = Undefined
+    Bidding = Bid
+    Price_bestoffer = Bid
+    Fixed_Bid_Possible = Bid
+    FixedPrice = Fixed
+    Price_fixed = Fixed
+    AskingPrice = Fixed
+    SeeDescription = Other
+    PriceInfo = Other
+    Iom = Other
+    On_Demand = Other
+    From = BidFrom
+    Price_fromprice = BidFrom
 End Enum
 
 Public Enum Transport
@@ -32,6 +59,9 @@ Public Enum Transport
     PostNL
     DHL
     Self
+    Unknown = Undefined
+    BothCarriers = PostNlOrDHL
+    OwnShipping = Self
 End Enum
 
 Public Enum PacketSize
@@ -40,6 +70,10 @@ Public Enum PacketSize
     Medium
     Large
     LetterBox
+    Unknown = Undefined
+    SmallPackage = Small
+    MediumPackage = Medium
+    LargePackage = Large
 End Enum
 
 

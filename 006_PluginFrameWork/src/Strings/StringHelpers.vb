@@ -74,6 +74,7 @@ Namespace Strings
             Return sb.ToString()
         End Function
 
+        <System.Runtime.CompilerServices.Extension()>
         Public Function GetSHA512Hash(content As GroupContents) As String
             Dim name As String = content.Template.Title
             Dim accountName As String = ""
@@ -87,6 +88,7 @@ Namespace Strings
             Return GetSHA512Hash(ToByteArray(name & descr & accountName & plugin))
         End Function
 
+        <System.Runtime.CompilerServices.Extension()>
         Public Function GetSHA512Hash(content As PluginCategory, template As Template, account As Account) As String
             Dim name As String = template.Title
             Dim plugin As String = content.Plugin

@@ -57,9 +57,33 @@ namespace Engine.Chromium
             this.ShowDevTools();
         }
 
+        private readonly List<string> _javascriptCallbacks = new List<string>();
+
+        /// <summary>
+        /// Gives every page loaded from now on the function lorvimex.methodName(method, args...), which calls the
+        /// callback bound under methodName with BindJavascriptCallback.
+        /// </summary>
         public void DefineJavascriptCallback(string methodName)
         {
+            if (_javascriptCallbacks.Contains(methodName))
+                return;
+            _javascriptCallbacks.Add(methodName);
+            if (_javascriptCallbacks.Count == 1)
+                FrameLoadEnd += (sender, e) =>
+                {
+                    if (e.Frame.IsMain)
+                        foreach (var name in _javascriptCallbacks.ToList())
+                            this.ExecuteScriptAsync("window.lorvimex = window.lorvimex || {}; lorvimex." + name + " = async function(method) { var args = Array.prototype.slice.call(arguments, 1).map(String); await CefSharp.BindObjectAsync('" + name + "'); return window['" + name + "'].invoke(String(method), args); };");
+                };
         }
+        /// <summary>
+        /// Calls the page's lorvimex.methodName (see DefineJavascriptCallback) with methodName as its method.
+        /// </summary>
+        public void InvokeJavascriptCallBack(string methodName)
+        {
+            this.ExecuteScriptAsync("if (window.lorvimex && lorvimex." + methodName + ") lorvimex." + methodName + "('" + methodName + "');");
+        }
+
         public void BindJavascriptCallback<T>(string methodName, IWebView.DJavascriptCallback<T> callback)
         {
             // Registration happens once per name, but the page-side bind runs on every call.
@@ -751,11 +775,6 @@ setOption(""ADSCANVALUE"");
             return true;
         }
 
-        public class SelectOptionNotFoundException : Exception
-        {
-            public SelectOptionNotFoundException(string message) : base(message) { }
-        }
-
         public string GetJavascript(string java, string snippet, params object[] args)
         {
 
@@ -800,6 +819,11 @@ setOption(""ADSCANVALUE"");
 
         #endregion
 
+    }
+
+    public class SelectOptionNotFoundException : Exception
+    {
+        public SelectOptionNotFoundException(string message) : base(message) { }
     }
 
     public class TempFileDialogHandler : IDialogHandler

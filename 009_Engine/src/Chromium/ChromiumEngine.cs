@@ -49,7 +49,7 @@ namespace Engine.Chromium
 
         public static void SurpressJavascriptDialog(ChromiumWebBrowser view, bool add = true)
         {
-
+            view.JsDialogHandler = add ? new JavascriptSuppressDialogHandler() : null;
         }
 
         public static Task<CefBrowser> CreateView(string name)

@@ -25,11 +25,12 @@ namespace Engine.Chromium
 
         public static void KeyStroke(this ChromiumWebBrowser view, char c)
         {
+            view.GetBrowser().GetHost().SendKeyEvent(new KeyEvent { WindowsKeyCode = c, Type = KeyEventType.Char, Modifiers = CefEventFlags.None });
     }
     
     public static async Task<string> ExecuteJavascriptWithResult(this ChromiumWebBrowser view, string script, CancellationToken cancelToken)
     {
-      return await ExecuteJavascriptWithResult(view, script, cancelToken);
+      return await ((CefBrowser)view).ExecuteJavascriptWithResult(script, cancelToken);
     }
   }
 }

@@ -4,6 +4,7 @@ using System.Data.SQLite;
 using Engine.LiteDb;
 using Engine.Properties;
 using Engine.Strings;
+using FileTransfer;
 using NLog;
 using NLog.Targets;
 using System.Diagnostics;
@@ -122,7 +123,7 @@ namespace Engine.Database
                 }
                 catch (Exception)
                 {
-                    Settings.Default.Reset();
+                    Engine.Properties.Settings.Default.Reset();
                     defaultLocation = Path.GetDirectoryName(DatabaseController.DefaultLorvimexDb);
                     
                 }

@@ -1,6 +1,5 @@
 using Dapper;
 using Engine.Database.NullableReaders;
-using Engine.Database.UpdateDapper;
 using Engine.LiteDb;
 using Newtonsoft.Json;
 using NLog;
@@ -21,7 +20,6 @@ using System.Security.Cryptography;
 using System.Text;
 using System.Windows.Forms;
 using static Engine.Database.Factory;
-using NLogType = PluginFrameWork.Ads.NLogType;
 using static Engine.Runner;
 using MySql.Data.MySqlClient;
 
@@ -1467,7 +1465,7 @@ WHERE  hash = @HASH
         {
             var parameter = command.CreateParameter();
             parameter.ParameterName = name;
-            parameter.Value = value;
+            parameter.Value = value ?? DBNull.Value;
             command.Parameters.Add(parameter);
         }
 
@@ -1475,7 +1473,7 @@ WHERE  hash = @HASH
         {
             var parameter = command.CreateParameter();
             parameter.ParameterName = name;
-            parameter.Value = value;
+            parameter.Value = (value is Enum || value is bool) && type == DbType.Int32 ? Convert.ToInt32(value) : value ?? DBNull.Value;
             parameter.DbType = type;
             command.Parameters.Add(parameter);
         }
@@ -2445,6 +2443,8 @@ where  groupid = @ID
             using (var dbs = Factory.GetDbConnection(_databaseType, _connectionString))
             {
                 dbs.Open();
+                if (_databaseType == DatabaseType.PostgreSql)
+                    sql = sql.Replace("`GROUP`", "`group`").Replace("`", "\"");
 
                 // Dapper splits each row at every column named id. So gi.id starts the
                 // GroupContents part, gi.accountid aliased id starts Account, gi.TemplateItemId
@@ -2884,6 +2884,8 @@ where t.id is null);
             {
                 command.CommandText =
                     "INSERT INTO TEMPLATES (EXTRA,PRICE,TITLE,DESCRIPTION,GROUPNAME,URL,SKU,EXTERNALID,EXTERNALNAME,DELIVERYOPTION,PRICEOPTION,`CONDITION`,PAYPAL,CPC,DAILYBUDGET,TOTALBUDGET,PROFILEID,ALWAYSPLACEPAID,TRANSPORT,PACKETSIZE,SHIPPINGCOST) VALUES (@EXTRA,@PRICE,@TITLE,@DESCRIPTION,@GROUPNAME,@URL,@SKU,@EXTERNALID,@EXTERNALNAME,@DELIVERYOPTION,@PRICEOPTION,@CONDITION,@PAYPAL,@CPC,@DAILYBUDGET,@TOTALBUDGET,@PROFILEID,@ALWAYSPLACEPAID,@TRANSPORT,@PACKETSIZE,@SHIPPINGCOST)";
+                if (_databaseType == DatabaseType.PostgreSql)
+                    command.CommandText = command.CommandText.Replace("`", "");
 
                 AddParameter(command, "@EXTRA", template.Extra);
                 // INT type used to store prices
@@ -3160,6 +3162,8 @@ ORDER  BY t.id,
                 dbs.Open();
                 var sql =
                     "select id,templateid,name,`group`,header,plugin,url,hash SHA512Hash from templateitems where templateitems.TemplateId = @templateid";
+                if (_databaseType == DatabaseType.PostgreSql)
+                    sql = sql.Replace("`", "\"");
 
                 var result = dbs.Query<PluginCategory>(sql, new
                 {

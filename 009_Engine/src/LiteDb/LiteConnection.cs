@@ -2,16 +2,11 @@ using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Linq.Expressions;
-using Engine.Classes;
 using Engine.Database;
-using Engine.Database.Factory;
+using static Engine.Database.Factory;
 using LiteDB;
 using PluginFrameWork;
 using PluginFrameWork.Ads;
-using PluginFrameWork.Browser;
-using PluginFrameWork.Options;
-using Simplicode.Imaging.Imaging;
-using Attribute = PluginFrameWork.Attributes.Attribute;
 
 namespace Engine.LiteDb
 {
@@ -51,37 +46,36 @@ namespace Engine.LiteDb
         #region ScheduledTasks
 
         /// <summary>
-        /// These helpers use the "scheduledtasks" collection, which is not the "ScheduledTask"
-        /// collection that StaticConnection&lt;ScheduledTask&gt; reads and writes.
+        /// These helpers use the "ScheduledTask" collection, the one StaticConnection&lt;ScheduledTask&gt; reads and writes.
         /// </summary>
         public static void InsertScheduledTask(ScheduledTask value)
         {
-            Instance.GetCollection<ScheduledTask>("scheduledtasks").Insert(value);
+            Instance.GetCollection<ScheduledTask>(nameof(ScheduledTask)).Insert(value);
         }
 
         public static void UpdateScheduledTask(ScheduledTask value)
         {
-            Instance.GetCollection<ScheduledTask>("scheduledtasks").Update(value);
+            Instance.GetCollection<ScheduledTask>(nameof(ScheduledTask)).Update(value);
         }
 
         public static void DeleteScheduledTask(ScheduledTask value)
         {
-            Instance.GetCollection<ScheduledTask>("scheduledtasks").Delete(value.Id);
+            Instance.GetCollection<ScheduledTask>(nameof(ScheduledTask)).Delete(value.Id);
         }
 
         public static List<ScheduledTask> GetAllScheduledTasks()
         {
-            return Instance.GetCollection<ScheduledTask>("scheduledtasks").FindAll().ToList();
+            return Instance.GetCollection<ScheduledTask>(nameof(ScheduledTask)).FindAll().ToList();
         }
 
         public static List<ScheduledTask> GetAllScheduledTasks(Expression<System.Func<ScheduledTask, bool>> expression)
         {
-            return Instance.GetCollection<ScheduledTask>("scheduledtasks").Find(expression).ToList();
+            return Instance.GetCollection<ScheduledTask>(nameof(ScheduledTask)).Find(expression).ToList();
         }
 
         public static ScheduledTask GetScheduledTask(int id)
         {
-            return Instance.GetCollection<ScheduledTask>("scheduledtasks").FindById(id);
+            return Instance.GetCollection<ScheduledTask>(nameof(ScheduledTask)).FindById(id);
         }
 
         #endregion
@@ -104,7 +98,7 @@ namespace Engine.LiteDb
             catch (System.Exception) { }
             foreach (var k in Instance.GetCollectionNames())
             {
-                var n = JsonSerializer.Serialize(new BsonArray(Instance.Engine.FindAll(k)), true, true);
+                var n = JsonSerializer.Serialize(new BsonArray(Instance.GetCollection(k).FindAll()), true);
                 File.AppendAllText(path, n + System.Environment.NewLine);
             }
         }
@@ -198,7 +192,7 @@ namespace Engine.LiteDb
 
         public List<T> Fetch(string collectionName = null)
         {
-            return db.Fetch<T>((LiteDB.Query)null, collectionName);
+            return db.Query<T>(collectionName).ToList();
         }
 
         public List<T> Fetch(Expression<System.Func<T, bool>> predicate, string collectionName = null)
@@ -208,7 +202,7 @@ namespace Engine.LiteDb
 
         public List<T> GetById(string collectionName = null)
         {
-            return db.Fetch<T>((LiteDB.Query)null, collectionName);
+            return db.Query<T>(collectionName).ToList();
         }
 
         public void Update(T value, string collectionName = null)
@@ -227,7 +221,7 @@ namespace Engine.LiteDb
         {
             // Drops only the collection named after T; documents stored under an explicit
             // collectionName stay.
-            db.Engine.DropCollection(CollectionName());
+            db.Database.DropCollection(CollectionName());
         }
 
         public void Dispose()
@@ -293,7 +287,7 @@ namespace Engine.LiteDb
         /// </summary>
         public static string ExportToJson()
         {
-            return JsonSerializer.Serialize(new BsonArray(Connection.Instance.Engine.FindAll(CollectionName())), true, true);
+            return JsonSerializer.Serialize(new BsonArray(Connection.Instance.GetCollection(CollectionName()).FindAll()), true);
         }
     }
 

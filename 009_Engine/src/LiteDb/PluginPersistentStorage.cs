@@ -99,7 +99,7 @@ namespace Engine.LiteDb {
 
         public void Shrink(bool global = false) {
             using (LiteDatabase db = new LiteDatabase(GetLiteDatabase(_pluginName, global))) {
-                db.Shrink();
+                db.Rebuild();
             }
         }
 

@@ -63,8 +63,8 @@ function checkForChanges()
             }
         }
     }
-    ' Reschedules itself every 10 ms, so the overlay removal and dialog closing repeat for the
-    ' whole life of the page.
+    // Reschedules itself every 10 ms, so the overlay removal and dialog closing repeat for the
+    // whole life of the page.
     setTimeout(checkForChanges, 10);
 }
 -->.Value, token)

@@ -1,0 +1,221 @@
+using System;
+using System.Collections.Generic;
+using System.Data.SQLite;
+using System.IO;
+using System.Linq;
+using System.Threading;
+using System.Threading.Tasks;
+using System.Windows.Forms;
+using BelvaVel;
+using BelvaVel.ConsoleActions;
+using Engine;
+using Engine.Chromium;
+using Engine.Database;
+using PluginFrameWork.Ads;
+using Xunit;
+
+namespace CsTests
+{
+    // BelvaVel's commands as PowerArgs dispatches them, first up to the licence check, then behind it:
+    // a database made from the shipped schema and set with SetConnectionString (stored credits 0), the
+    // command's own code run on a form's thread as Mainform_Load runs it, on the CefSharp stand-in.
+    public class BelvaVelTests
+    {
+        readonly string _db = Path.Combine(Path.GetTempPath(), "lvx-belvavel-" + Guid.NewGuid().ToString("N") + ".db");
+
+        static readonly string PluginFolder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins");
+
+        static BelvaVelTests()
+        {
+            var source = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "bin", "Plugins");
+            Directory.CreateDirectory(PluginFolder);
+            foreach (var file in Directory.GetFiles(source).Where(f => f.EndsWith(".dll") || f.EndsWith(".db")))
+                File.Copy(file, Path.Combine(PluginFolder, Path.GetFileName(file)), true);
+            Plugins.DiscoverAndStoreStatic(PluginFolder);
+        }
+
+        // FolderPlugin (EngineTests) as the only plug-in: its calls fail at once, where the real
+        // plug-ins wait out their timeouts (minutes) on the stand-in.
+        static string WithFolderPlugin(Func<Task> job)
+        {
+            var folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "lvx-bv-" + Guid.NewGuid().ToString("N"))).FullName;
+            File.Copy(typeof(FolderPlugin).Assembly.Location, Path.Combine(folder, "FolderPlugin.dll"));
+            Plugins.DiscoverAndStoreStatic(folder);
+            try
+            {
+                return OnForm(job);
+            }
+            finally
+            {
+                Plugins.DiscoverAndStoreStatic(PluginFolder);
+            }
+        }
+
+        public BelvaVelTests()
+        {
+            using (var connection = new SQLiteConnection("data source=" + _db))
+            using (var command = connection.CreateCommand())
+            {
+                connection.Open();
+                command.CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "lorvimex.sql"));
+                command.ExecuteNonQuery();
+            }
+        }
+
+        static string Output(Action action)
+        {
+            var previous = Console.Out;
+            var writer = new StringWriter();
+            Console.SetOut(writer);
+            try
+            {
+                action();
+            }
+            finally
+            {
+                Console.SetOut(previous);
+            }
+            return writer.ToString();
+        }
+
+        // Runs job in a form's Load, on its own UI thread, the way Mainform_Load runs MainAsync.
+        static string OnForm(Func<Task> job)
+        {
+            return Output(() =>
+            {
+                Exception error = null;
+                var thread = new Thread(() =>
+                {
+                    var form = new Form { ShowInTaskbar = false };
+                    form.Load += async (s, e) =>
+                    {
+                        MainformContainer.forms.Insert(0, form);
+                        try { await job(); }
+                        catch (Exception ex) { error = ex; }
+                        finally { MainformContainer.forms.Remove(form); form.Close(); }
+                    };
+                    Application.Run(form);
+                });
+                thread.SetApartmentState(ApartmentState.STA);
+                thread.Start();
+                var joined = thread.Join(TimeSpan.FromSeconds(70));
+                Console.Error.WriteLine("DBGOUT " + Console.Out.ToString());
+                Assert.True(joined);
+                Assert.Null(error);
+            });
+        }
+
+        static async Task DefaultView()
+        {
+            try { ChromiumEngine.GetView("default"); }
+            catch (KeyNotFoundException) { await ChromiumEngine.CreateView("default"); }
+        }
+
+        // Two ads of one account of plugin in group "Fietsen".
+        void NewGroup(string plugin = "Marktplaats")
+        {
+            DatabaseController.SetConnectionString("data source=" + _db + ";foreign keys=true", Factory.DatabaseType.Sqlite);
+            DatabaseController.InsertLicenseIdentity(Guid.NewGuid().ToString(), "db-" + Guid.NewGuid());
+            DatabaseController.AddAccount(new Account { Name = "verkoper", Password = "pw", Plugin = plugin });
+            DatabaseController.CreateGroup(new PluginFrameWork.Ads.Group { Name = "Fietsen", Description = "" });
+            foreach (var title in new[] { "Fiets", "Step" })
+            {
+                var template = new Template { Title = title, Description = "<p>Rood</p>", Price = "12",
+                    PluginCategories = { new PluginCategory { Name = "Fietsen", Header = "Sport", Group = "Fietsen", Plugin = plugin } } };
+                DatabaseController.AddTemplate(template);
+                template = DatabaseController.GetTemplate(template.Id);
+                DatabaseController.AddContentToGroup(new GroupContents { GroupId = DatabaseController.GetGroups().Single().Id, Template = template,
+                    Category = template.PluginCategories[0], Account = DatabaseController.GetAccounts().Single(), Place = true,
+                    LastPlacedUrl = "https://www.marktplaats.nl/m1234567" });
+            }
+        }
+
+        [Fact]
+        public void PlaceGroupPrintsAMarkedLinePerAd()
+        {
+            NewGroup("FolderPlugin");
+            var output = WithFolderPlugin(async () =>
+            {
+                await DefaultView();
+                Assert.True(await MainformContainer.PlaceGroup(new List<string> { "Fietsen" }, AutoDeleteMode.Off));
+            });
+            Console.Error.WriteLine("DBG place " + output);
+            Assert.Contains("Step (Out of credits)", output);
+            Assert.Equal(DateTime.Now.ToString("yyyyMMdd"), DatabaseController.GetSetting("PlayerLastRun", "", false));
+        }
+
+        [Fact]
+        public void DeleteGroupPrintsAMarkedLinePerAd()
+        {
+            NewGroup("FolderPlugin");
+            var output = WithFolderPlugin(async () =>
+            {
+                await DefaultView();
+                await Assert.ThrowsAsync<NotSupportedException>(() => MainformContainer.DeleteGroup(new List<string> { "Fietsen" }));
+            });
+            Console.Error.WriteLine("DBG delete " + output);
+            Assert.Contains("Fiets (", output);
+        }
+
+        [Fact]
+        public void ScrapeEndsAtTheLoginOnTheStandIn()
+        {
+            NewGroup();
+            Runner.CancelToken = new CancellationTokenSource(TimeSpan.FromSeconds(3)).Token;
+            try
+            {
+                var output = OnForm(async () =>
+                {
+                    await DefaultView();
+                    Assert.False(await MainformContainer.Scrape(null));
+                });
+                Console.Error.WriteLine("DBG scrape " + output);
+            }
+            finally
+            {
+                Runner.CancelToken = CancellationToken.None;
+            }
+        }
+
+        [Fact]
+        public void DeleteDupesNeedsTheNamedMarktplaatsAccount()
+        {
+            NewGroup();
+            var output = OnForm(async () => Assert.False(await MainformContainer.DeleteDupes("iemand")));
+            Assert.Contains("No Marktplaats account", output);
+        }
+
+        [Theory]
+        [InlineData("No action was specified")]
+        [InlineData("Unknown action: 'Nonsense'", "Nonsense")]
+        [InlineData("Invalid argument: bad-key", "ListGroups", "-k", "bad-key")]
+        public void BadStartPrintsErrorAndUsage(string error, params string[] args)
+        {
+            PowerArgs.ArgAction<LorvimexArgs> action = null;
+            var output = Output(() => action = PowerArgs.Args.InvokeAction<LorvimexArgs>(args));
+            Assert.Contains(error, output);
+            Assert.Contains("Usage - ", output);
+            Assert.True(action.HandledException);
+        }
+
+        [Fact]
+        public void HelpPrintsUsageAndRunsNothing()
+        {
+            PowerArgs.ArgAction<LorvimexArgs> action = null;
+            var output = Output(() => action = PowerArgs.Args.InvokeAction<LorvimexArgs>("-?"));
+            Assert.True(action.Cancelled);
+            Assert.Contains("ListGroups (kutzooi) - List all groups", output);
+        }
+
+        // No licence can be had: the licence server is not reachable, so the connection is refused.
+        [Fact]
+        public void ListGroupsStopsAtTheLicenceCheck()
+        {
+            var key = Guid.NewGuid().ToString();
+            DatabaseController.Key = null;
+            var ex = Record.Exception(() => PowerArgs.Args.InvokeAction<LorvimexArgs>("kutzooi", "-d", _db, "-k", key, "-l", "debug"));
+            Assert.Contains("SetupConnection", ex.StackTrace);
+            Assert.Null(DatabaseController.Key);
+        }
+    }
+}
