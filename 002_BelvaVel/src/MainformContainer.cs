@@ -54,7 +54,14 @@ namespace BelvaVel
         public static async Task<int> MainAsync(string[] args)
         {
             await TryUpdate();
-            PowerArgs.Args.InvokeAction<ConsoleActions.LorvimexArgs>(args);
+            try
+            {
+                PowerArgs.Args.InvokeAction<ConsoleActions.LorvimexArgs>(args);
+            }
+            catch (LicenseException)
+            {
+                // CreateDatabaseConnection has printed why; the run ends as any other.
+            }
 
             if (WaitObject != null) 
                 await WaitObject.Task;
@@ -75,7 +82,17 @@ namespace BelvaVel
             var connectioninfo = Common.GetLicenseConnectionInfoFromSqliteFile(database);
             connectioninfo = new LicenseConnectionInfo()
                 {ConnectionString = connectioninfo.ConnectionString, DbType = DatabaseType.Sqlite, LicenseKey = key};
-            DatabaseController.SetupConnection(connectioninfo, null);
+            try
+            {
+                DatabaseController.SetupConnection(connectioninfo, null);
+            }
+            catch (Exception ex)
+            {
+                // The licence check refuses (the licence server can't be reached): say why and stop.
+                // An async action's exception would be lost, so it is printed here.
+                ConsoleHelper.Fail(() => System.Console.WriteLine(ex.Message));
+                throw new LicenseException(ex.Message);
+            }
             DatabaseController.Identify(key);
         }
 

@@ -96,7 +96,7 @@ Public Class Lorvimex
         For i = 0 To messages.Count - 1
             progress?.Invoke(i + 1, messages.Count)
             If Not messages(i).Verify() Then Continue For
-            Dim ad As Object = messages(i).Ad
+            Dim ad = messages(i).Ad
             Dim template As New PluginFrameWork.Ads.Template With {.Title = ad.Title, .Description = ad.Description, .Price = ad.Price}
             For Each image As String In ad.Images
                 template.Images.Add(DatabaseController.SaveImage(Convert.FromBase64String(image)))

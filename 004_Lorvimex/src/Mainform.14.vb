@@ -29,6 +29,38 @@ Partial Public Class Mainform
         Await ButtonClicked(Commands.Edit).Log()
     End Sub
 
+    Private Async Sub btnOk_ItemClick(sender As Object, e As ItemClickEventArgs) Handles btnOk.ItemClick
+        Await ButtonClicked(Commands.Save).Log()
+    End Sub
+
+    Private Async Sub btnCancel_ItemClick(sender As Object, e As ItemClickEventArgs) Handles btnCancel.ItemClick
+        Await ButtonClicked(Commands.Cancel).Log()
+    End Sub
+
+    Private Async Sub btnSyncFeaturesAdd_ItemClick(sender As Object, e As ItemClickEventArgs) Handles btnSyncFeaturesAdd.ItemClick
+        Await ButtonClicked(Commands.FeatureSyncAdd).Log()
+    End Sub
+
+    Private Async Sub btnSyncFeaturesReplace_ItemClick(sender As Object, e As ItemClickEventArgs) Handles btnSyncFeaturesReplace.ItemClick
+        Await ButtonClicked(Commands.FeatureSyncReplace).Log()
+    End Sub
+
+    Private Async Sub iAdpackExport_ItemClick(sender As Object, e As ItemClickEventArgs) Handles iAdpackExport.ItemClick
+        Await ButtonClicked(Commands.AdPackExport).Log()
+    End Sub
+
+    Private Async Sub iAdpackImport_ItemClick(sender As Object, e As ItemClickEventArgs) Handles iAdpackImport.ItemClick
+        Await ButtonClicked(Commands.AdPackImport).Log()
+    End Sub
+
+    Private Async Sub btnReportAd_ItemClick(sender As Object, e As ItemClickEventArgs) Handles btnReportAd.ItemClick
+        Await ButtonClicked(Commands.ReportAd).Log()
+    End Sub
+
+    Private Async Sub cmdWizard_ItemClick(sender As Object, e As ItemClickEventArgs) Handles cmdWizard.ItemClick
+        Await StartWizard().Log()
+    End Sub
+
     Private Async Sub cmdGroupContentEdit_ItemClick(sender As Object, e As ItemClickEventArgs) Handles cmdGroupContentEdit.ItemClick
         Await ButtonClicked(Commands.Edit).Log()
     End Sub

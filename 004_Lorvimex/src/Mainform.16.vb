@@ -70,7 +70,7 @@ Partial Public Class Mainform
     ''' <summary>
     ''' Called with Nothing, Nothing in command-line wizard mode.
     ''' </summary>
-    Private Sub BarButtonItem12_ItemClick(sender As Object, e As ItemClickEventArgs)
+    Private Sub BarButtonItem12_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItem12.ItemClick
         StartWizard()
     End Sub
 

@@ -100,7 +100,7 @@ Partial Public Class Mainform
                 currentpath = FolderBrowserDialog1.SelectedPath
                 Database.DatabaseController.SaveGlobalSetting("backuppath", currentpath)
                 txtBackupPath.Text = currentpath
-                If Database.DatabaseController.GetSetting("autobackup", "1", True).Equals("1") Then
+                If Database.DatabaseController.GetGlobalSetting("autobackup", "1").Equals("1") Then
                     Core.AutoBackup.AutoBackup(False, Nothing)
                 End If
             End If
@@ -428,7 +428,7 @@ Partial Public Class Mainform
             ' Protection is kept only in the file name. For example, with backup path "C:\B" the
             ' file "C:\B\adscanbackup-protected-X.db" gives raw "X.db" and is renamed to
             ' "C:\B\adscanbackup-X.db". The reverse rename adds "protected-".
-            Dim raw = backupfile.Filename.Replace("adscanbackup-", "").Replace("protected-", "").Replace(currentpath, "").Replace("\", "")
+            Dim raw = backupfile.Filename.Replace("adscanbackup-", "").Replace("protected-", "").Replace(currentpath, "").Replace(Path.DirectorySeparatorChar, "")
 
             If backupfile.Filename.Contains("protected") Then
                 File.Move(backupfile.Filename, Path.Combine(currentpath, $"adscanbackup-{raw}"))
@@ -488,12 +488,70 @@ Partial Public Class Mainform
         End Using
     End Sub
 
+    Private Sub iFixTemplateHTML_ItemClick(sender As Object, e As ItemClickEventArgs) Handles iFixTemplateHTML.ItemClick
+        Using status = New StatusBar()
+            Dim templates = Database.DatabaseController.GetTemplates()
+            Dim templateindex = 1
+            For Each template In templates
+                status.SetText($"Fixing HTML of template {templateindex} out of {templates.Count}")
+                Core.MarktplaatsImporter.FixHtml(template)
+                Database.DatabaseController.UpdateTemplate(template)
+                templateindex = templateindex + 1
+            Next
+        End Using
+    End Sub
+
     Private Sub BtnDebug_CheckedChanged(sender As Object, e As ItemClickEventArgs) Handles btnDebug.CheckedChanged
         DebugMode = btnDebug.Checked
     End Sub
 
     Private Sub BtnActivateProfile_Click(sender As Object, e As EventArgs) Handles btnActivateProfile.Click
         LoadProfile()
+    End Sub
+
+    Private Sub btnAddProfile_Click(sender As Object, e As EventArgs) Handles btnAddProfile.Click
+        ' A new profile of the open licence; it is renamed in the grid (gridViewProfiles_CellValueChanged).
+        Dim licenseKey = Guid.Parse(Database.DatabaseController.Key)
+        Dim profiles As List(Of Ads.Profile) = Database.DatabaseController.GetProfiles(licenseKey)
+        If profiles.Count >= MaxProfiles Then
+            MsgBox($"Er kunnen maximaal {MaxProfiles} profielen worden aangemaakt.")
+            Return
+        End If
+        Database.DatabaseController.AddProfile(New Ads.Profile() With {.Name = $"Profiel {profiles.Count + 1}", .License = licenseKey})
+        gridProfiles.DataSource = Database.DatabaseController.GetProfiles(licenseKey).Take(MaxProfiles).ToList()
+    End Sub
+
+    Private Sub btnDeleteProfile_Click(sender As Object, e As EventArgs) Handles btnDeleteProfile.Click
+        Dim currentProfile As Ads.Profile = gridViewProfiles.SelectedRow(Of Ads.Profile)()
+        If currentProfile Is Nothing Then Return
+        ' The active profile's data is what is open now: another profile must be activated first.
+        If currentProfile.Id = Database.DatabaseController.GetProfileId() Then
+            MsgBox("Het actieve profiel kan niet worden verwijderd.")
+            Return
+        End If
+        ' Its accounts, templates and groups go with it (ON DELETE CASCADE).
+        If MsgBox($"Profiel '{currentProfile.Name}' met al zijn gegevens verwijderen?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Return
+        Database.DatabaseController.DeleteProfile(currentProfile)
+        gridProfiles.DataSource = Database.DatabaseController.GetProfiles(currentProfile.License).Take(MaxProfiles).ToList()
+    End Sub
+
+    Private Sub gridViewProfiles_RowClick(sender As Object, e As RowClickEventArgs) Handles gridViewProfiles.RowClick
+        ' A double click activates the profile, as btnActivateProfile does.
+        If e.Clicks = 2 Then
+            LoadProfile()
+        End If
+    End Sub
+
+    Private Sub gridViewProfiles_RowStyle(sender As Object, e As RowStyleEventArgs) Handles gridViewProfiles.RowStyle
+        Dim profile = TryCast(gridViewProfiles.GetRow(e.RowHandle), Ads.Profile)
+        If profile IsNot Nothing Then
+            ' The active profile is shown bold italic (LoadProfile refreshes the rows when it changes).
+            If profile.Id = Database.DatabaseController.GetProfileId() Then
+                e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Bold + FontStyle.Italic)
+            Else
+                e.Appearance.Font = New Font(e.Appearance.Font, FontStyle.Regular)
+            End If
+        End If
     End Sub
 
     Private Sub LoadProfile()

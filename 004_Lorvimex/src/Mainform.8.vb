@@ -25,7 +25,7 @@ Partial Public Class Mainform
 
     End Sub
 
-    Private Async Sub iAbout_ItemClick(sender As Object, e As ItemClickEventArgs) Handles Help.ItemClick
+    Private Async Sub iAbout_ItemClick(sender As Object, e As ItemClickEventArgs) Handles Help.ItemClick, btnHelp.ItemClick
         Await ButtonClicked(Commands.HelpPage)
     End Sub
 
@@ -51,7 +51,11 @@ Partial Public Class Mainform
         ' The public key is read from public_key.xml beside the executable only when no key is
         ' already set.
         If String.IsNullOrEmpty(RSAMessage.PublicKey) Then
-            RSAMessage.PublicKey = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "public_key.xml"))
+            Try
+                RSAMessage.PublicKey = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "public_key.xml"))
+            Catch ex As FileNotFoundException
+                ' Without public_key.xml the key stays empty: the licence check below refuses the database.
+            End Try
         End If
 
         Dim ff As Engine.Chromium.CefBrowser

@@ -42,8 +42,16 @@ namespace Engine
                 dwTime = 0
             };
 
-            if (!GetLastInputInfo(ref plii))
+            try
+            {
+                if (!GetLastInputInfo(ref plii))
+                    return 0;
+            }
+            catch (EntryPointNotFoundException)
+            {
+                // No user32 under Mono: the call fails as above.
                 return 0;
+            }
 
             return plii.dwTime;
         }

@@ -16,6 +16,8 @@ namespace Engine
             const string uninstallsPath = @"SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall";
             using (var uninstallPath = Registry.LocalMachine.OpenSubKey(uninstallsPath))
             {
+                // Mono has no such key: then no old installation exists.
+                if (uninstallPath == null) return null;
                 foreach (var name in uninstallPath.GetSubKeyNames())
                 {
                     using (var guidPath = uninstallPath.OpenSubKey(name))

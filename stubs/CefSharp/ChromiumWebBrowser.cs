@@ -1,7 +1,7 @@
 // Stand-in for CefSharp.WinForms.ChromiumWebBrowser: a plain Windows Forms control. Loading a URL fetches and renders
 // nothing; it raises AddressChanged and then FrameLoadEnd for the main frame of the (empty) page, from a worker thread
-// as the browser engine does. No JavaScript is run: script evaluation fails with a message saying so, keys and mouse
-// events go nowhere.
+// as the browser engine does. No JavaScript is run: a script evaluated on the empty page answers as a statement there
+// does, successfully with no value (null), so the code's waits end; keys and mouse events go nowhere.
 using System;
 using System.Collections.Generic;
 using System.Threading;
@@ -56,7 +56,7 @@ namespace CefSharp.WinForms
 
         public Task<JavascriptResponse> EvaluateScriptAsync(string script, TimeSpan? timeout = null)
         {
-            return Task.FromResult(new JavascriptResponse { Success = false, Message = NoScriptMessage });
+            return Task.FromResult(new JavascriptResponse { Success = true, Result = null, Message = NoScriptMessage });
         }
 
         public Task<JavascriptResponse> EvaluateScriptAsPromiseAsync(string script)

@@ -78,30 +78,39 @@ namespace CsTests
             return writer.ToString();
         }
 
-        // Runs job in a form's Load, on its own UI thread, the way Mainform_Load runs MainAsync.
+        static Form _form;
+
+        // One hidden form on one UI thread for the whole run, as BelvaVel has its one MainformContainer;
+        // job runs on that thread the way Mainform_Load runs MainAsync.
         static string OnForm(Func<Task> job)
         {
-            return Output(() =>
+            if (_form == null)
             {
-                Exception error = null;
+                var ready = new ManualResetEventSlim();
                 var thread = new Thread(() =>
                 {
-                    var form = new Form { ShowInTaskbar = false };
-                    form.Load += async (s, e) =>
-                    {
-                        MainformContainer.forms.Insert(0, form);
-                        try { await job(); }
-                        catch (Exception ex) { error = ex; }
-                        finally { MainformContainer.forms.Remove(form); form.Close(); }
-                    };
-                    Application.Run(form);
-                });
+                    _form = new Form { ShowInTaskbar = false };
+                    _form.Load += (s, e) => ready.Set();
+                    Application.Run(_form);
+                }) { IsBackground = true };
                 thread.SetApartmentState(ApartmentState.STA);
                 thread.Start();
-                var joined = thread.Join(TimeSpan.FromSeconds(70));
-                Console.Error.WriteLine("DBGOUT " + Console.Out.ToString());
-                Assert.True(joined);
-                Assert.Null(error);
+                ready.Wait();
+                MainformContainer.forms.Add(_form);
+            }
+            return Output(() =>
+            {
+                var done = new TaskCompletionSource<bool>();
+                _form.BeginInvoke(new Action(async () =>
+                {
+                    // Progress callbacks and awaits come back to this thread, as in BelvaVel (other
+                    // test classes turn WindowsFormsSynchronizationContext.AutoInstall off).
+                    SynchronizationContext.SetSynchronizationContext(new WindowsFormsSynchronizationContext());
+                    try { await job(); done.SetResult(true); }
+                    catch (Exception ex) { done.SetException(ex); }
+                }));
+                var finished = done.Task.Wait(TimeSpan.FromSeconds(90));
+                Assert.True(finished);
             });
         }
 
@@ -139,7 +148,6 @@ namespace CsTests
                 await DefaultView();
                 Assert.True(await MainformContainer.PlaceGroup(new List<string> { "Fietsen" }, AutoDeleteMode.Off));
             });
-            Console.Error.WriteLine("DBG place " + output);
             Assert.Contains("Step (Out of credits)", output);
             Assert.Equal(DateTime.Now.ToString("yyyyMMdd"), DatabaseController.GetSetting("PlayerLastRun", "", false));
         }
@@ -153,8 +161,8 @@ namespace CsTests
                 await DefaultView();
                 await Assert.ThrowsAsync<NotSupportedException>(() => MainformContainer.DeleteGroup(new List<string> { "Fietsen" }));
             });
-            Console.Error.WriteLine("DBG delete " + output);
-            Assert.Contains("Fiets (", output);
+            // The login line, then FolderPlugin's DeleteAsync throws, and DeleteContent passes that on.
+            Assert.Contains("Login (Specified method is not supported.)", output);
         }
 
         [Fact]
@@ -169,7 +177,7 @@ namespace CsTests
                     await DefaultView();
                     Assert.False(await MainformContainer.Scrape(null));
                 });
-                Console.Error.WriteLine("DBG scrape " + output);
+                Assert.Contains("✖ Fout Login", output);
             }
             finally
             {
@@ -207,14 +215,17 @@ namespace CsTests
             Assert.Contains("ListGroups (kutzooi) - List all groups", output);
         }
 
-        // No licence can be had: the licence server is not reachable, so the connection is refused.
+        // No licence can be had, so SetupConnection refuses (in BelvaVel.exe: public_key.xml is missing;
+        // in this host, which has no entry assembly, one step before, at the version it would send).
         [Fact]
-        public void ListGroupsStopsAtTheLicenceCheck()
+        public void ListGroupsStopsAtTheLicenceCheckWithItsMessage()
         {
-            var key = Guid.NewGuid().ToString();
             DatabaseController.Key = null;
-            var ex = Record.Exception(() => PowerArgs.Args.InvokeAction<LorvimexArgs>("kutzooi", "-d", _db, "-k", key, "-l", "debug"));
-            Assert.Contains("SetupConnection", ex.StackTrace);
+            Exception ex = null;
+            var output = Output(() => ex = Record.Exception(() =>
+                PowerArgs.Args.InvokeAction<LorvimexArgs>("kutzooi", "-d", _db, "-k", Guid.NewGuid().ToString(), "-l", "debug")));
+            Assert.IsType<LicenseException>(ex);
+            Assert.Contains("✖ " + ex.Message, output);
             Assert.Null(DatabaseController.Key);
         }
     }

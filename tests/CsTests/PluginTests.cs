@@ -141,13 +141,14 @@ namespace CsTests
             Assert.Equal("0", DatabaseController.GetSetting("credits", "0", true));
         }
 
-        // Behind the credits check, each step on its own with 1.5 seconds: every page wait on the stand-in
-        // ends through the token, and each step leaves by its own error path.
+        // Behind the credits check, each step on its own with 1.5 seconds on the stand-in's empty page: page
+        // waits end through the token, and each step leaves by its own error path (or, where every script it
+        // runs is answered, returns).
         [Theory]
-        [InlineData("Marktplaats", "AccountException: Fout Login: error 0", "AdVerificationException: category error", "Exception: Kan plaats button niet in drukken", "TaskCanceledException")]
-        [InlineData("Tweedehands.be", "AccountException: Fout Login: error 0", "AdVerificationException: category error", "Exception: Kan plaats button niet in drukken", "TaskCanceledException")]
-        [InlineData("Tweedehands.net", "TaskCanceledException", "TaskCanceledException", "OperationCanceledException", "Exception: Fout DeleteAsync: mijnadvertentielijst not found")]
-        [InlineData("Marktplaza.nl", "AccountException: Fout Login: error 0", "Exception: Fout FillAsync: new ad page not found", "Exception: ConfirmAdAsync: placebutton", "returned NotFound")]
+        [InlineData("Marktplaats", "AccountException: Fout Login: error 0", "Exception: Title kon niet ingevuld worden", "AdVerificationException: Vink 'plaats betaalde advertentie' aan", "TaskCanceledException")]
+        [InlineData("Tweedehands.be", "AccountException: Fout Login: error 0", "returned", "TaskCanceledException", "TaskCanceledException")]
+        [InlineData("Tweedehands.net", "AccountException: Fout Login: password field", "TaskCanceledException", "OperationCanceledException", "AccountException: Fout DeleteAsync: searchbutton")]
+        [InlineData("Marktplaza.nl", "AccountException: Fout Login: error 1", "Exception: Fout FillAsync: new ad page not found", "Exception: ConfirmAdAsync: placebutton", "returned NotFound")]
         public async Task LoginFillConfirmAndDeleteEndOnTheStandIn(string name, string login, string fill, string confirm, string delete)
         {
             var view = await ChromiumEngine.CreateView("steps " + name);

@@ -24,7 +24,7 @@ Partial Public Class Groups
         ' disabled even with a selection.
         _ribbon.ButtonState(Commands.ShowGroupToolsMenu, gridViewGroups.SelectedRowsCount > 0 And Me.Visible)
         _ribbon.ButtonState(Commands.ShowGroupContentEdit, gridViewGroups.SelectedRowsCount > 0 And Me.Visible)
-        _ribbon.ButtonState(Commands.Add, False)
+        _ribbon.ButtonState(Commands.Add, True)
         _ribbon.ButtonState(Commands.Delete, gridViewGroups.SelectedRowsCount > 0)
         _ribbon.ButtonState(Commands.Edit, gridViewContents.SelectedRowsCount > 0)
         _ribbon.ButtonState(Commands.Copy, False)

@@ -153,7 +153,7 @@ Partial Public Class Template
         Await CheckButtonStatus()
     End Sub
 
-    Private Async Function UpdateTemplate() As Task(Of Boolean)
+    Private Async Function UpdateTemplate() As Task(Of Boolean) Handles Me.GotFocus
         ' While loading, nothing is updated and False is returned.
         If isLoading Then Return False
 

@@ -2227,9 +2227,9 @@ INSERT INTO groupitems
 ".Trim();
                     command.CommandText = sql;
 
-                    AddParameter(command, "@name", group.Name);
-                    AddParameter(command, "@description", group.Description);
-                    AddParameter(command, "@id", group.Id);
+                    AddParameter(command, "@NAME", group.Name);
+                    AddParameter(command, "@DESCRIPTION", group.Description);
+                    AddParameter(command, "@ID", group.Id);
 
 
                     command.ExecuteNonQuery();

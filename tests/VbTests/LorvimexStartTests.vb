@@ -1,0 +1,101 @@
+Imports System.Drawing
+Imports System.Windows.Forms
+Imports DevExpress.Utils
+Imports DevExpress.XtraGrid.Views.Grid
+Imports Engine.Database
+Imports Lorvimex
+Imports PluginFrameWork.Ads
+Imports Xunit
+
+' Lorvimex's start and the events issue 9 joined, through the form's own handlers (Xvfb).
+Public Class LorvimexStartTests
+
+    <Fact>
+    Public Sub StartStopsAtTheLicenceRefusal()
+        Using host = MainformHost.Start()
+            ' Mainform_Load opens the last database; SetupConnection refuses ("There is no license"): SelectDatabase opens.
+            Dim dialog As Form = Nothing
+            Assert.True(host.WaitFor(Function()
+                                         dialog = host.Run(Function(f) Application.OpenForms.OfType(Of SelectDatabase)().FirstOrDefault(Function(x) x.Visible))
+                                         Return dialog IsNot Nothing
+                                     End Function, 30000))
+            host.Run(Sub(f) dialog.Close())
+            ' Still no verified licence: the program stays locked (ToggleUI(False)).
+            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.homeRibbonPage.Visible OrElse f.navBarControl.Enabled)))
+        End Using
+    End Sub
+
+    Private Shared Function Profiles(host As MainformHost) As List(Of Profile)
+        Return host.Run(Function(f) DirectCast(f.gridProfiles.DataSource, List(Of Profile)))
+    End Function
+
+    <Fact>
+    Public Sub AddProfileAddsUpToTen()
+        Using host = MainformHost.Open()
+            host.Click(host.Form.btnAddProfile)
+            Assert.True(host.WaitFor(Function() Profiles(host).Count = 2))
+            Assert.Equal({"Default", "Profiel 2"}, DatabaseController.GetProfiles(Guid.Parse(host.LicenseKey)).Select(Function(p) p.Name))
+
+            For i = 3 To 10
+                DatabaseController.AddProfile(New Profile With {.Name = "P" & i})
+            Next
+            host.Click(host.Form.btnAddProfile)
+            Assert.Contains("maximaal 10", MainformHost.DialogText(host.WaitForDialog()))
+            Assert.Equal(10, DatabaseController.GetProfiles(Guid.Parse(host.LicenseKey)).Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteProfileKeepsTheActiveOne()
+        Using host = MainformHost.Open()
+            DatabaseController.AddProfile(New Profile With {.Name = "Winkel"})
+            host.Run(Sub(f) f.gridProfiles.DataSource = DatabaseController.GetProfiles(Guid.Parse(host.LicenseKey)))
+
+            host.Run(Sub(f) f.gridViewProfiles.FocusedRowHandle = 0)
+            host.Click(host.Form.btnDeleteProfile)
+            Dim refusal = host.WaitForDialog()
+            Assert.Contains("actieve profiel", MainformHost.DialogText(refusal))
+            host.Run(Sub(f) refusal.Close())
+
+            host.Run(Sub(f) f.gridViewProfiles.FocusedRowHandle = 1)
+            host.Click(host.Form.btnDeleteProfile)
+            Dim question = host.WaitForDialog()
+            Assert.Contains("Winkel", MainformHost.DialogText(question))
+            host.Run(Sub(f) question.DialogResult = DialogResult.Yes)
+            Assert.True(host.WaitFor(Function() Profiles(host).Count = 1))
+            Assert.Equal("Default", DatabaseController.GetProfiles(Guid.Parse(host.LicenseKey)).Single().Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ActiveProfileRowIsBoldItalic()
+        Using host = MainformHost.Open()
+            DatabaseController.AddProfile(New Profile With {.Name = "Winkel"})
+            host.Run(Sub(f) f.gridProfiles.DataSource = DatabaseController.GetProfiles(Guid.Parse(host.LicenseKey)))
+            Dim style = Function(row As Integer)
+                            Dim e As New RowStyleEventArgs(row, New AppearanceObject())
+                            host.Call("gridViewProfiles_RowStyle", host.Form.gridViewProfiles, e)
+                            Return e.Appearance.Font.Style
+                        End Function
+            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, style(0))
+            Assert.Equal(FontStyle.Regular, style(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FixTemplateHtmlCleansEveryTemplate()
+        Using host = MainformHost.Open()
+            DatabaseController.AddTemplate(New Template With {.Title = "Fiets", .Price = "10", .Description = "<p>Rood<script>alert(1)</script></p><table><tr><td>28 inch</td></tr></table>"})
+            host.Click(host.Form.iFixTemplateHTML)
+            Dim description As String = Nothing
+            Assert.True(host.WaitFor(Function()
+                                         description = DatabaseController.GetTemplates().Single().Description
+                                         Return Not description.Contains("<script")
+                                     End Function))
+            Assert.Contains("Rood", description)
+            Assert.Contains("28 inch", description)
+            Assert.DoesNotContain("<table", description)
+        End Using
+    End Sub
+
+End Class
