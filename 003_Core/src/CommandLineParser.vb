@@ -48,7 +48,12 @@ Public Class CommandLineParser
 
     Private Function SplitArgs(ByVal unsplitArgumentLine As String) As String()
         Dim numberOfArgs As Integer
-        Dim ptrToSplitArgs As IntPtr = CommandLineToArgvW(unsplitArgumentLine, numberOfArgs)
+        Dim ptrToSplitArgs As IntPtr
+        Try
+            ptrToSplitArgs = CommandLineToArgvW(unsplitArgumentLine, numberOfArgs)
+        Catch ex As DllNotFoundException
+            Return SplitArgsManaged(unsplitArgumentLine)
+        End Try
 
         ' CommandLineToArgvW returns NULL upon failure.
         If ptrToSplitArgs = IntPtr.Zero Then
@@ -75,6 +80,32 @@ Public Class CommandLineParser
         Finally
             LocalFree(ptrToSplitArgs)
         End Try
+    End Function
+
+    ' Without shell32 (Mono off Windows) the same rules: white space separates, double quotes group, 2n
+    ' backslashes before a quote give n and the quote groups, 2n+1 give n and a literal quote.
+    Private Shared Function SplitArgsManaged(line As String) As String()
+        Dim result As New List(Of String)
+        Dim current As New System.Text.StringBuilder
+        Dim quoted = False, started = False, slashes = 0
+        For Each ch In line & " "
+            If ch = "\"c Then
+                slashes += 1
+            ElseIf ch = """"c Then
+                current.Append("\"c, slashes \ 2)
+                If slashes Mod 2 = 1 Then current.Append(ch) Else quoted = Not quoted
+                slashes = 0 : started = True
+            Else
+                If slashes > 0 Then current.Append("\"c, slashes) : slashes = 0 : started = True
+                If Char.IsWhiteSpace(ch) AndAlso Not quoted Then
+                    If started Then result.Add(current.ToString()) : current.Clear() : started = False
+                Else
+                    current.Append(ch) : started = True
+                End If
+            End If
+        Next
+        If started Then result.Add(current.ToString(0, current.Length - 1))
+        Return result.ToArray()
     End Function
 
     Sub New()

@@ -128,7 +128,7 @@ Partial Public Class NewTemplate
 
                 Next
             Case Commands.FeatureSyncReplace
-                Dim features As List(Of PluginFeatureValue) = Me.Templates(Me._currentTemplate).Features
+                Dim features As List(Of PluginFeatureValue) = Me.Templates(Me._currentTemplate).Features.ToList() ' a copy: the loop clears the shown template's own list too
                 For Each temp In Me.Templates
                     temp.Features.Clear()
                     For Each value In features

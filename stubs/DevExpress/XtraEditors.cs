@@ -490,6 +490,15 @@ namespace DevExpress.XtraEditors
             }
         }
 
+        // A CheckEdit raises Click before it toggles (Click handlers read the old state); a CheckBox toggles first.
+        protected override void OnClick(EventArgs e)
+        {
+            if (!AutoCheck || ThreeState) { base.OnClick(e); return; }
+            AutoCheck = false;
+            try { base.OnClick(e); } finally { AutoCheck = true; }
+            Checked = !Checked;
+        }
+
         protected override void OnCheckStateChanged(EventArgs e)
         {
             base.OnCheckStateChanged(e);

@@ -342,7 +342,8 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             if (Grid == grid) return;
             Grid = grid;
-            grid.CurrentCellChanged += (s, e) => CheckFocus();
+            // Single selection: the focused row is the selected one by the time FocusedRowChanged is raised.
+            grid.CurrentCellChanged += (s, e) => { if (!_filling && !grid.MultiSelect && grid.CurrentRow != null && !grid.CurrentRow.Selected) { grid.ClearSelection(); grid.CurrentRow.Selected = true; } CheckFocus(); };
             grid.SelectionChanged += (s, e) => { if (!_filling) SelectionChanged?.Invoke(this, new DevExpress.Data.SelectionChangedEventArgs(DevExpress.Data.CollectionChangeAction.Refresh, -1)); };
             grid.CellFormatting += OnCellFormatting;
             grid.CellValueChanged += OnGridCellValueChanged;
@@ -551,6 +552,8 @@ namespace DevExpress.XtraGrid.Views.Base
                 CustomUnboundColumnData?.Invoke(this, e);
                 return e.Value;
             }
+            // A list of plain values (strings, numbers) shows each value itself in the field "Column".
+            if (c.FieldName == "Column" && (row is string || row is ValueType)) return row;
             return ReadPath(row, c.FieldName);
         }
 

@@ -56,6 +56,9 @@ namespace Microsoft.Win32.TaskScheduler
             string password = null, TaskLogonType logonType = TaskLogonType.S4U, string sddl = null)
         {
             var full = FullPath(path);
+            // As the Windows service does: a task that runs under a password needs that password.
+            if (logonType == TaskLogonType.Password && string.IsNullOrEmpty(password))
+                throw new UnauthorizedAccessException("The user name or password is incorrect.");
             lock (TaskService.Registered)
             {
                 var existing = TaskService.Registered.FirstOrDefault(t => t.Path.Equals(full, StringComparison.OrdinalIgnoreCase));

@@ -80,6 +80,16 @@ namespace CsTests
 
         static Form _form;
 
+        // Progress callbacks and awaits come back to the form's thread, as in BelvaVel. (Mono's
+        // WindowsFormsSynchronizationContext posts to the thread that first touched it, which can be
+        // another test class's.)
+        class FormContext : SynchronizationContext
+        {
+            public override void Post(SendOrPostCallback d, object state) => _form.BeginInvoke(d, state);
+            public override void Send(SendOrPostCallback d, object state) => _form.Invoke(d, state);
+            public override SynchronizationContext CreateCopy() => this;
+        }
+
         // One hidden form on one UI thread for the whole run, as BelvaVel has its one MainformContainer;
         // job runs on that thread the way Mainform_Load runs MainAsync.
         static string OnForm(Func<Task> job)
@@ -103,9 +113,7 @@ namespace CsTests
                 var done = new TaskCompletionSource<bool>();
                 _form.BeginInvoke(new Action(async () =>
                 {
-                    // Progress callbacks and awaits come back to this thread, as in BelvaVel (other
-                    // test classes turn WindowsFormsSynchronizationContext.AutoInstall off).
-                    SynchronizationContext.SetSynchronizationContext(new WindowsFormsSynchronizationContext());
+                    SynchronizationContext.SetSynchronizationContext(new FormContext());
                     try { await job(); done.SetResult(true); }
                     catch (Exception ex) { done.SetException(ex); }
                 }));

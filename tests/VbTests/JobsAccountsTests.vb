@@ -47,12 +47,217 @@ Public Class JobsAccountsTests
             host.Form.BeginInvoke(New Action(Sub() EditCell(host.Form.Accounts1.GridAccounts, 1, "Plugin", site)))
             Assert.Contains("maar 1 account", Dialog(host))
             Assert.NotEqual(site, accounts()(1).Plugin)
+            host.Run(Sub(f) f.Accounts1.GridAccounts.CancelEdit())
 
             host.Run(Sub(f) f.Accounts1.GridViewAccounts.FocusedRowHandle = 0)
             host.Click(host.Form.iDelete)
             Assert.True(host.WaitFor(Function() accounts().Count = 3))
             Assert.DoesNotContain(accounts(), Function(a) a.Name = "jan@example.nl")
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProfileRenameAndActivate()
+        Using host = MainformHost.Open()
+            host.Run(Sub(f) Press(f.btnAddProfile))
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.gridViewProfiles.DataRowCount) = 2))
+            host.Run(Sub(f) EditCell(f.gridProfiles, 1, "Name", "Winkel"))
+            Dim winkel = DatabaseController.GetProfiles(Guid.Parse(host.LicenseKey)).Single(Function(p) p.Name = "Winkel")
+
+            ' Activating switches the profile, then the refresh of the window stops at the licence read (none verified).
+            host.Run(Sub(f) f.gridViewProfiles.FocusedRowHandle = 1)
+            Dim refused = Record.Exception(Sub() host.Run(Sub(f) Press(f.btnActivateProfile)))
+            Assert.IsType(Of NullReferenceException)(refused.GetBaseException())
+            Assert.Equal(winkel.Id, DatabaseController.GetProfileId())
+            Assert.Equal("Winkel", DatabaseController.GetCurrentProfile().Name)
+        End Using
+    End Sub
+
+    ' A click on a backstage button (the backstage is not open here, so Button.PerformClick would do nothing).
+    Private Shared Sub Press(control As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    Private Shared Sub Leave(control As Control)
+        GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub PreferencesAndPluginSettingsAreSaved()
+        Using host = MainformHost.Open()
+            host.Run(Sub(f)
+                         f.txtFirstName.Text = "Jan"
+                         Leave(f.txtFirstName)
+                         f.txtZip.Text = "1234 AB"
+                         Leave(f.txtZip)
+                         f.chkTestMode.Checked = True
+                         f.cmbDelivery.SelectedIndex = 1
+                         f.richFooter.HtmlText = "<b>Groet</b>"
+                         Leave(f.richFooter)
+                         f.txtRaportEmail.Text = "jan@example.nl"
+                         Leave(f.txtRaportEmail)
+                         ' Not an e-mail address: the last saved one comes back.
+                         f.txtRaportEmail.Text = "geen adres"
+                         Leave(f.txtRaportEmail)
+                     End Sub)
+            Assert.Equal("Jan", DatabaseController.GetSetting("FirstName"))
+            Assert.Equal("1234 AB", DatabaseController.GetSetting("Zipcode"))
+            Assert.Equal("1", DatabaseController.GetSetting("testmode"))
+            Assert.Equal("1", DatabaseController.GetSetting("DefaultDelivery"))
+            Assert.Contains("Groet", DatabaseController.GetSetting("footer"))
+            Assert.Equal("jan@example.nl", DatabaseController.GetSetting("raportemail"))
+            Assert.Equal("jan@example.nl", host.Run(Function(f) f.txtRaportEmail.Text))
+
+            ' Per plug-in: pick the second site in the grid, type retries (kept within 0..5), tick manual placing.
+            Dim site = host.Run(Function(f)
+                                    f.gridPluginsSettingsView.FocusedRowHandle = 1
+                                    f.txtRetries.Text = "9"
+                                    Press(f.chkManualPlace)
+                                    Return f.gridPluginsSettingsView.GetRowCellDisplayText(f.gridPluginsSettingsView.FocusedRowHandle, f.colPluginName)
+                                End Function)
+            Assert.Equal(Engine.Plugins.GetPluginNames()(1), site)
+            Assert.Equal("5", DatabaseController.GetPluginSetting("retries", site))
+            Assert.Equal("True", DatabaseController.GetPluginSetting("manualplace", site))
+            Assert.True(host.Run(Function(f) f.chkManualPlace.Checked))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RunSqlFromTheSqlPage()
+        Using host = MainformHost.Open()
+            host.Click(host.Form.cmdSQL)
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.SqlControl.Visible)))
+            Dim execute = Sub(text As String)
+                              host.Run(Sub(f) f.SqlControl.txtSQL.Text = text)
+                              host.Click(host.Form.SqlControl.cmdExecute)
+                          End Sub
+            execute("INSERT INTO Groups (Name, ProfileId) VALUES ('Tuin', 1), ('Huis', 1)")
+            Assert.Equal("Success", Dialog(host))
+            Assert.Equal({"Tuin", "Huis"}, DatabaseController.GetGroups().Select(Function(g) g.Name))
+            ' A slip in the SQL: the database's message is shown and nothing changes.
+            execute("DELETE FORM Groups")
+            Assert.Contains("syntax error", Dialog(host))
+            Assert.Equal(2, DatabaseController.GetGroups().Count)
+            ' A command word is not run as SQL: debug mode on, no message.
+            execute("debug=true")
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.DebugMode)))
+            Assert.Null(host.WaitForDialog(500))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlacingLogListsThePlacedAdsNewestFirst()
+        Using host = MainformHost.Open()
+            Dim run As New PlaceLog()
+            DatabaseController.AddPlaceLog(run)
+            DatabaseController.AddAdLog(New AdLog With {.GroupName = "Tuin", .Name = "Fiets", .Plugin = "Marktplaats", .Status = True, .Placed = Date.Now.AddMinutes(-5)}, run)
+            DatabaseController.AddAdLog(New AdLog With {.GroupName = "Tuin", .Name = "Stoel", .Plugin = "Marktplaats", .Status = False, .Message = "Out of credits", .Placed = Date.Now}, run)
+            host.Click(host.Form.btnLog)
+            Dim log = DirectCast(host.WaitForDialog(), frmLog)
+            Assert.Equal({"Stoel", "Fiets"}, host.Run(Function(f) Enumerable.Range(0, log.GridView1.DataRowCount).Select(Function(r) log.GridView1.GetRowCellDisplayText(r, log.GridColumn3)).ToArray()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScheduledTasksCreateListDeleteRepair()
+        Using host = MainformHost.Open()
+            ' Two groups; only "Tuin" holds an ad to place (a template with a Marktplaats category, the account).
+            For Each name In {"Tuin", "Huis"}
+                DatabaseController.CreateGroup(New Group With {.Name = name})
+            Next
+            DatabaseController.AddAccount(New Account With {.Name = "jan@example.nl", .Plugin = "Marktplaats"})
+            Dim template As New Template With {.Title = "Fiets", .Price = "12", .Description = "", .Extra = "", .GroupName = "", .CPC = "", .DailyBudget = "", .TotalBudget = ""}
+            template.PluginCategories.Add(New PluginCategory With {.Name = "Fietsen", .Header = "Sport", .Group = "Fietsen", .Plugin = "Marktplaats"})
+            DatabaseController.AddTemplate(template)
+            template = DatabaseController.GetTemplate(template.Id)
+            DatabaseController.AddContentToGroup(New GroupContents With {.GroupId = DatabaseController.GetGroups()(0).Id, .Template = template,
+                .Category = template.PluginCategories(0), .Account = DatabaseController.GetAccounts()(0), .Place = True})
+            host.Run(Sub(f) f.LoadAccountLinks())
+            host.Run(Sub(f) f.navitemGroup.Links(0).PerformClick())
+            Dim tasks = Function() New Microsoft.Win32.TaskScheduler.TaskService().FindAllTasks(New Text.RegularExpressions.Regex("."), True).Select(Function(t) t.Name).ToList()
+            ' Only "Huis" selected: nothing to place, so no task can be made.
+            host.Run(Sub(f) f.Groups1.gridViewGroups.FocusedRowHandle = 1)
+            Assert.False(host.Run(Function(f) f.iGenerateTask.Enabled))
+
+            host.Run(Sub(f) f.Groups1.gridViewGroups.SelectAll())
+            host.Click(host.Form.iGenerateTask)
+            ' The task runs under the user's Windows account: the program asks for its password once and keeps it.
+            Dim prompt = host.WaitForDialog()
+            Assert.Equal("Vul uw Windows wachtwoord in", prompt.Text)
+            host.Run(Sub(f)
+                         prompt.Controls.OfType(Of TextBox)().Single().Text = "geheim"
+                         prompt.Controls.OfType(Of Button)().Single().PerformClick()
+                     End Sub)
+            Assert.Contains("taak aangemaakt", Dialog(host))
+            Assert.Equal("geheim", DatabaseController.GetSetting("windowsPassword"))
+            Dim task = New Microsoft.Win32.TaskScheduler.TaskService().FindTask("placegroup Tuin Huis")
+            Assert.Contains("placegroup -groupname Tuin Huis -database """ & host.DatabaseFile & """", DirectCast(task.Definition.Actions.Single(), Microsoft.Win32.TaskScheduler.ExecAction).Arguments)
+
+            host.Click(host.Form.iListTasks)
+            Dim window = DirectCast(host.WaitForDialog(), ScheduledTasks)
+            Assert.Contains("placegroup Tuin Huis", host.Run(Function(f) window.lstTasks.Items.Cast(Of String)().ToList()))
+            ' The delete-duplicates task for the Marktplaats account, then delete the placing task.
+            host.Run(Sub(f) window.Button3.PerformClick())
+            host.Run(Sub(f)
+                         window.lstTasks.ClearSelected()
+                         window.lstTasks.SelectedItem = "placegroup Tuin Huis"
+                         window.btnDelete.PerformClick()
+                     End Sub)
+            Assert.Equal({"Lorvimex-Dupes (Default)"}, host.Run(Function(f) window.lstTasks.Items.Cast(Of String)().ToArray()))
+            Assert.Contains("deletedupes", DirectCast(New Microsoft.Win32.TaskScheduler.TaskService().FindTask("Lorvimex-Dupes (Default)").Definition.Actions.Single(), Microsoft.Win32.TaskScheduler.ExecAction).Arguments)
+            Assert.DoesNotContain("placegroup Tuin Huis", tasks())
+            ' Repair: a task left pointing at an old program folder and a moved database is pointed at these again.
+            ' (A database path that starts with "/" is read as a switch by the parser: under Mono the moved one is relative.)
+            Dim dupes = DirectCast(New Microsoft.Win32.TaskScheduler.TaskService().FindTask("Lorvimex-Dupes (Default)").Definition.Actions.Single(), Microsoft.Win32.TaskScheduler.ExecAction)
+            dupes.Path = "C:\Oud\BelvaVel.exe"
+            dupes.Arguments = dupes.Arguments.Replace(host.DatabaseFile, "Oud/" & IO.Path.GetFileName(host.DatabaseFile))
+            host.Form.BeginInvoke(New Action(Sub() window.Button1.PerformClick()))
+            Assert.Equal("Gelukt", Dialog(host))
+            dupes = DirectCast(New Microsoft.Win32.TaskScheduler.TaskService().FindTask("Lorvimex-Dupes (Default)").Definition.Actions.Single(), Microsoft.Win32.TaskScheduler.ExecAction)
+            Assert.Equal(ScheduledTasks.GetApplicationShortcut(), dupes.Path)
+            Assert.Contains("-database """ & host.DatabaseFile & """", dupes.Arguments)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DonateSendLogHelpTourAndLicenceInfo()
+        Dim host = MainformHost.Open()
+        ' Donate credits: no public key of the licence server, nothing is asked or sent.
+        host.Click(host.Form.iDonateCredits)
+        Assert.Null(host.WaitForDialog(500))
+        ' Send the log: the upload needs the licence (none verified): the program says it failed.
+        host.Click(host.Form.iSendLog)
+        Assert.Equal("Mislukt", Dialog(host))
+
+        ' Help on the Accounts page: the help page is on this machine's address, which serves nothing.
+        Dim log As New NLog.Targets.MemoryTarget With {.Layout = "${message}"}
+        NLog.LogManager.Configuration.AddRuleForOneLevel(NLog.LogLevel.Warn, log)
+        NLog.LogManager.ReconfigExistingLoggers()
+        host.Run(Sub(f) f.navItemAccount.Links(0).PerformClick())
+        host.Run(Sub(f) f.btnHelp.PerformClick())
+        Assert.Contains("Help page Accounts could not be opened", log.Logs)
+
+        ' The tour: each hint waits for its click; Stop ends it.
+        host.Click(host.Form.cmdWizard)
+        Assert.True(host.WaitFor(Function() host.Run(Function(f) f.Wizard.Visible AndAlso f.Wizard.Properties.Text.StartsWith("U moet eerst een account"))))
+        host.Run(Sub(f) f.navItemAccount.Links(0).PerformClick())
+        Assert.True(host.WaitFor(Function() host.Run(Function(f) f.Wizard.Properties.Text.StartsWith("Nieuw account toevoegen"))))
+        host.Click(host.Form.iStop)
+        Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.Wizard.Visible)))
+
+        ' Licence info: its Load reads public_key.xml and the verified licence, neither is there. The failure goes to
+        ' the program's crash report (My.Application's handler), and then the program ends (its main window closes).
+        Dim app = Global.Lorvimex.My.MyProject.Application
+        host.Click(host.Form.iLicense)
+        Dim report = host.WaitForDialog()
+        Assert.IsType(Of Global.Lorvimex.ErrorReport)(report)
+        host.Run(Sub(f) report.Close())
+        Assert.True(host.WaitFor(Function() host.Form.IsDisposed))
+        Assert.True(String.IsNullOrEmpty(Engine.RSAMessage.PublicKey))
+        Try
+            host.Dispose()
+        Catch ex As InvalidOperationException
+        End Try
     End Sub
 
 End Class

@@ -209,28 +209,70 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
+    ' A group "Fietsen" with its two ads marked to place, shown selected on the Groups page.
+    Private Shared Function GroupToPlace(host As MainformHost) As Pages.Groups
+        Dim group As New Group With {.Name = "Fietsen"}
+        DatabaseController.CreateGroup(group)
+        For Each content In NewContents(group.Id)
+            content.Place = True
+            DatabaseController.UpdatePlace(content)
+        Next
+        Dim page = host.Form.Groups1
+        host.Run(Sub(f) f.SetVisiblePage(page))
+        SelectRows(host, page.gridViewGroups, 0)
+        Return page
+    End Function
+
+    ' Job 25: place the selected group online (iPlaceGroup) through the Marktplaats plug-in on the CefSharp stand-in:
+    ' the login ends in its timeout, then the credits check stops each ad ("Out of credits" stays in force).
     <Fact>
-    Public Sub Probe()
+    Public Sub PlaceGroupStopsAtTheCreditsCheck()
         Using host = OpenHost()
-            Dim page = host.Form.Groups1
-            Dim group As New Group With {.Name = "Fietsen"}
-            DatabaseController.CreateGroup(group)
-            For Each c In NewContents(group.Id)
-                c.Place = True
-                DatabaseController.UpdatePlace(c)
-            Next
-            host.Run(Sub(f) f.SetVisiblePage(page))
-            SelectRows(host, page.gridViewGroups, 0)
-            Console.WriteLine("place enabled " & host.Run(Function(f) f.iPlaceGroup.Enabled))
-            Dim sw = Diagnostics.Stopwatch.StartNew()
+            Dim page = GroupToPlace(host)
             host.Click(host.Form.iPlaceGroup)
-            Console.WriteLine("stop enabled " & host.Run(Function(f) f.iStop.Enabled))
-            Dim d = host.WaitForDialog(3000)
-            Console.WriteLine(If(d Is Nothing, "none", d.GetType().FullName & " " & MainformHost.DialogText(d)))
-            host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), 240000)
-            Console.WriteLine("done after " & sw.Elapsed.ToString())
-            Console.WriteLine(host.Run(Function(f) String.Join(" | ", DirectCast(page.gridLog.DataSource, IEnumerable(Of AdLog)).Select(Function(x) x.Template & ":" & x.Status & ":" & x.Message))))
-            Console.WriteLine(DatabaseController.ExecuteResult("select count(*) from adlog"))
+            Assert.True(host.Run(Function(f) f.iStop.Enabled))
+            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), 240000))
+            Dim log = host.Run(Function(f) DirectCast(page.gridLog.DataSource, IEnumerable(Of AdLog)).ToList())
+            Assert.Contains(log, Function(x) x.Template = "Login")
+            For Each title In {"Fiets", "Stoel"}
+                Assert.Contains(log, Function(x) x.Template = title AndAlso Not x.Status AndAlso x.Message.StartsWith("Out of credits"))
+            Next
+            Console.WriteLine(DatabaseController.ExecuteResult("SELECT GROUP_CONCAT(TEMPLATE || ':' || STATUS || ':' || MESSAGE, ' | ') FROM ADLOG"))
+            Assert.True(host.WaitFor(Function() CInt(DatabaseController.ExecuteResult("SELECT COUNT(*) FROM ADLOG WHERE MESSAGE LIKE '%Out of credits%'")) > 0))
+        End Using
+    End Sub
+
+    ' Job 26: delete the selected group's ads online (iDeleteAdsFromSite): after the login (its timeout on the stand-in)
+    ' the plug-in looks each ad up by title on the empty page; not found counts as deleted.
+    <Fact>
+    Public Sub DeleteGroupAdsFromSite()
+        Using host = OpenHost()
+            Dim page = GroupToPlace(host)
+            Dim log = host.Run(Function(f) DirectCast(page.gridLog.DataSource, IEnumerable(Of AdLog)))
+            host.Click(host.Form.iDeleteAdsFromSite)
+            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), 150000))
+            Assert.True(host.Run(Function(f) log.Where(Function(x) x.Status AndAlso x.Template <> "Login").Select(Function(x) x.Template).OrderBy(Function(x) x).SequenceEqual({"Fiets", "Stoel"})))
+            Assert.Equal(2, Contents("Fietsen").Count)
+        End Using
+    End Sub
+
+    ' Job 21: the player wizard (cmdPlayerWizard): after "Ja" it empties the accounts and templates, then drives the
+    ' built-in browser to Marktplaats' login page; on the stand-in's empty pages it ends there by itself, without an
+    ' account (the step that adds the account reads one that is never made) and so with nothing imported.
+    <Fact>
+    Public Sub PlayerWizardEndsOnTheEmptyPages()
+        Using host = OpenHost()
+            DatabaseController.CreateGroup(New Group With {.Name = "Fietsen"})
+            NewContents(DatabaseController.GetGroups()(0).Id)
+            ClickLater(host, host.Form.cmdPlayerWizard)
+            Assert.StartsWith("Al uw advertenties, accounts en groepen worden verwijderd", Answer(host, DialogResult.Yes))
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.iStop.Enabled)))
+            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), 60000))
+            Assert.Equal("http://www.marktplaats.nl/account/login.html", host.Run(Function(f) f.Browser2.CurrentUrl))
+            Assert.Empty(DatabaseController.GetAccounts(0))
+            Assert.Empty(DatabaseController.GetTemplates())
+            ' Its splash ("Database opschonen...", "Marktplaats laden...") is left open.
+            Assert.True(host.Run(Function(f) f.CloseSplash()))
         End Using
     End Sub
 

@@ -48,6 +48,10 @@ Public NotInheritable Class MainformHost
             Sub()
                 Try
                     SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+                    ' Mono posts every await continuation through one static control, made on the first host's thread.
+                    Dim poster As New Control()
+                    poster.CreateControl()
+                    GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, poster)
                     Try
                         ChromiumEngine.DeleteView("default")
                     Catch ex As KeyNotFoundException

@@ -585,7 +585,7 @@ namespace Engine.Database
                 {
                     command.CommandText = "DELETE FROM ACCOUNTS WHERE id = @id";
 
-                    AddParameter(command, "@ID", account.Id, DbType.Int32);
+                    AddParameter(command, "@id", account.Id, DbType.Int32);
 
                     command.ExecuteNonQuery();
                 }
