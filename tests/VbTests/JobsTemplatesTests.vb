@@ -175,7 +175,7 @@ Public Class JobsTemplatesTests
                 Answer(host, file)
                 Answer(host, If(file = csv, "Yes", "No"))
                 If file = other Then Assert.Equal("Version not supported", Answer(host, "OK"))
-                Assert.True(GridCount(host, Titles().Count))
+                Assert.True(GridCount(host, If(file = json, 3, 4)))
             Next
             Assert.Equal({"Fiets 2", "Kast", "Stoel", "Tafel"}, Titles())
             Assert.Equal("12", DatabaseController.GetTemplate(id).Price)

@@ -945,7 +945,7 @@ WHERE  hash = @HASH
 
         private static SQLiteConnection CreateConnection(string filename, bool usePassword)
         {
-            return new SQLiteConnection(GetConnectionString(filename, usePassword));
+            return Factory.SqliteConnection(GetConnectionString(filename, usePassword));
         }
 
         /// <summary>

@@ -50,7 +50,19 @@ namespace Engine.Database
                 return new NpgsqlConnection(connectionString);
             }
 
-            return new SQLiteConnection(connectionString);
+            return SqliteConnection(connectionString);
+        }
+
+        /// <summary>
+        /// The served System.Data.SQLite reads "foreign keys=true" from the connection string but does not apply it
+        /// when the connection opens, so the pragma is set then.
+        /// </summary>
+        public static SQLiteConnection SqliteConnection(string connectionString)
+        {
+            var connection = new SQLiteConnection(connectionString);
+            if (connectionString.IndexOf("foreign keys=true", System.StringComparison.OrdinalIgnoreCase) >= 0)
+                connection.StateChange += (s, e) => { if (e.CurrentState == System.Data.ConnectionState.Open) DatabaseController.ForeignKeys(true, connection); };
+            return connection;
         }
     }
 }
