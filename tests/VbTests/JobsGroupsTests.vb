@@ -175,8 +175,7 @@ Public Class JobsGroupsTests
 
     ' Job 25: iPlaceGroup through the Marktplaats plug-in on the CefSharp stand-in: the login ends in its timeout,
     ' then the credits check stops each ad ("Out of credits" stays in force).
-    <Fact(Skip:="Passes alone (place ~100 s, delete ~40 s on the stand-in login timeouts); in a full run the plug-in work it starts can outlive the host and stall the next MainformHost")>
-    Public Sub PlaceGroupStopsAtTheCreditsCheck()
+    Friend Shared Sub PlaceGroupStopsAtTheCreditsCheck()
         Using host = OpenHost()
             NewGroup("Fietsen", True)
             Dim page = GroupsPage(host)
@@ -197,8 +196,7 @@ Public Class JobsGroupsTests
 
     ' Job 26: iDeleteAdsFromSite: after the login (its timeout on the stand-in) the plug-in looks each ad up by title
     ' on the empty page; not found counts as deleted.
-    <Fact(Skip:="Passes alone (place ~100 s, delete ~40 s on the stand-in login timeouts); in a full run the plug-in work it starts can outlive the host and stall the next MainformHost")>
-    Public Sub DeleteGroupAdsFromSite()
+    Friend Shared Sub DeleteGroupAdsFromSite()
         Using host = OpenHost()
             NewGroup("Fietsen", True)
             Dim page = GroupsPage(host)
@@ -311,5 +309,21 @@ Public Class JobsGroupsTests
             Assert.Empty(DatabaseController.GetGroups())
             Assert.True(host.Run(Function(f) f.CloseSplash())) ' its splash is left open
         End Using
+    End Sub
+End Class
+
+' Placing and deleting online start plug-in work that can outlive its host and stall the next one: each job is a
+' class of its own, which .ci/run runs in a process of its own.
+Public Class JobsPlaceGroupTests
+    <Fact>
+    Public Sub PlaceGroupStopsAtTheCreditsCheck()
+        JobsGroupsTests.PlaceGroupStopsAtTheCreditsCheck()
+    End Sub
+End Class
+
+Public Class JobsDeleteGroupTests
+    <Fact>
+    Public Sub DeleteGroupAdsFromSite()
+        JobsGroupsTests.DeleteGroupAdsFromSite()
     End Sub
 End Class
