@@ -62,6 +62,11 @@ namespace BelvaVel
             {
                 // CreateDatabaseConnection has printed why; the run ends as any other.
             }
+            catch (Exception ex)
+            {
+                // Under Mono the faulted start would be lost and the run would never end: say why and end it.
+                ConsoleHelper.Fail(() => System.Console.WriteLine(ex.Message));
+            }
 
             if (WaitObject != null) 
                 await WaitObject.Task;
