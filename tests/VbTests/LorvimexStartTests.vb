@@ -98,4 +98,28 @@ Public Class LorvimexStartTests
         End Using
     End Sub
 
+    ' Closing the window with the template page open unloads the page (Template's ParentFormClosing): the selected
+    ' template is stored for LoadGrid to select again on the next start.
+    <Fact>
+    Public Sub ClosingKeepsTheSelectedTemplate()
+        Using host = MainformHost.Open()
+            DatabaseController.AddAccount(New Account With {.Name = "verkoper", .Password = "pw", .Plugin = "Marktplaats"})
+            DatabaseController.AddTemplate(New Template With {.Title = "Fiets", .Price = "10"})
+            DatabaseController.AddTemplate(New Template With {.Title = "Stoel", .Price = "5"})
+            host.Run(Sub(f) f.LoadAccountLinks())
+            host.Run(Sub(f) f.navItemTemplate.Links(0).PerformClick())
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.Template1.AllTemplatesBinded?.Count = 2)))
+            host.Run(Sub(f)
+                         f.Template1.gridTemplatesView.ClearSelection()
+                         f.Template1.gridTemplatesView.FocusedRowHandle = 1
+                         f.Template1.gridTemplatesView.SelectRow(1)
+                     End Sub)
+            Dim selected = host.Run(Function(f) DirectCast(f.Template1.gridTemplatesView.GetRow(1), Template).Id)
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.Template1.gridTemplatesView.SelectedRows(Of Template)().Single().Id = selected)))
+            Assert.Equal("", DatabaseController.GetSetting("SelectedTemplateId", "", False))
+            host.Dispose()
+            Assert.Equal(CStr(selected), DatabaseController.GetSetting("SelectedTemplateId", "", False))
+        End Using
+    End Sub
+
 End Class

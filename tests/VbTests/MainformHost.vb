@@ -196,6 +196,7 @@ Public NotInheritable Class MainformHost
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        If Not _thread.IsAlive Then Return ' closed already
         Try
             Run(Sub(f)
                     For Each other In Application.OpenForms.Cast(Of Form)().Where(Function(x) x IsNot f).ToList()

@@ -54,6 +54,9 @@ Partial Public Class Template
         LayoutManager.LoadGrid(gridTemplatesView, "templates.gridTemplatesView")
         Me.OpenFileDialog1.Filter = "Image Files|*.bmp;*.jpg;*.png"
         Mainform.AddRibbonChild(Me)
+        ' Closing the window unloads the page, so the selected template and the grid layout are kept for the next start.
+        ParentFormClosing = Sub(sender, e) Unload()
+        AddHandler Me.ParentForm.Closing, ParentFormClosing
         For Each pictureEdit In PictureBoxes()
             AddHandler pictureEdit.MouseUp, AddressOf PictureBox_MouseUp
         Next
