@@ -40,6 +40,16 @@ Public Class JobsAccountsTests
         Return DirectCast(New TS.TaskService().FindTask(name).Definition.Actions.Single(), TS.ExecAction)
     End Function
 
+    ' Runs bin/BelvaVel.exe, the program the tasks start, with a task's arguments and gives what it prints.
+    Private Shared Function BelvaVel(arguments As String) As String
+        Dim exe = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "bin", "BelvaVel.exe")
+        Using p = Process.Start(New ProcessStartInfo("mono", """" & exe & """ " & arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim output = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
+
     <Fact>
     Public Sub AccountsAddEditDeleteOnePerSite()
         Using host = MainformHost.Open()
@@ -192,6 +202,8 @@ Public Class JobsAccountsTests
             Assert.Contains("taak aangemaakt", Dialog(host))
             Assert.Equal("geheim", DatabaseController.GetSetting("windowsPassword"))
             Assert.Contains("placegroup -groupname Tuin Huis -database """ & host.DatabaseFile & """", TaskAction("placegroup Tuin Huis").Arguments)
+            ' BelvaVel takes the task's command line and runs up to the licence check, which refuses (no licence can be had).
+            Assert.Contains("public_key.xml", BelvaVel(TaskAction("placegroup Tuin Huis").Arguments))
 
             host.Click(host.Form.iListTasks)
             Dim window = DirectCast(host.WaitForDialog(), ScheduledTasks)

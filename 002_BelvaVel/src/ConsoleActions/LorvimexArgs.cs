@@ -61,7 +61,7 @@ namespace BelvaVel.ConsoleActions
         /// WaitObject must be set before the first await. Without it, MainAsync would go on to exit
         /// while placing is still running.
         /// </summary>
-        [ArgActionMethod, ArgDescription("Places one or multiple groups")]
+        [ArgActionMethod, ArgDescription("Places one or multiple groups"), ArgShortcut("placegroup")]
         public async void PlaceGroups(GroupArgs groupNames)
         {
             ResolveGlobals(groupNames);
@@ -98,7 +98,7 @@ namespace BelvaVel.ConsoleActions
             MainformContainer.WaitObject.SetResult(true);
         }
 
-        [ArgActionMethod, ArgDescription("Deletes ads in groups online")]
+        [ArgActionMethod, ArgDescription("Deletes ads in groups online"), ArgShortcut("deletegroup")]
         public async void DeleteGroups(GroupArgs groupNames)
         {
             ResolveGlobals(groupNames);
@@ -196,7 +196,7 @@ namespace BelvaVel.ConsoleActions
 
     public class GroupArgs
     {
-        [ArgDescription("List of groupnames to be placed. You can also use the group numbers"), ArgPosition(1), ArgDefaultValue("ALL")]
+        [ArgDescription("List of groupnames to be placed. You can also use the group numbers"), ArgPosition(1), ArgDefaultValue("ALL"), ArgShortcut("-groupname")]
         public List<Group> Groups { get; set; }
     }
     

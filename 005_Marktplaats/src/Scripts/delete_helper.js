@@ -1,4 +1,4 @@
-// Marktplaats plug-in: delete helper for the seller's view of one ad.
+// Marktplaats and Tweedehands.be plug-ins: delete helper for the seller's view of one ad.
 //$SNIPPET: deletehelper
 ////////////////////////////////////////////////////////////
 // 'true' when the page shows the ad and its delete button, which is then clicked so the
