@@ -98,8 +98,8 @@ Public Class LorvimexStartTests
         End Using
     End Sub
 
-    ' Closing the window with the template page open unloads the page (Template's ParentFormClosing): the selected
-    ' template is stored for LoadGrid to select again on the next start.
+    ' Closing the window with the template page open (Template's ParentFormClosing) stores the selected template for
+    ' LoadGrid to select again on the next start.
     <Fact>
     Public Sub ClosingKeepsTheSelectedTemplate()
         Using host = MainformHost.Open()
