@@ -23,14 +23,7 @@ Partial Public Class Template
     Public Sub Unload() Implements IMainRibbonListener.Unload
         ' Read the selection before the data source is cleared further down, because after that
         ' the view has no rows to return.
-        Dim selectedTemplate = gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template).FirstOrDefault
-        If selectedTemplate Is Nothing = False Then
-            DatabaseController.SaveSetting("SelectedTemplateId", selectedTemplate.Id, False)
-        End If
-
-        ' Save the layout while the view still holds its columns and data, so the next load
-        ' restores the same arrangement.
-        LayoutManager.SaveGrid(gridTemplatesView, "templates.gridTemplatesView")
+        KeepSelectionAndLayout()
 
         _displayedTemplate = Nothing
         Mainform.RemoveRibbonChild(Me)
@@ -54,6 +47,20 @@ Partial Public Class Template
         ' Unsubscribe from the parent form so the form's Closing event no longer reaches this
         ' control; this needs ParentForm to still be set.
         RemoveHandler Me.ParentForm.Closing, ParentFormClosing
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the selected template and the grid layout for the next load (Unload, and the window's Closing).
+    ''' </summary>
+    Private Sub KeepSelectionAndLayout()
+        Dim selectedTemplate = gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template).FirstOrDefault
+        If selectedTemplate Is Nothing = False Then
+            DatabaseController.SaveSetting("SelectedTemplateId", selectedTemplate.Id, False)
+        End If
+
+        ' Save the layout while the view still holds its columns and data, so the next load
+        ' restores the same arrangement.
+        LayoutManager.SaveGrid(gridTemplatesView, "templates.gridTemplatesView")
     End Sub
 
 

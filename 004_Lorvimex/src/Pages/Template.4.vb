@@ -54,12 +54,8 @@ Partial Public Class Template
         LayoutManager.LoadGrid(gridTemplatesView, "templates.gridTemplatesView")
         Me.OpenFileDialog1.Filter = "Image Files|*.bmp;*.jpg;*.png"
         Mainform.AddRibbonChild(Me)
-        ' Closing the window keeps what Unload keeps, the selected template and the grid layout, for the next start.
-        ParentFormClosing = Sub(sender, e)
-                                Dim selectedTemplate = gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template).FirstOrDefault
-                                If selectedTemplate IsNot Nothing Then DatabaseController.SaveSetting("SelectedTemplateId", selectedTemplate.Id, False)
-                                LayoutManager.SaveGrid(gridTemplatesView, "templates.gridTemplatesView")
-                            End Sub
+        ' Closing the window keeps the selected template and the grid layout for the next start, as Unload does.
+        ParentFormClosing = Sub(sender, e) KeepSelectionAndLayout()
         AddHandler Me.ParentForm.Closing, ParentFormClosing
         For Each pictureEdit In PictureBoxes()
             AddHandler pictureEdit.MouseUp, AddressOf PictureBox_MouseUp
