@@ -1,4 +1,4 @@
-// Marktplaats plug-in: form helpers (select boxes, description editor, features).
+// Marktplaats and Tweedehands.be plug-ins: form helpers (select boxes, description editor, features).
 //$SNIPPET: helper
 ////////////////////////////////////////////////////////////
 function LabelText(element) {
@@ -200,5 +200,13 @@ function selectModalOption(name, value) {
             }
         }, 250);
     });
+}
+
+// Sets the switch with this id on or off; without that id it is looked up by its label.
+function clickSwitch(id, on, labelText) {
+    var input = document.getElementById(id);
+    if (!input) return setSwitchByLabelText(labelText, on);
+    if (input.checked !== on) ((input.labels && input.labels[0]) || input).click();
+    return 'true';
 }
 ////////////////////////////////////////////////////////////

@@ -1,4 +1,4 @@
-// Marktplaats plug-in: page tools (cookies, promotions, fields found by their label).
+// Marktplaats and Tweedehands.be plug-ins: page tools (cookies, promotions, fields found by their label).
 //$SNIPPET: tools
 ////////////////////////////////////////////////////////////
 function LabelText(element) {
@@ -101,5 +101,39 @@ function KillPromo() {
         }
     }
     return removed;
+}
+function SetNativeValue(input, value) {
+    var prototype = input.tagName === 'TEXTAREA' ? HTMLTextAreaElement.prototype : (input.tagName === 'SELECT' ? HTMLSelectElement.prototype : HTMLInputElement.prototype);
+    Object.getOwnPropertyDescriptor(prototype, 'value').set.call(input, value);
+    input.dispatchEvent(new Event('input', { bubbles: true }));
+    input.dispatchEvent(new Event('change', { bubbles: true }));
+}
+
+// Fills the login fields where they differ and answers as JSON: {"success":..,"message":..}.
+function EnsureLoginFieldsFilled(email, password) {
+    var emailInput = document.querySelector('input[name="email"]');
+    var passwordInput = document.querySelector('input[name="password"]');
+    if (!emailInput || !passwordInput) return JSON.stringify({ success: false, message: 'login fields not found' });
+    if (emailInput.value !== email) SetNativeValue(emailInput, email);
+    if (passwordInput.value !== password) SetNativeValue(passwordInput, password);
+    var filled = emailInput.value.toLowerCase() === email.toLowerCase() && passwordInput.value.length === password.length;
+    return JSON.stringify({ success: filled, message: filled ? 'filled' : 'fields do not hold the account' });
+}
+
+// Switches off the buyer protection offer when the form shows it.
+function NoBuyerProtection() {
+    var result = setSwitchByLabelText('kopersbescherming', false);
+    if (result === 'notfound') result = setSwitchByLabelText('protection acheteur', false);
+    return result;
+}
+
+// 'found' when the form offers a choice of carriers (with the own-shipping option carrier_diy).
+function GetShippingMethode() {
+    return document.getElementById('carrier_diy') ? 'found' : 'notfound';
+}
+
+// 'found' when the form has the box for an own shipping price.
+function GetCustomShipping() {
+    return document.querySelector('input[name="othersPrice"]') ? 'found' : 'notfound';
 }
 ////////////////////////////////////////////////////////////
