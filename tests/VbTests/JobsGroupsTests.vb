@@ -173,19 +173,24 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
+    ' Selects the first group, clicks a group action once the selection enables it and waits until its run ends.
+    Private Shared Sub RunOnFirstGroup(host As MainformHost, page As Pages.Groups, action As DevExpress.XtraBars.BarItem, timeoutMs As Integer)
+        Assert.True(host.WaitFor(Function()
+                                     SelectRows(host, page.gridViewGroups, 0)
+                                     Return host.Run(Function(f) action.Enabled)
+                                 End Function))
+        host.Click(action)
+        Assert.True(host.Run(Function(f) f.iStop.Enabled))
+        Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), timeoutMs))
+    End Sub
+
     ' Job 25: iPlaceGroup through the Marktplaats plug-in on the CefSharp stand-in: the login ends in its timeout,
     ' then the credits check stops each ad ("Out of credits" stays in force).
     Friend Shared Sub PlaceGroupStopsAtTheCreditsCheck()
         Using host = OpenHost()
             NewGroup("Fietsen", True)
             Dim page = GroupsPage(host)
-            Assert.True(host.WaitFor(Function()
-                                         SelectRows(host, page.gridViewGroups, 0)
-                                         Return host.Run(Function(f) f.iPlaceGroup.Enabled)
-                                     End Function))
-            host.Click(host.Form.iPlaceGroup)
-            Assert.True(host.Run(Function(f) f.iStop.Enabled))
-            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), 240000))
+            RunOnFirstGroup(host, page, host.Form.iPlaceGroup, 240000)
             Dim log = host.Run(Function(f) DirectCast(page.gridLog.DataSource, IEnumerable(Of AdLog)).ToList())
             Assert.Contains(log, Function(x) x.Template = "Login")
             For Each title In {"Fiets", "Stoel"}
@@ -201,13 +206,7 @@ Public Class JobsGroupsTests
             NewGroup("Fietsen", True)
             Dim page = GroupsPage(host)
             Dim log = host.Run(Function(f) DirectCast(page.gridLog.DataSource, IEnumerable(Of AdLog)))
-            Assert.True(host.WaitFor(Function()
-                                         SelectRows(host, page.gridViewGroups, 0)
-                                         Return host.Run(Function(f) f.iDeleteAdsFromSite.Enabled)
-                                     End Function))
-            host.Click(host.Form.iDeleteAdsFromSite)
-            Assert.True(host.Run(Function(f) f.iStop.Enabled))
-            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), 150000))
+            RunOnFirstGroup(host, page, host.Form.iDeleteAdsFromSite, 150000)
             Assert.Equal({"Fiets", "Stoel"}, host.Run(Function(f) log.Where(Function(x) x.Status AndAlso x.Template <> "Login").Select(Function(x) x.Template).OrderBy(Function(x) x).ToList()))
             Assert.Equal(2, Contents("Fietsen").Count)
         End Using
