@@ -99,6 +99,16 @@ namespace CsTests
             Assert.Equal(new object[] { "Bike", "seller", true }, new object[] { stored.Template.Title, stored.Account.Name, stored.Place });
         }
 
+        [Fact]
+        public void TemplatesListWithTheirCategoryOnPostgreSql()
+        {
+            NewDatabase("postgresql");
+            NewContent(out _);
+
+            var template = DatabaseController.GetTemplates().Single();
+            Assert.Equal(new[] { "Bike", "Fietsen" }, new[] { template.Title, template.PluginCategories.Single().Name });
+        }
+
         [Theory, InlineData("sqlite"), InlineData("postgresql"), InlineData("mysql")]
         public void PlaceLogKeepsTheGroupOfEachAd(string kind)
         {
