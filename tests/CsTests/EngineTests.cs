@@ -114,11 +114,12 @@ namespace CsTests
         {
             NewDatabase(kind);
             var content = NewContent(out var group);
+            content.LastPlaced = DateTime.Now;
             var placelog = new PlaceLog();
             DatabaseController.AddPlaceLog(placelog);
             DatabaseController.AddAdLog(AdLog.CreateNew(content, true, "ok"), placelog);
 
-            var adlog = DatabaseController.GetPlaceLogs().Single().AdLogs.Single();
+            var adlog = DatabaseController.GetPlaceLogs(false).Single().AdLogs.Single();
             Assert.Equal(new object[] { "Bike", true, (int)group.Id }, new object[] { adlog.Template, adlog.Status, adlog.LorvimexGroupId });
         }
 

@@ -30,3 +30,5 @@ CREATE TABLE pages (id bigserial PRIMARY KEY);
 CREATE TABLE elements (id bigserial PRIMARY KEY);
 CREATE TABLE attributes (id bigserial PRIMARY KEY);
 INSERT INTO settings (name, value, profileid, licenseid) VALUES ('revision', '63', NULL, NULL);
+/* SQLite's DATETIME('now', '-30 day'), which the place-log queries of the other databases' branch call. */
+CREATE FUNCTION datetime(text, text) RETURNS timestamp LANGUAGE sql AS $$ SELECT $1::timestamp + $2::interval $$;
