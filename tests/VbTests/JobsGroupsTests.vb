@@ -173,6 +173,41 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
+    ' Issue 19: two groups sharing one account's two ads, exported and imported: each ad points at the template, its
+    ' category and the account that the import updated ("Ja") or added again ("Nee").
+    <Theory, InlineData(DialogResult.Yes), InlineData(DialogResult.No)>
+    Public Sub GroupImportKeepsTheContents(reply As DialogResult)
+        Using host = OpenHost()
+            NewGroup("Fietsen")
+            Dim stoelen As New Group With {.Name = "Stoelen"}
+            DatabaseController.CreateGroup(stoelen)
+            For Each content In Contents("Fietsen")
+                content.GroupId = stoelen.Id
+                DatabaseController.AddContentToGroup(content)
+            Next
+            SelectRows(host, GroupsPage(host).gridViewGroups, 0, 1)
+            Dim file = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "lvx-groups-" & Guid.NewGuid().ToString("N"))).FullName, "groepen.lorvimexGroup")
+            ClickLater(host, host.Form.groupExport)
+            Answer(host, path:=file)
+            Assert.True(host.WaitFor(Function() IO.File.Exists(file)))
+            ClickLater(host, host.Form.groupImport)
+            Answer(host, path:=file)
+            Answer(host, reply)
+
+            ' Read once the import has run on the form's thread.
+            Dim copies = If(reply = DialogResult.Yes, 1, 2)
+            Dim templates = host.Run(Function(f) DatabaseController.GetTemplates()).Select(Function(t) t.Id).OrderBy(Function(x) x).ToList()
+            Dim accounts = DatabaseController.GetAccounts(0).Select(Function(a) a.Id).OrderBy(Function(x) x).ToList()
+            Assert.Equal({2 * copies, copies}, {templates.Count, accounts.Count})
+            Assert.Equal({"Fietsen", "Stoelen"}, DatabaseController.GetGroups().Select(Function(g) g.Name).OrderBy(Function(x) x))
+            For Each name In {"Fietsen", "Stoelen"}
+                ' The template's id comes from the content's category (TemplateItem).
+                Assert.Equal(templates.Skip(templates.Count - 2), Contents(name).Select(Function(c) c.Template.Id).OrderBy(Function(x) x))
+                Assert.All(Contents(name), Sub(c) Assert.Equal(accounts.Last(), c.Account.Id))
+            Next
+        End Using
+    End Sub
+
     ' Selects the first group, clicks a group action once the selection enables it and waits until its run ends.
     Private Shared Sub RunOnFirstGroup(host As MainformHost, page As Pages.Groups, action As DevExpress.XtraBars.BarItem, timeoutMs As Integer)
         Assert.True(host.WaitFor(Function()

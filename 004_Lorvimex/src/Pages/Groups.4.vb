@@ -65,12 +65,13 @@ Partial Public Class Groups
                         Dim groupTemplates As List(Of PluginFrameWork.Ads.Template) = exportGroup.Groups.SelectMany(Function(x) x.Content.Where(Function(con) con.Template IsNot Nothing).Select(Function(con) con.Template)).ToList
                         Dim exportTemplates As IEnumerable(Of PluginFrameWork.Ads.Template) = templates.Select(Function(x) groupTemplates.FirstOrDefault(Function(y) y.Id = x))
                         Dim combineImagePath = Sub(ByRef image As Object) image = Path.Combine(saveFolder, CStr(image))
+                        Dim templateContents = exportGroup.Groups.SelectMany(Function(x) x.Content).Where(Function(con) con.Template IsNot Nothing).ToLookup(Function(con) con.Template.Id)
                         For Each exportTemplate In exportTemplates
                             For Each image In exportTemplate.Images
                                 combineImagePath(image)
                             Next
-                            ' The Id is captured before the insert so that a change made by the
-                            ' database can be detected afterwards.
+                            ' The Id is captured before the insert, which may change it; the contents
+                            ' are found under it.
                             Dim templateId As Long = exportTemplate.Id
                             If update Then
                                 If DatabaseController.GetTemplate(exportTemplate.Id) Is Nothing Then
@@ -81,11 +82,11 @@ Partial Public Class Groups
                             Else
                                 AddTemplate(exportTemplate)
                             End If
-                            If templateId <> exportTemplate.Id Then
-                                groupTemplates.Where(Function(x) x.Id = templateId).ToList.ForEach(Sub(y)
-                                                                                                       y = exportTemplate
-                                                                                                   End Sub)
-                            End If
+                            ' Saving the template re-inserts its categories (TemplateItems) under new ids.
+                            For Each con In templateContents(templateId)
+                                con.Template = exportTemplate
+                                con.Category = exportTemplate.GetCategory(con.Category.Plugin)
+                            Next
                         Next
 
                         Dim groupAccounts As List(Of Account) = exportGroup.Groups.SelectMany(Function(x) x.Content.Select(Function(con) con.Account)).ToList
@@ -94,6 +95,7 @@ Partial Public Class Groups
                         ' Accounts are imported once per Id, keeping the first occurrence.
                         ' Contents without an account were dropped just above.
                         Dim accounts As IEnumerable(Of Account) = groupAccounts.Select(Function(x) x.Id).Distinct.ToList.Select(Function(x) groupAccounts.FirstOrDefault(Function(y) y.Id = x))
+                        Dim accountContents = exportGroup.Groups.SelectMany(Function(x) x.Content).Where(Function(con) con.Account IsNot Nothing).ToLookup(Function(con) con.Account.Id)
                         For Each exportAccount In accounts
 
                             Dim accountId As Long = exportAccount.Id
@@ -106,25 +108,9 @@ Partial Public Class Groups
                             Else
                                 DatabaseController.AddAccount(exportAccount)
                             End If
-                            If accountId <> exportAccount.Id Then
-                                groupAccounts.Where(Function(x) x.Id = accountId).ToList.ForEach(Sub(y)
-                                                                                                     y = exportAccount
-                                                                                                 End Sub)
-                            End If
+                            accountContents(accountId).ToList.ForEach(Sub(y) y.Account = exportAccount)
 
 
-                        Next
-
-                        Dim categoryIds = exportGroup.Groups.SelectMany(Function(x) x.Content.Select(Function(con) con.Category.Id)).Distinct.ToList
-                        Dim groupCategories As List(Of PluginCategory) = exportGroup.Groups.SelectMany(Function(x) x.Content.Select(Function(con) con.Category)).Distinct.ToList
-                        Dim categories As List(Of PluginCategory) = categoryIds.Select(Function(x) groupCategories.FirstOrDefault(Function(y) y.Id = x)).Distinct.ToList
-                        For Each category In categories
-                            Dim categoryId As Integer = category.Id
-                            If categoryId <> category.Id Then
-                                groupCategories.Where(Function(x) x.Id = categoryId).ToList.ForEach(Sub(y)
-                                                                                                        y = category
-                                                                                                    End Sub)
-                            End If
                         Next
 
                         ' Groups are matched by Name, not Id. An existing group with the same name
