@@ -101,19 +101,21 @@ Partial Public Class Mainform
 
     ''' <summary>
     ''' Imports templates from a CSV file (CsvExport's columns). byTitle: a template whose title is stored
-    ''' already updates that one instead of being added.
+    ''' already gets the columns the file names set on it instead of being added; its other values stay.
     ''' </summary>
     Private Async Function ExternalImport(byTitle As Boolean) As Task
         Dim file = AskCsvFile()
         If file Is Nothing Then Return
-        Dim templates = Await Task.Run(Function() New CsvImport(Of Template)().Import(IO.File.ReadAllText(file)))
+        Dim csv As New CsvImport(Of Template)()
+        Dim templates = Await Task.Run(Function() csv.Import(IO.File.ReadAllText(file)))
         For Each template In templates
             Dim existing = If(byTitle, DatabaseController.GetTemplateByTitle(template.Title), Nothing)
             If existing Is Nothing Then
                 DatabaseController.AddTemplate(template)
             Else
                 template.Id = existing.Id
-                DatabaseController.UpdateTemplate(template)
+                csv.Columns.Where(Function(c) c IsNot Nothing).ToList.ForEach(Sub(c) c.SetValue(existing, c.GetValue(template)))
+                DatabaseController.UpdateTemplate(existing)
             End If
         Next
         RefreshTemplates()

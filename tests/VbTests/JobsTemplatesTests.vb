@@ -254,6 +254,25 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
+    ' Job 20: iCSVImportTitle with a file of titles and prices sets only those columns on the stored template: its
+    ' description, category, feature and picture stay.
+    <Fact>
+    Public Sub ImportByTitleKeepsWhatTheFileLacks()
+        Using host = Open(Ad("Fiets", "Kleur", picture:=True))
+            Dim csv = Path.Combine(Path.GetTempPath(), "lvx-" & Guid.NewGuid().ToString("N") & ".csv")
+            File.WriteAllText(csv, "title,price" & vbLf & "Fiets,199" & vbLf & "Bank,50" & vbLf)
+            host.Click(host.Form.iCSVImportTitle)
+            Answer(host, csv)
+            Assert.True(GridCount(host, 2))
+            Dim fiets = Stored("Fiets")
+            Assert.Equal("199", fiets.Price)
+            Assert.Equal("<p>Mooie Fiets</p>", fiets.Description)
+            Assert.Equal("Fietsen", fiets.PluginCategories.Single().Name)
+            Assert.Equal("rood", fiets.Features.Single().Value)
+            Assert.Equal(Png(), DatabaseController.GetImage(fiets.Images.Single()))
+        End Using
+    End Sub
+
     ' Job 22: iSynchronizeGroupItems puts the selected templates into the group named after their category; one without
     ' a category gets none, and a second run adds no second copy.
     <Fact>

@@ -30,11 +30,15 @@ End Class
 ''' </summary>
 Public Class CsvImport(Of T As New)
 
+    ''' <summary>The property each column of the last imported header names (Nothing where it names none).</summary>
+    Public Property Columns As New List(Of PropertyInfo)
+
     Public Function Import(csv As String) As List(Of T)
         Dim result As New List(Of T)
         Dim rows = CsvFormat.Parse(csv)
         If rows.Count = 0 Then Return result
         Dim props = rows(0).Select(Function(name) CsvFormat.Properties(GetType(T)).FirstOrDefault(Function(p) p.Name.Equals(name.Trim, StringComparison.OrdinalIgnoreCase))).ToList
+        Columns = props
         For Each row In rows.Skip(1)
             Dim item As New T
             For i = 0 To Math.Min(row.Count, props.Count) - 1
