@@ -25,6 +25,31 @@ Public Class LorvimexStartTests
         End Using
     End Sub
 
+    ' Each state of that dialog, through its own buttons, keeps every visible group and "Annuleren" inside it.
+    <Fact>
+    Public Sub SelectDatabaseStatesFitTheDialog()
+        Using host = MainformHost.Start()
+            Dim dialog As SelectDatabase = Nothing
+            Assert.True(host.WaitFor(Function()
+                                         dialog = host.Run(Function(f) Application.OpenForms.OfType(Of SelectDatabase)().FirstOrDefault(Function(x) x.Visible))
+                                         Return dialog IsNot Nothing
+                                     End Function, 30000))
+            Dim fits = Function(shown As Control) host.Run(Function(f) shown.Visible AndAlso dialog.Controls.Cast(Of Control)().Concat(dialog.GroupControlShow.Controls.Cast(Of Control)()).
+                Append(dialog.Button2).Where(Function(c) c.Visible).All(Function(c) c.Parent.ClientRectangle.Contains(c.Bounds)))
+            Assert.True(fits(dialog.Button2))
+            Dim press = Sub(button As Control, shown As Control)
+                            host.Click(button)
+                            Assert.True(host.WaitFor(Function() fits(shown)), button.Text)
+                        End Sub
+            press(dialog.btnChangeDb, dialog.GroupControlBrowse)
+            press(dialog.btnShow, dialog.GroupControlFud)
+            press(dialog.btnHide, dialog.GroupControlBrowse)
+            press(dialog.btnChangeKey, dialog.GroupControlKey)
+            host.Click(dialog.Button2)
+            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) dialog.Visible)))
+        End Using
+    End Sub
+
     Private Shared Function Profiles(host As MainformHost) As List(Of Profile)
         Return host.Run(Function(f) DirectCast(f.gridProfiles.DataSource, List(Of Profile)))
     End Function
