@@ -216,7 +216,7 @@ Partial Public Class NewTemplate
 
     Private Function GetSearchLookUpFromPluginCategory(value As PluginCategory) As SearchLookUpEdit
 
-        Return (From x In LayoutItems Where Equals(x.Control.Tag, CType(value, Object)) Select CType(x.Control, SearchLookUpEdit)).FirstOrDefault
+        Return (From x In LayoutItems Where Equals(x.Control.Tag, CType(value.Plugin, Object)) Select CType(x.Control, SearchLookUpEdit)).FirstOrDefault
 
   
     End Function
