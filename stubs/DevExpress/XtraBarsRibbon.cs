@@ -425,7 +425,13 @@ namespace DevExpress.XtraBars.Ribbon
         public RibbonPage SelectedPage
         {
             get => _selected;
-            set { _selected = value; int i = _shownPages.IndexOf(value); if (i >= 0 && _tabs.SelectedIndex != i) _tabs.SelectedIndex = i; }
+            set
+            {
+                _selected = value;
+                // A hidden page of a shown category that the code selects is shown (the next Build selects it).
+                if (value != null && !value.Visible && value.Category != null && value.Category.Visible) value.Visible = true;
+                int i = _shownPages.IndexOf(value); if (i >= 0 && _tabs.SelectedIndex != i) _tabs.SelectedIndex = i;
+            }
         }
 
         public void BeginInit() { _initializing = true; }

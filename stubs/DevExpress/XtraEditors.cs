@@ -367,6 +367,7 @@ namespace DevExpress.XtraEditors
         {
             _properties = properties;
             DropDownStyle = ComboBoxStyle.DropDownList;
+            FormattingEnabled = true; // OnFormat (CustomDisplayText) gives each entry's text
             _properties.Changed += (s, e) => Rebind();
         }
         internal RepositoryItemLookUpEditBase BaseProperties => _properties;

@@ -135,6 +135,28 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
+    ' Issue 17: iTemplateEdit on a template with a category from Marktplaats's shipped list: the editor shows, its
+    ' picker shows the category by its text, and btnOk on the ribbon's shown tab keeps description, category and picture.
+    <Fact>
+    Public Sub EditTemplateWithShippedCategory()
+        Dim template = Ad("Fiets", picture:=True)
+        template.PluginCategories.Single().Name = "Herenfietsen"
+        Using host = Open(template)
+            SelectRows(host, "Fiets")
+            host.Click(host.Form.iTemplateEdit)
+            Assert.True(EditorOpen(host))
+            Assert.Equal("Fietsen en Brommers > Fietsen > Herenfietsen", host.Run(Function(f) f.NewTemplate1.Controls.Find("Marktplaats", True).Single().Text))
+            Dim ok As Func(Of Mainform, Control) = Function(f) DirectCast(GetType(DevExpress.XtraBars.BarItemLink).GetField("Shown", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f.btnOk.Links.Single()), Control)
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) If(ok(f)?.Visible, False))))
+            host.Click(host.Run(ok))
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.NewTemplate1.Templates Is Nothing AndAlso f.navBarControl.Enabled)))
+            Dim saved = Stored("Fiets")
+            Assert.Equal("Mooie Fiets", saved.Description) ' the stand-in writes a plain paragraph as its text
+            Assert.Equal("Herenfietsen", saved.PluginCategories.Single().Name)
+            Assert.Single(saved.Images)
+        End Using
+    End Sub
+
     ' Job 16: iCopy twice ("Copy of " until the title is free); iDelete on one row (no question), on two (No keeps them).
     <Fact>
     Public Sub CopyAndDeleteTemplates()
