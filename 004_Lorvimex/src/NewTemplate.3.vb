@@ -181,7 +181,7 @@ Partial Public Class NewTemplate
                 Dim targetCategory As PluginCategory = lookup.EditValue
                 If Not targetCategory.Name.Equals(My.Resources.MultipleRows) Then
                     Dim remove = template.PluginCategories.Where(
-                            Function(t) t.Id.Equals(targetCategory.Id)).FirstOrDefault()
+                            Function(t) t.Plugin.Equals(targetCategory.Plugin)).FirstOrDefault()
                     If remove IsNot Nothing Then
                         template.PluginCategories.Remove(remove)
                     End If

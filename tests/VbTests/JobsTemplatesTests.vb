@@ -136,7 +136,8 @@ Public Class JobsTemplatesTests
     End Sub
 
     ' Issue 17: iTemplateEdit on a template with a category from Marktplaats's shipped list: the editor shows, its
-    ' picker shows the category by its text, and btnOk on the ribbon's shown tab keeps description, category and picture.
+    ' picker shows the category by its text, a new category is picked by its text,
+    ' and btnOk on the ribbon's shown tab keeps description and picture with the one new category.
     <Fact>
     Public Sub EditTemplateWithShippedCategory()
         Dim template = Ad("Fiets", picture:=True)
@@ -146,13 +147,18 @@ Public Class JobsTemplatesTests
             host.Click(host.Form.iTemplateEdit)
             Assert.True(EditorOpen(host))
             Assert.Equal("Fietsen en Brommers > Fietsen > Herenfietsen", host.Run(Function(f) f.NewTemplate1.Controls.Find("Marktplaats", True).Single().Text))
+            ' The picker's entry is picked by its text: the template's category becomes Damesfietsen.
+            host.Run(Sub(f)
+                         Dim picker = DirectCast(f.NewTemplate1.Controls.Find("Marktplaats", True).Single(), ComboBox)
+                         picker.SelectedIndex = Enumerable.Range(0, picker.Items.Count).First(Function(i) picker.GetItemText(picker.Items(i)) = "Fietsen en Brommers > Fietsen > Damesfietsen")
+                     End Sub)
             Dim ok As Func(Of Mainform, Control) = Function(f) DirectCast(GetType(DevExpress.XtraBars.BarItemLink).GetField("Shown", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f.btnOk.Links.Single()), Control)
             Assert.True(host.WaitFor(Function() host.Run(Function(f) If(ok(f)?.Visible, False))))
             host.Click(host.Run(ok))
             Assert.True(host.WaitFor(Function() host.Run(Function(f) f.NewTemplate1.Templates Is Nothing AndAlso f.navBarControl.Enabled)))
             Dim saved = Stored("Fiets")
             Assert.Equal("Mooie Fiets", saved.Description) ' the stand-in writes a plain paragraph as its text
-            Assert.Equal("Herenfietsen", saved.PluginCategories.Single().Name)
+            Assert.Equal("Damesfietsen", saved.PluginCategories.Single().Name)
             Assert.Single(saved.Images)
         End Using
     End Sub
