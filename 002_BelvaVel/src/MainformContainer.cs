@@ -126,43 +126,61 @@ namespace BelvaVel
         }
         public static async Task<bool> DeleteGroup(List<string> groupNames)
         {
-            // Each Progress<T> takes the synchronisation context current at construction. Here
-            // that is the form's thread, so SwitchBrowser and ContentCallBack run on it.
-            var browser = new Progress<PluginFrameWork.IWebView>(SwitchBrowser);
-            var resultProgress = new Progress<ContentResult>(ContentCallBack);
-            // Names must match exactly, because Equals is case-sensitive. An unknown name throws
-            // from First. Only items with Place set are deleted.
-            var content = groupNames.SelectMany(x => DatabaseController.GetGroupContent(DatabaseController.GetGroups().First(xx => xx.Name.Equals(x)), true)).Where(x => x.Place).ToList();
-            var browsers = new List<PluginFrameWork.IWebView>() {ChromiumEngine.GetView("default")};
+            try
+            {
+                // Each Progress<T> takes the synchronisation context current at construction. Here
+                // that is the form's thread, so SwitchBrowser and ContentCallBack run on it.
+                var browser = new Progress<PluginFrameWork.IWebView>(SwitchBrowser);
+                var resultProgress = new Progress<ContentResult>(ContentCallBack);
+                // Names must match exactly, because Equals is case-sensitive. An unknown name throws
+                // from First. Only items with Place set are deleted.
+                var content = groupNames.SelectMany(x => DatabaseController.GetGroupContent(DatabaseController.GetGroups().First(xx => xx.Name.Equals(x)), true)).Where(x => x.Place).ToList();
+                var browsers = new List<PluginFrameWork.IWebView>() {ChromiumEngine.GetView("default")};
             
-            await Engine.Runner.DeleteContent(browser, content, browsers, resultProgress, CancellationToken.None);
-            return true;
+                await Engine.Runner.DeleteContent(browser, content, browsers, resultProgress, CancellationToken.None);
+                return true;
+            }
+            catch (Exception ex)
+            {
+                // Under Mono the awaiting command would lose this and the run never end: say why (an
+                // unknown group name, a plug-in's failure) and return.
+                ConsoleHelper.Fail(() => Console.WriteLine(ex.Message));
+                return false;
+            }
         }
 
-        public static async Task<bool> PlaceGroup(List<string> groupNames, ConsoleActions.AutoDeleteMode? autoDeleteMode)
+        public static async Task<bool> PlaceGroup(List<string> groupNames, ConsoleActions.AutoDeleteMode? autoDeleteMode, int? timeSlotDays = null)
         {
-            DatabaseController.AddPlaceLog(new PlaceLog());
-            var content = groupNames.SelectMany(x => DatabaseController.GetGroupContent(DatabaseController.GetGroups().First(xx => xx.Name.Equals(x)), true)).Where(x => x.Place).ToList();
-            var resultProgress = new Progress<ContentResult>(ContentCallBack);
-            var browsers = new List<PluginFrameWork.IWebView>() {ChromiumEngine.GetView("default")};
-            IProgress<ContentProgress> progress = new Progress<ContentProgress>((ContentProgress contentProgress) =>
+            try
             {
-                // For example "3 out of 10".
-                Console.Title = $"{contentProgress.Current} out of {contentProgress.Max}";
-            });
+                DatabaseController.AddPlaceLog(new PlaceLog());
+                var content = groupNames.SelectMany(x => DatabaseController.GetGroupContent(DatabaseController.GetGroups().First(xx => xx.Name.Equals(x)), true)).Where(x => x.Place).ToList();
+                var resultProgress = new Progress<ContentResult>(ContentCallBack);
+                var browsers = new List<PluginFrameWork.IWebView>() {ChromiumEngine.GetView("default")};
+                IProgress<ContentProgress> progress = new Progress<ContentProgress>((ContentProgress contentProgress) =>
+                {
+                    // For example "3 out of 10".
+                    Console.Title = $"{contentProgress.Current} out of {contentProgress.Max}";
+                });
 
-            IProgress<PluginFrameWork.IWebView> browser = new Progress<PluginFrameWork.IWebView>(SwitchBrowser);
-            var waitTask = new TaskCompletionSource<bool>();
+                IProgress<PluginFrameWork.IWebView> browser = new Progress<PluginFrameWork.IWebView>(SwitchBrowser);
+                var waitTask = new TaskCompletionSource<bool>();
 
-            waitTask.SetResult(await Engine.Runner.PlaceContent(content, browsers, resultProgress, progress, browser, (int?)autoDeleteMode, CancellationToken.None));
+                waitTask.SetResult(await Engine.Runner.PlaceContent(content, browsers, resultProgress, progress, browser, (int?)autoDeleteMode, CancellationToken.None, timeSlotDays));
 
 
-            await waitTask.Task;
+                await waitTask.Task;
 
-            // Eight digits, year then month then day, the same on any machine culture.
-            DatabaseController.SaveSetting("PlayerLastRun",
-                DateTime.Now.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture), false);
-            return true;
+                // Eight digits, year then month then day, the same on any machine culture.
+                DatabaseController.SaveSetting("PlayerLastRun",
+                    DateTime.Now.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture), false);
+                return true;
+            }
+            catch (Exception ex)
+            {
+                ConsoleHelper.Fail(() => Console.WriteLine(ex.Message));
+                return false;
+            }
         }
 
         /// <summary>

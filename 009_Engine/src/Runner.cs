@@ -252,7 +252,7 @@ namespace Engine
 
         public static Task<bool> PlaceContent(List<GroupContents> content, List<IWebView> browsers,
             IProgress<ContentResult> contentResultCallback, IProgress<ContentProgress> progressCallback,
-            IProgress<IWebView> replacedBrowser, int? autoDeleteMode, CancellationToken cancellationToken)
+            IProgress<IWebView> replacedBrowser, int? autoDeleteMode, CancellationToken cancellationToken, int? timeSlotDays = null)
         {
             int rpa = 1;
             try
@@ -265,10 +265,10 @@ namespace Engine
             {
                 Console.WriteLine(e);
             }
-            // Each attempt gets two minutes and no timeslot override, so CanPlaceAd and
-            // DeleteIfNecessary use the plugin settings and test mode stays as configured.
+            // Each attempt gets two minutes. Without a timeslot (BelvaVel's -timeslot) CanPlaceAd
+            // uses the plugin settings, and without it and a mode test mode stays as configured.
             return PlaceContent(content, browsers, contentResultCallback, progressCallback,
-                TimeSpan.FromMinutes(2), rpa,null, autoDeleteMode,
+                TimeSpan.FromMinutes(2), rpa,timeSlotDays, autoDeleteMode,
                 replacedBrowser, cancellationToken);
         }
         public static async Task<bool> PlaceContent(List<GroupContents> content, List<IWebView> browsers,

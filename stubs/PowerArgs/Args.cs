@@ -1,6 +1,6 @@
 // Small working replacement for PowerArgs (served only for net6.0): Args.InvokeAction<T> reads the first argument as
 // the action (a method marked ArgActionMethod, by name or ArgShortcut), fills the properties of T and of the action's
-// argument class from named options (-Name or a shortcut, also with "/") and ArgPosition values, applies
+// argument class from named options (-Name or a shortcut, also with "/", which names a bool first) and ArgPosition values, applies
 // ArgDefaultValue, ArgReviver methods, enum names and the validators, then invokes the action. Written from its callers.
 using System;
 using System.Collections;
@@ -108,7 +108,8 @@ namespace PowerArgs
                 PropertyInfo target;
                 if (IsOption(token))
                 {
-                    target = owners.Keys.FirstOrDefault(p => Is(p, token)) ??
+                    // "/name" is a switch (as /sb): where a bool and another option share the name, "/" fills the bool.
+                    target = owners.Keys.Where(p => Is(p, token)).OrderBy(p => token[0] == '/' != (p.PropertyType == typeof(bool))).FirstOrDefault() ??
                              throw new UnexpectedArgException($"Unexpected named argument: {token}");
                     string value;
                     if (target.PropertyType == typeof(bool))

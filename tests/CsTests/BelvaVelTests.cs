@@ -160,6 +160,72 @@ namespace CsTests
             Assert.Equal(DateTime.Now.ToString("yyyyMMdd"), DatabaseController.GetSetting("PlayerLastRun", "", false));
         }
 
+        // Async void commands hand what they throw to the synchronisation context: this one keeps it.
+        class Caught : SynchronizationContext
+        {
+            public Exception Error;
+            public override void Post(SendOrPostCallback d, object state) { try { d(state); } catch (Exception ex) { Error = ex; } }
+        }
+
+        // The player task of the wizard's CreateScheduledTasks: PowerArgs takes its line and PlaceGroups
+        // stops at the licence check. Behind it, PlaceGroups' call with every group (ResolveGlobals turns
+        // ALL into them), its mode and time slot: 29 days skip an ad placed 10 days ago (FolderPlugin's own
+        // delay is 0) and place the other group's new ad (out of credits).
+        [Fact]
+        public void PlayerTaskReachesPlaceContentWithEveryGroupTheTimeSlotAndTheMode()
+        {
+            var caught = new Caught();
+            var previous = SynchronizationContext.Current;
+            SynchronizationContext.SetSynchronizationContext(caught);
+            PowerArgs.ArgAction<LorvimexArgs> action = null;
+            try
+            {
+                Output(() => action = PowerArgs.Args.InvokeAction<LorvimexArgs>("placegroup", "-groupname", "ALLGROUPS", "-database", _db,
+                    "-profileid", "1", "-key", Guid.NewGuid().ToString(), "-timeslot", "29", "-autodelete", "tolerant", "/autodelete"));
+            }
+            finally
+            {
+                SynchronizationContext.SetSynchronizationContext(previous);
+            }
+            Assert.IsType<LicenseException>(caught.Error);
+            Assert.Equal("ALL", ((GroupArgs)action.ActionArgs).Groups.Single().Name);
+            Assert.Equal(AutoDeleteMode.Tolerant, action.Args.AutoDeleteMode);
+            Assert.True(action.Args.AutoDelete);
+
+            NewGroup("FolderPlugin");
+            var fiets = DatabaseController.GetGroupContent(DatabaseController.GetGroups().Single(), true).Single(x => x.Template.Title == "Fiets");
+            using (var connection = new SQLiteConnection("data source=" + _db))
+            using (var command = new SQLiteCommand("INSERT INTO placedads (hash, date, info, message) VALUES (@hash, @date, '', '')", connection))
+            {
+                connection.Open();
+                command.Parameters.AddWithValue("@hash", fiets.SHA512Hash);
+                command.Parameters.AddWithValue("@date", DateTime.Now.AddDays(-10));
+                command.ExecuteNonQuery();
+            }
+            DatabaseController.CreateGroup(new PluginFrameWork.Ads.Group { Name = "Helmen", Description = "" });
+            var helm = new Template { Title = "Helm", Description = "<p>Wit</p>", Price = "5", PluginCategories = { fiets.Category } };
+            DatabaseController.AddTemplate(helm);
+            helm = DatabaseController.GetTemplate(helm.Id);
+            DatabaseController.AddContentToGroup(new GroupContents { GroupId = DatabaseController.GetGroups().Single(x => x.Name == "Helmen").Id,
+                Template = helm, Category = helm.PluginCategories[0], Account = fiets.Account, Place = true });
+            var output = WithFolderPlugin(async () =>
+            {
+                await DefaultView();
+                Assert.True(await MainformContainer.PlaceGroup(DatabaseController.GetGroups().Select(x => x.Name).ToList(),
+                    action.Args.AutoDeleteMode, action.Args.TimeSlotDays));
+            });
+            Assert.Contains("Fiets (Overgeslagen wegens tijdslot)", output);
+            Assert.Contains("Helm (Out of credits)", output);
+        }
+
+        [Fact]
+        public void PlaceGroupWithAnUnknownGroupEndsWithItsMessage()
+        {
+            NewGroup("FolderPlugin");
+            var output = OnForm(async () => Assert.False(await MainformContainer.PlaceGroup(new List<string> { "Nergens" }, null)));
+            Assert.Contains("✖ Sequence contains no matching element", output);
+        }
+
         [Fact]
         public void DeleteGroupPrintsAMarkedLinePerAd()
         {
@@ -167,10 +233,11 @@ namespace CsTests
             var output = WithFolderPlugin(async () =>
             {
                 await DefaultView();
-                await Assert.ThrowsAsync<NotSupportedException>(() => MainformContainer.DeleteGroup(new List<string> { "Fietsen" }));
+                Assert.False(await MainformContainer.DeleteGroup(new List<string> { "Fietsen" }));
             });
-            // The login line, then FolderPlugin's DeleteAsync throws, and DeleteContent passes that on.
+            // The login line, then FolderPlugin's DeleteAsync throws: DeleteGroup ends with its message.
             Assert.Contains("Login (Specified method is not supported.)", output);
+            Assert.Contains("✖ Specified method is not supported.", output);
         }
 
         [Fact]

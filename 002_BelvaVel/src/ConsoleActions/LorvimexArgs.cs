@@ -32,8 +32,15 @@ namespace BelvaVel.ConsoleActions
         [ArgShortcut("-b"), ArgDefaultValue(1), ArgDescription("The number of browsers to be used simultaneously.")]
         public int Browsers  { get; set; }
 
-        [ArgShortcut("-a")] 
+        [ArgShortcut("-a"), ArgShortcut("-autodelete")] 
         public AutoDeleteMode? AutoDeleteMode { get; set; }
+
+        // The player task's switch /autodelete (a bool, as /sb): auto-delete on, as its mode -autodelete already says.
+        [ArgDescription("Auto-delete on (switch /autodelete); PlaceContent takes the mode (-autodelete).")]
+        public bool AutoDelete { get; set; }
+
+        [ArgShortcut("-timeslot"), ArgDescription("Days before an ad is placed again, instead of each plug-in's setting.")]
+        public int? TimeSlotDays { get; set; }
 
         private NLog.Logger _log = NLog.LogManager.GetCurrentClassLogger();
         
@@ -67,7 +74,7 @@ namespace BelvaVel.ConsoleActions
             ResolveGlobals(groupNames);
             MainformContainer.WaitObject = new TaskCompletionSource<bool>();
             // ConfigureAwait(true) keeps the continuation on the form's thread.
-            await MainformContainer.PlaceGroup(groupNames.Groups.Select(item=>item.Name).ToList(), AutoDeleteMode).ConfigureAwait(true);
+            await MainformContainer.PlaceGroup(groupNames.Groups.Select(item=>item.Name).ToList(), AutoDeleteMode, TimeSlotDays).ConfigureAwait(true);
             MainformContainer.WaitObject.SetResult(true);
         }
 
@@ -190,7 +197,8 @@ namespace BelvaVel.ConsoleActions
         [ArgReviver]
         public static Group Group(string key, string val)
         {
-            return new Group {Name = val};
+            // The player task names every group ALLGROUPS, the keyword ResolveGlobals knows as ALL.
+            return new Group {Name = val == "ALLGROUPS" ? "ALL" : val};
         }
     }
 
