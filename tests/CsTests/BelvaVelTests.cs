@@ -194,14 +194,8 @@ namespace CsTests
 
             NewGroup("FolderPlugin");
             var fiets = DatabaseController.GetGroupContent(DatabaseController.GetGroups().Single(), true).Single(x => x.Template.Title == "Fiets");
-            using (var connection = new SQLiteConnection("data source=" + _db))
-            using (var command = new SQLiteCommand("INSERT INTO placedads (hash, date, info, message) VALUES (@hash, @date, '', '')", connection))
-            {
-                connection.Open();
-                command.Parameters.AddWithValue("@hash", fiets.SHA512Hash);
-                command.Parameters.AddWithValue("@date", DateTime.Now.AddDays(-10));
-                command.ExecuteNonQuery();
-            }
+            // Placed 10 days ago, as the groups grid stores an edited LastPlaced cell.
+            DatabaseController.UpdateLastPlacedInfo(fiets.SHA512Hash, DateTime.Now.AddDays(-10), "", "");
             DatabaseController.CreateGroup(new PluginFrameWork.Ads.Group { Name = "Helmen", Description = "" });
             var helm = new Template { Title = "Helm", Description = "<p>Wit</p>", Price = "5", PluginCategories = { fiets.Category } };
             DatabaseController.AddTemplate(helm);

@@ -710,10 +710,10 @@ VALUES      (@hash,
                         // Not Existing so insert
                         command.Parameters.Clear();
 
-                        AddParameter(command, "@HASH", hash);
-                        AddParameter(command, "@DATE", date, DbType.Date);
-                        AddParameter(command, "@INFO", info);
-                        AddParameter(command, "@MESSAGE", message);
+                        AddParameter(command, "@hash", hash);
+                        AddParameter(command, "@date", date, DbType.Date);
+                        AddParameter(command, "@info", info);
+                        AddParameter(command, "@message", message);
 
                     }
                     else
