@@ -157,6 +157,21 @@ namespace CsTests
         }
 
         [Fact]
+        public void LockedDatabaseOpensOnlyOnceUnlocked()
+        {
+            NewDatabase();
+            NewContent(out _);
+            using (var dbs = DatabaseController.GetDefaultDbs())
+            {
+                DatabaseController.LockDatabase(dbs);
+                Assert.Contains("not a database", Assert.ThrowsAny<Exception>(() => DatabaseController.GetTemplates()).Message);
+                DatabaseController.UnlockDatabase(dbs);
+            }
+
+            Assert.Equal("Bike", DatabaseController.GetTemplates().Single().Title);
+        }
+
+        [Fact]
         public async Task AdPackExportAndImport()
         {
             NewDatabase();
