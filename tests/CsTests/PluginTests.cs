@@ -141,6 +141,20 @@ namespace CsTests
             Assert.Equal("0", DatabaseController.GetSetting("credits", "0", true));
         }
 
+        // The run's start in the trace log (NLog's "database" target: the Log table of adscanlog.db in the settings
+        // folder, which Common copies there as the programs start) is kept with the run in the placing log, with its ad.
+        [Fact]
+        public async Task PlaceContentAddsItsRunToThePlacingLog()
+        {
+            new Common();
+            await Runner.PlaceContent(new List<GroupContents> { Content("Marktplaats") }, new List<IWebView> { new CefBrowser() }, null, null,
+                TimeSpan.FromSeconds(3), 0, null, null, new Recorder<IWebView>(), CancellationToken.None);
+
+            var run = DatabaseController.GetPlaceLogs().Single();
+            Assert.True(run.StartTraceLogId > 0);
+            Assert.Equal("Fiets", run.AdLogs.Single().Template);
+        }
+
         // Behind the credits check, each step on its own with 1.5 seconds on the stand-in's empty page: page
         // waits end through the token, and each step leaves by its own error path (or, where every script it
         // runs is answered, returns).
