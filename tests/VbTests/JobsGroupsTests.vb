@@ -65,18 +65,19 @@ Public Class JobsGroupsTests
     End Sub
 
     ' A group with an account's two ads (templates in a shipped Marktplaats category), stored as the program does.
-    Private Shared Sub NewGroup(name As String, Optional place As Boolean = False)
+    Private Shared Sub NewGroup(name As String, Optional place As Boolean = False, Optional picture As String = Nothing)
         Dim group As New Group With {.Name = name}
         DatabaseController.CreateGroup(group)
-        AddAds(group.Id, place)
+        AddAds(group.Id, place, picture)
     End Sub
 
-    Private Shared Sub AddAds(groupId As Long, place As Boolean)
+    Private Shared Sub AddAds(groupId As Long, place As Boolean, Optional picture As String = Nothing)
         Dim account As New Account With {.Name = "verkoper@example.org", .Password = "geheim", .Plugin = "Marktplaats"}
         DatabaseController.AddAccount(account)
         Dim category = New Engine.LiteDb.PluginPersistentStorage("Marktplaats").GetPluginObjects(Of PluginCategory)(True).First()
         For Each title In {"Fiets", "Stoel"}
             Dim template As New Template With {.Title = title, .Description = title, .Price = "12,50", .PluginCategories = New List(Of PluginCategory) From {category}}
+            If picture IsNot Nothing Then template.Images.Add(picture)
             DatabaseController.AddTemplate(template)
             DatabaseController.AddContentToGroup(New GroupContents With {.GroupId = groupId, .Template = template, .Category = template.PluginCategories(0), .Account = account, .Place = place})
         Next
@@ -173,37 +174,48 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
-    ' Issue 19: two groups sharing one account's two ads, exported and imported: each ad points at the template, its
-    ' category and the account that the import updated ("Ja") or added again ("Nee").
+    ' Issues 19, 25: two groups, each with its own account's two ads with a picture, exported and imported into a
+    ' second database holding a template and an account of another site: each ad points at the template, its picture,
+    ' its category and the account that the import put over the record of that id ("Ja") or added ("Nee").
     <Theory, InlineData(DialogResult.Yes), InlineData(DialogResult.No)>
     Public Sub GroupImportKeepsTheContents(reply As DialogResult)
         Using host = OpenHost()
-            NewGroup("Fietsen")
-            Dim stoelen As New Group With {.Name = "Stoelen"}
+            Dim picture = DatabaseController.SaveImage({1, 2, 3})
+            NewGroup("Fietsen", picture:=picture)
+            Dim stoelen As New Group With {.Name = "Stoelen"}, koper As New Account With {.Name = "koper@example.org", .Plugin = "Marktplaats"}
             DatabaseController.CreateGroup(stoelen)
+            DatabaseController.AddAccount(koper)
             For Each content In Contents("Fietsen")
                 content.GroupId = stoelen.Id
+                content.Account = koper
                 DatabaseController.AddContentToGroup(content)
             Next
             SelectRows(host, GroupsPage(host).gridViewGroups, 0, 1)
             Dim file = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "lvx-groups-" & Guid.NewGuid().ToString("N"))).FullName, "groepen.lorvimexGroup")
             ClickLater(host, host.Form.groupExport)
             Answer(host, path:=file)
-            Assert.True(host.WaitFor(Function() IO.File.Exists(file)))
+            Assert.True(host.WaitFor(Function() IO.File.Exists(Path.Combine(file & "-images", picture))))
+            host.NewDatabase()
+            DatabaseController.AddAccount(New Account With {.Name = "koper@example.be", .Plugin = "Tweedehands.be"})
+            DatabaseController.AddTemplate(New Template With {.Title = "Kast", .Description = "Kast", .Price = "5"})
             ClickLater(host, host.Form.groupImport)
             Answer(host, path:=file)
             Answer(host, reply)
 
             ' Read once the import has run on the form's thread.
-            Dim copies = If(reply = DialogResult.Yes, 1, 2)
-            Dim templates = host.Run(Function(f) DatabaseController.GetTemplates()).Select(Function(t) t.Id).OrderBy(Function(x) x).ToList()
+            Dim kept = If(reply = DialogResult.Yes, 0, 1)
+            Dim templates = host.Run(Function(f) DatabaseController.GetTemplates()).OrderBy(Function(t) t.Id).ToList()
             Dim accounts = DatabaseController.GetAccounts(0).Select(Function(a) a.Id).OrderBy(Function(x) x).ToList()
-            Assert.Equal({2 * copies, copies}, {templates.Count, accounts.Count})
+            Assert.Equal({2 + kept, 2 + kept}, {templates.Count, accounts.Count})
+            Assert.Equal({"Fiets", "Stoel"}, templates.Skip(kept).Select(Function(t) t.Title))
+            Assert.All(templates.Skip(kept), Sub(t) Assert.Equal({picture}, DatabaseController.GetTemplate(t.Id).Images))
+            Assert.Equal({1, 2, 3}, DatabaseController.GetImage(picture))
             Assert.Equal({"Fietsen", "Stoelen"}, DatabaseController.GetGroups().Select(Function(g) g.Name).OrderBy(Function(x) x))
-            For Each name In {"Fietsen", "Stoelen"}
+            For Each group In {Tuple.Create("Fietsen", "verkoper@example.org", accounts(kept)), Tuple.Create("Stoelen", "koper@example.org", accounts(kept + 1))}
                 ' The template's id comes from the content's category (TemplateItem).
-                Assert.Equal(templates.Skip(templates.Count - 2), Contents(name).Select(Function(c) c.Template.Id).OrderBy(Function(x) x))
-                Assert.All(Contents(name), Sub(c) Assert.Equal(accounts.Last(), c.Account.Id))
+                Assert.Equal(templates.Skip(kept).Select(Function(t) t.Id), Contents(group.Item1).Select(Function(c) c.Template.Id).OrderBy(Function(x) x))
+                Assert.All(Contents(group.Item1), Sub(c) Assert.Equal({group.Item2, "Marktplaats"}, {c.Account.Name, c.Category.Plugin}))
+                Assert.All(Contents(group.Item1), Sub(c) Assert.Equal(group.Item3, c.Account.Id))
             Next
         End Using
     End Sub

@@ -33,13 +33,7 @@ Public NotInheritable Class MainformHost
         If start Then
             DatabaseController.Key = Nothing
         Else
-            DatabaseFile = Path.Combine(Path.GetTempPath(), "lvx-host-" & Guid.NewGuid().ToString("N") & ".db")
-            DatabaseController.SetConnectionString("data source=" & DatabaseFile & ";foreign keys=true", Factory.DatabaseType.Sqlite)
-            DatabaseController.Execute(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "lorvimex.sql")))
-            DatabaseController.InsertLicenseIdentity(LicenseKey, "db")
-            DatabaseController.SaveGlobalSetting("databaseid", Guid.NewGuid().ToString())
-            ' SetupConnection sets the key of the licence it accepted; this database is connected behind that check.
-            DatabaseController.Key = LicenseKey
+            NewDatabase()
         End If
 
         Dim ready As New ManualResetEventSlim()
@@ -102,6 +96,17 @@ Public NotInheritable Class MainformHost
         builder.SetEntryPoint(main)
         builder.Save("lvxentry.exe")
         AppDomain.CurrentDomain.ExecuteAssembly(Path.Combine(folder, "lvxentry.exe"))
+    End Sub
+
+    ''' <summary>Makes a new database from the shipped schema and connects it, behind the licence check.</summary>
+    Public Sub NewDatabase()
+        _DatabaseFile = Path.Combine(Path.GetTempPath(), "lvx-host-" & Guid.NewGuid().ToString("N") & ".db")
+        DatabaseController.SetConnectionString("data source=" & DatabaseFile & ";foreign keys=true", Factory.DatabaseType.Sqlite)
+        DatabaseController.Execute(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "lorvimex.sql")))
+        DatabaseController.InsertLicenseIdentity(LicenseKey, "db")
+        DatabaseController.SaveGlobalSetting("databaseid", Guid.NewGuid().ToString())
+        ' SetupConnection sets the key of the licence it accepted; this database is connected behind that check.
+        DatabaseController.Key = LicenseKey
     End Sub
 
     ''' <summary>Makes a new database and opens a new Mainform on it, behind the licence check.</summary>

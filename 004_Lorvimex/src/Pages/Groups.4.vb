@@ -59,16 +59,40 @@ Partial Public Class Groups
                     If exportGroup.Version = "1.0" Then
 
 
+                        Dim groupAccounts As List(Of Account) = exportGroup.Groups.SelectMany(Function(x) x.Content.Select(Function(con) con.Account)).ToList
+                        groupAccounts.AddRange(exportGroup.Groups.SelectMany(Function(x) x.Content.Select(Function(con) con.Account)).ToList)
+                        groupAccounts = groupAccounts.Where(Function(x) x IsNot Nothing).ToList
+                        ' Accounts are imported once per Id, keeping the first occurrence.
+                        ' Contents without an account were dropped just above.
+                        Dim accounts As IEnumerable(Of Account) = groupAccounts.Select(Function(x) x.Id).Distinct.ToList.Select(Function(x) groupAccounts.FirstOrDefault(Function(y) y.Id = x)).ToList
+                        Dim accountContents = exportGroup.Groups.SelectMany(Function(x) x.Content).Where(Function(con) con.Account IsNot Nothing).ToLookup(Function(con) con.Account.Id)
+                        For Each exportAccount In accounts
+
+                            Dim accountId As Long = exportAccount.Id
+                            If update Then
+                                If DatabaseController.GetAccount(exportAccount.Id) Is Nothing Then
+                                    DatabaseController.AddAccount(exportAccount)
+                                Else
+                                    DatabaseController.UpdateAccount(exportAccount)
+                                End If
+                            Else
+                                DatabaseController.AddAccount(exportAccount)
+                            End If
+                            accountContents(accountId).ToList.ForEach(Sub(y) y.Account = exportAccount)
+
+
+                        Next
+
                         ' Templates shared by several contents are imported once. The first
                         ' occurrence of each Id is used.
                         Dim templates = exportGroup.Groups.SelectMany(Function(x) x.Content.Where(Function(con) con.Template IsNot Nothing).Select(Function(con) con.Template.Id)).Distinct.ToList
                         Dim groupTemplates As List(Of PluginFrameWork.Ads.Template) = exportGroup.Groups.SelectMany(Function(x) x.Content.Where(Function(con) con.Template IsNot Nothing).Select(Function(con) con.Template)).ToList
-                        Dim exportTemplates As IEnumerable(Of PluginFrameWork.Ads.Template) = templates.Select(Function(x) groupTemplates.FirstOrDefault(Function(y) y.Id = x))
-                        Dim combineImagePath = Sub(ByRef image As Object) image = Path.Combine(saveFolder, CStr(image))
+                        Dim exportTemplates As IEnumerable(Of PluginFrameWork.Ads.Template) = templates.Select(Function(x) groupTemplates.FirstOrDefault(Function(y) y.Id = x)).ToList
+                        Dim combineImagePath = Sub(ByRef image As String) saveFolder.MoveTo(image)
                         Dim templateContents = exportGroup.Groups.SelectMany(Function(x) x.Content).Where(Function(con) con.Template IsNot Nothing).ToLookup(Function(con) con.Template.Id)
                         For Each exportTemplate In exportTemplates
-                            For Each image In exportTemplate.Images
-                                combineImagePath(image)
+                            For index = 0 To exportTemplate.Images.Count - 1
+                                combineImagePath(exportTemplate.Images(index))
                             Next
                             ' The Id is captured before the insert, which may change it; the contents
                             ' are found under it.
@@ -87,30 +111,6 @@ Partial Public Class Groups
                                 con.Template = exportTemplate
                                 con.Category = exportTemplate.GetCategory(con.Category.Plugin)
                             Next
-                        Next
-
-                        Dim groupAccounts As List(Of Account) = exportGroup.Groups.SelectMany(Function(x) x.Content.Select(Function(con) con.Account)).ToList
-                        groupAccounts.AddRange(exportGroup.Groups.SelectMany(Function(x) x.Content.Select(Function(con) con.Account)).ToList)
-                        groupAccounts = groupAccounts.Where(Function(x) x IsNot Nothing).ToList
-                        ' Accounts are imported once per Id, keeping the first occurrence.
-                        ' Contents without an account were dropped just above.
-                        Dim accounts As IEnumerable(Of Account) = groupAccounts.Select(Function(x) x.Id).Distinct.ToList.Select(Function(x) groupAccounts.FirstOrDefault(Function(y) y.Id = x))
-                        Dim accountContents = exportGroup.Groups.SelectMany(Function(x) x.Content).Where(Function(con) con.Account IsNot Nothing).ToLookup(Function(con) con.Account.Id)
-                        For Each exportAccount In accounts
-
-                            Dim accountId As Long = exportAccount.Id
-                            If update Then
-                                If DatabaseController.GetAccount(exportAccount.Id) Is Nothing Then
-                                    DatabaseController.AddAccount(exportAccount)
-                                Else
-                                    DatabaseController.UpdateAccount(exportAccount)
-                                End If
-                            Else
-                                DatabaseController.AddAccount(exportAccount)
-                            End If
-                            accountContents(accountId).ToList.ForEach(Sub(y) y.Account = exportAccount)
-
-
                         Next
 
                         ' Groups are matched by Name, not Id. An existing group with the same name
