@@ -212,10 +212,10 @@ Public Class JobsGroupsTests
             Assert.Equal({1, 2, 3}, DatabaseController.GetImage(picture))
             Assert.Equal({"Fietsen", "Stoelen"}, DatabaseController.GetGroups().Select(Function(g) g.Name).OrderBy(Function(x) x))
             For Each group In {Tuple.Create("Fietsen", "verkoper@example.org", accounts(kept)), Tuple.Create("Stoelen", "koper@example.org", accounts(kept + 1))}
+                Dim ads = Contents(group.Item1)
                 ' The template's id comes from the content's category (TemplateItem).
-                Assert.Equal(templates.Skip(kept).Select(Function(t) t.Id), Contents(group.Item1).Select(Function(c) c.Template.Id).OrderBy(Function(x) x))
-                Assert.All(Contents(group.Item1), Sub(c) Assert.Equal({group.Item2, "Marktplaats"}, {c.Account.Name, c.Category.Plugin}))
-                Assert.All(Contents(group.Item1), Sub(c) Assert.Equal(group.Item3, c.Account.Id))
+                Assert.Equal(templates.Skip(kept).Select(Function(t) t.Id), ads.Select(Function(c) c.Template.Id).OrderBy(Function(x) x))
+                Assert.All(ads, Sub(c) Assert.Equal(New Object() {group.Item2, "Marktplaats", group.Item3}, {c.Account.Name, c.Category.Plugin, c.Account.Id}))
             Next
         End Using
     End Sub
