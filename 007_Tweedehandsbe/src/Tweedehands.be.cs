@@ -310,6 +310,7 @@ namespace Tweedehands.be
                 catch (Exception ex)
                 {
                     Console.WriteLine(ex);
+                    throw;
                 }
 
             }
@@ -319,8 +320,8 @@ namespace Tweedehands.be
                 HandleError(new AccountException(errorInfo, ex));
             }
 
-            // This returns true even after a failed post-login step, because that inner catch only
-            // writes to the console. Only failures before step 5 reach HandleError, which throws.
+            // A failed post-login step is passed on by the inner catch, so every failure, step 5
+            // included, reaches HandleError, which throws.
             return true;
         }
 
@@ -514,8 +515,8 @@ namespace Tweedehands.be
 
         public string FixTitle(string title)
         {
-            // The quotes are escaped with a backslash, and that backslash stays in the title. The
-            // title-matching script strips it again so such ads can still be found.
+            // The quotes are escaped with a backslash. SetTitle removes it again before typing, and
+            // the title-matching script strips it so older ads can still be found.
             title = title.Replace("\"", "\\\"");
             title = title.Replace("'", "\\'");
             title = Regex.Replace(title, @"\s+", " ");
@@ -835,12 +836,16 @@ namespace Tweedehands.be
             int lastComma = cleaned.LastIndexOf(',');
 
             // Examples: '1.234,5' becomes '1234,5', which gives '1234,50', and '39' gives '39,00'.
-            // A dot alone is treated as a thousands separator, so '4.5' gives '45,00', not '4,50'.
+            // A single dot followed by one or two digits is a decimal point, so '4.5' gives '4,50'.
             if (lastComma >= 0)
             {
                 // Remove all dots and commas except the last comma (keep it as decimal separator)
                 cleaned = cleaned.Substring(0, lastComma).Replace(",", "")
                         + cleaned.Substring(lastComma);
+            }
+            else if (cleaned.Count(c => c == '.') == 1 && cleaned.Length - cleaned.IndexOf('.') - 1 <= 2)
+            {
+                cleaned = cleaned.Replace('.', ',');
             }
 
             // Remove remaining dots (thousand separators)
@@ -956,7 +961,7 @@ namespace Tweedehands.be
         {
             try
             {
-                title = FixTitle(title);
+                title = FixTitle(title).Replace("\\\"", "\"").Replace("\\'", "'");
 
                 var input = _webView.CreateSelectorNative("INPUT", "id", "title_nl-BE");
                 await _webView.SetTextBoxAsyncNative(input, title, cancellationToken.CreateChild(milliseconds: normalTimeOut));
