@@ -306,8 +306,8 @@ namespace Marktplaats
 
                 errorNumber = 5;
 
-                // Failures after the submit are only logged: the login counts as done even if the
-                // sell page or the display name could not be read.
+                // A sell page that does not load (as after a wrong password) fails the login; a
+                // display name that cannot be read is only logged.
                 try
                 {
                     url = Protocol + Domain + "/my-account/sell/index.html";
@@ -345,6 +345,7 @@ namespace Marktplaats
                 {
                     _log.Warn("Error during account navigation: " + ex2.Message);
                     System.Console.WriteLine(ex2);
+                    throw;
                 }
 
                 _log.Info("Login completed successfully");
@@ -1077,7 +1078,7 @@ namespace Marktplaats
             _log.Trace("Setting title: " + title);
             try
             {
-                title = FixTitle(title);
+                title = FixTitle(title).Replace("\\\"", "\"").Replace("\\'", "'");
                 _log.Trace("Fixed title: " + title);
 
                 var titleSelector = _webView.CreateSelectorNative("INPUT", "id", "title_nl-NL");
@@ -2189,9 +2190,10 @@ if (kenmerkSpan) {
 
         /// <summary>
         /// Turns free price text into Dutch form with two decimals. The last comma is the decimal
-        /// mark and every dot a thousands mark: "€ 1.234,5" gives "1234,50", "1,234,56" gives
-        /// "1234,56" and "12.50" gives "1250,00". Empty or unparseable input gives "". A zero price
-        /// comes out as "0,00", the form SetPrice compares against.
+        /// mark, or else a single dot before one or two digits; any other dot is a thousands mark:
+        /// "€ 1.234,5" gives "1234,50", "1,234,56" gives "1234,56" and "12.50" gives "12,50". Empty
+        /// or unparseable input gives "". A zero price comes out as "0,00", the form SetPrice
+        /// compares against.
         /// </summary>
         private static string NormalizePrice(string input)
         {
@@ -2208,6 +2210,10 @@ if (kenmerkSpan) {
                 var intPart = cleaned.Substring(0, lastComma).Replace(",", "");
                 var decPart = cleaned.Substring(lastComma);
                 cleaned = intPart + decPart;
+            }
+            else if (cleaned.Count(c => c == '.') == 1 && cleaned.Length - cleaned.IndexOf('.') - 1 <= 2)
+            {
+                cleaned = cleaned.Replace('.', ',');
             }
 
             // Remove thousands separators (dots)
