@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Data.SQLite;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Threading;
 using System.Threading.Tasks;
 using Engine;
@@ -119,6 +120,18 @@ namespace CsTests
             {
                 ChromiumEngine.DeleteView("categories");
             }
+        }
+
+        // The price that SetPrice fills in: a single dot before one or two digits is the decimal mark, so a
+        // template's 4.5 is not placed as 45 euros; before three digits it stays a thousands mark.
+        [Theory]
+        [InlineData("Marktplaats")]
+        [InlineData("Tweedehands.be")]
+        public void PriceReadsASingleDotBeforeOneOrTwoDigitsAsTheDecimalMark(string name)
+        {
+            var normalize = Plugins.CreateInstance(name).GetType().GetMethod("NormalizePrice", BindingFlags.NonPublic | BindingFlags.Static);
+            Assert.Equal("4,50", normalize.Invoke(null, new object[] { "4.5" }));
+            Assert.Equal("1234,00", normalize.Invoke(null, new object[] { "€ 1.234" }));
         }
 
         // Each plug-in logs in first (on the stand-in that ends in the 30-second login timeout, reported
