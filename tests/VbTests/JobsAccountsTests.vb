@@ -7,7 +7,7 @@ Imports PluginFrameWork.Ads
 Imports Xunit
 Imports TS = Microsoft.Win32.TaskScheduler
 
-' Jobs of issue 10 run from Mainform's buttons and grids (MainformHost, Xvfb): accounts, profiles, preferences,
+' Jobs run from Mainform's buttons and grids (MainformHost, Xvfb): accounts, profiles, preferences,
 ' run SQL, the placing log, scheduled tasks, licence info, donate credits, help, send the log.
 Public Class JobsAccountsTests
 

@@ -6,7 +6,7 @@ Imports Lorvimex
 Imports PluginFrameWork.Ads
 Imports Xunit
 
-' Issue 10, jobs 7, 8, 21, 23-26, run from Mainform's own handlers (MainformHost, Xvfb).
+' The group and database jobs, run from Mainform's own handlers (MainformHost, Xvfb).
 Public Class JobsGroupsTests
 
     ' Mainform on a new database; with no account it starts the first-run tour, which a user ends with Stop.
@@ -93,7 +93,7 @@ Public Class JobsGroupsTests
         Return host.Form.Groups1
     End Function
 
-    ' Job 23: iAdd twice (the name is taken: "Copy of New group"), rename in the grid, place flags from the Place
+    ' iAdd twice (the name is taken: "Copy of New group"), rename in the grid, place flags from the Place
     ' popup, copy an ad to the group picked in the ribbon, GroupContentEdit, delete: "Nee" keeps a group with ads.
     <Fact>
     Public Sub GroupsCreateRenamePlaceCopyEditDelete()
@@ -139,7 +139,7 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
-    ' Job 24: export the selected group as .lorvimexGroup (JSON) and .csv, import each ("Nee": all as new, the group
+    ' Export the selected group as .lorvimexGroup (JSON) and .csv, import each ("Nee": all as new, the group
     ' of that name replaced), then a corrupt file.
     <Fact>
     Public Sub GroupsExportAndImport()
@@ -174,7 +174,7 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
-    ' Issues 19, 25: two groups, each with its own account's two ads with a picture, exported and imported into a
+    ' Two groups, each with its own account's two ads with a picture, exported and imported into a
     ' second database holding a template and an account of another site: each ad points at the template, its picture,
     ' its category and the account that the import put over the record of that id ("Ja") or added ("Nee").
     <Theory, InlineData(DialogResult.Yes), InlineData(DialogResult.No)>
@@ -231,7 +231,7 @@ Public Class JobsGroupsTests
         Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.iStop.Enabled), timeoutMs))
     End Sub
 
-    ' Job 25: iPlaceGroup through the Marktplaats plug-in on the CefSharp stand-in: the login ends in its timeout,
+    ' iPlaceGroup through the Marktplaats plug-in on the CefSharp stand-in: the login ends in its timeout,
     ' then the credits check stops each ad ("Out of credits" stays in force).
     Friend Shared Sub PlaceGroupStopsAtTheCreditsCheck()
         Using host = OpenHost()
@@ -246,7 +246,7 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
-    ' Job 26: iDeleteAdsFromSite: after the login (its timeout on the stand-in) the plug-in looks each ad up by title
+    ' iDeleteAdsFromSite: after the login (its timeout on the stand-in) the plug-in looks each ad up by title
     ' on the empty page; not found counts as deleted.
     Friend Shared Sub DeleteGroupAdsFromSite()
         Using host = OpenHost()
@@ -259,7 +259,7 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
-    ' Job 7: iBackupDatabase; the backstage vault: auto backup off/on (chkAutoBackup, AutoBackupTimer_Tick), its folder
+    ' iBackupDatabase; the backstage vault: auto backup off/on (chkAutoBackup, AutoBackupTimer_Tick), its folder
     ' (btnBackup), "Nu een backup maken", protect, save as, delete, restore. Each vault change ends in
     ' RefreshUiAfterDatabaseOpen, which stops at the licence read: the list is refreshed by its licence-free part.
     <Fact>
@@ -319,7 +319,7 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
-    ' Job 8: clean (unused images, place logs older than 30 days), compress (VACUUM gives the pages back), fix last
+    ' Clean (unused images, place logs older than 30 days), compress (VACUUM gives the pages back), fix last
     ' placed (re-saves each ad; its work table datefix is dropped again).
     <Fact>
     Public Sub CleanCompressAndFixLastPlaced()
@@ -339,7 +339,7 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
-    ' Job 21: cmdPlayerWizard: after "Ja" it empties accounts, templates and groups and drives the built-in browser to
+    ' cmdPlayerWizard: after "Ja" it empties accounts, templates and groups and drives the built-in browser to
     ' the login page; on the stand-in's empty pages it ends there by itself, with no account and nothing imported.
     <Fact>
     Public Sub PlayerWizardEndsOnTheEmptyPages()

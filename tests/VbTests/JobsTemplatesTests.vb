@@ -6,7 +6,7 @@ Imports Lorvimex
 Imports PluginFrameWork.Ads
 Imports Xunit
 
-' Issue 10, the template jobs (lorvimex.md §2: 14-18, 20, 22) from Mainform's buttons and grid (MainformHost, Xvfb).
+' The template jobs from Mainform's buttons and grid (MainformHost, Xvfb).
 ' The code opens Mono's own file dialogs and MsgBox: Answer types a path and presses Open/Save, or presses a button.
 Public Class JobsTemplatesTests
 
@@ -83,7 +83,7 @@ Public Class JobsTemplatesTests
         Return host.WaitFor(Function() host.Run(Function(f) f.Template1.AllTemplatesBinded?.Count = count))
     End Function
 
-    ' Job 14: iAdd opens the editor, btnOk saves; after a template saved with an empty title (the mistake) the next new
+    ' iAdd opens the editor, btnOk saves; after a template saved with an empty title (the mistake) the next new
     ' one is proposed as "Copy of " (CreateNewTemplate keeps titles unique); btnCancel stores nothing.
     <Fact>
     Public Sub CreateTemplate()
@@ -104,7 +104,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 15: iTemplateEdit on two templates: feature sync is off while both are edited at once; Next shows the first,
+    ' iTemplateEdit on two templates: feature sync is off while both are edited at once; Next shows the first,
     ' btnSyncFeaturesAdd (then btnSyncFeaturesReplace) gives its features to the other, btnOk stores. A row
     ' double-click edits one template.
     <Fact>
@@ -135,7 +135,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Issue 17: iTemplateEdit on a template with a category from Marktplaats's shipped list: the editor shows, its
+    ' iTemplateEdit on a template with a category from Marktplaats's shipped list: the editor shows, its
     ' picker shows the category by its text, a new category is picked by its text,
     ' and btnOk on the ribbon's shown tab keeps description and picture with the one new category.
     <Fact>
@@ -163,7 +163,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 16: iCopy twice ("Copy of " until the title is free); iDelete on one row (no question), on two (No keeps them).
+    ' iCopy twice ("Copy of " until the title is free); iDelete on one row (no question), on two (No keeps them).
     <Fact>
     Public Sub CopyAndDeleteTemplates()
         Using host = Open(Ad("Fiets", "Kleur"))
@@ -187,7 +187,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 17: iImportTemplateButton (Visibility Never in the ribbon) reads a .lorvimexTemplate (No: all added) and a .csv
+    ' iImportTemplateButton (Visibility Never in the ribbon) reads a .lorvimexTemplate (No: all added) and a .csv
     ' (Yes: the stored Id is updated); another version (the mistake) gets "Version not supported".
     <Fact>
     Public Sub ImportTemplatesFromFile()
@@ -210,7 +210,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 17: a click on a template's picture opens PicturePreview with it; in the editor (two templates) BtnReplace's
+    ' A click on a template's picture opens PicturePreview with it; in the editor (two templates) BtnReplace's
     ' TemplateReplaceDescriptionText replaces a word in both descriptions, stored with btnOk.
     <Fact>
     Public Sub PicturePreviewAndReplaceText()
@@ -238,7 +238,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 18: iAdpackExport packs the selected templates (features, picture) into the .adpack named in the save dialog;
+    ' iAdpackExport packs the selected templates (features, picture) into the .adpack named in the save dialog;
     ' iAdpackImport on a new database adds them; Cancel in the open dialog (the mistake) imports nothing.
     <Fact>
     Public Sub ExportAndImportAdPack()
@@ -261,7 +261,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 20: iCSVImport adds a CSV's templates (Cancel: nothing), iCSVImportTitle updates the one whose title is stored,
+    ' iCSVImport adds a CSV's templates (Cancel: nothing), iCSVImportTitle updates the one whose title is stored,
     ' btnMagento reads a Magento product export (sku, name, description, price).
     <Fact>
     Public Sub ImportAdsFromOtherSources()
@@ -282,7 +282,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 20: iCSVImportTitle with a file of titles and prices sets only those columns on the stored template: its
+    ' iCSVImportTitle with a file of titles and prices sets only those columns on the stored template: its
     ' description, category, feature and picture stay.
     <Fact>
     Public Sub ImportByTitleKeepsWhatTheFileLacks()
@@ -301,7 +301,7 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
-    ' Job 22: iSynchronizeGroupItems puts the selected templates into the group named after their category; one without
+    ' iSynchronizeGroupItems puts the selected templates into the group named after their category; one without
     ' a category gets none, and a second run adds no second copy.
     <Fact>
     Public Sub SynchronizeTemplatesIntoGroups()

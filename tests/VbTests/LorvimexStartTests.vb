@@ -7,7 +7,7 @@ Imports Lorvimex
 Imports PluginFrameWork.Ads
 Imports Xunit
 
-' Lorvimex's start and the events issue 9 joined, through the form's own handlers (Xvfb).
+' Lorvimex's start and the events joined to their handlers, through the form's own handlers (Xvfb).
 Public Class LorvimexStartTests
 
     <Fact>
