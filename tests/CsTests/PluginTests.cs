@@ -194,8 +194,8 @@ namespace CsTests
             }
         }
 
-        // 600 placements a day: the 600th counted placement makes 008 and 011 refuse to fill, and 008's
-        // delete reports NotFound without opening a page.
+        // 600 placements a day: the 600th counted placement makes Tweedehands.net and Marktplaza.nl refuse to fill,
+        // and Tweedehands.net's delete reports NotFound without opening a page.
         [Theory]
         [InlineData("Tweedehands.net")]
         [InlineData("Marktplaza.nl")]
@@ -221,7 +221,7 @@ namespace CsTests
         }
 
         // DeleteContent logs in (the stand-in's login times out) and deletes with guess mode; a
-        // NotFound (008 past its daily limit) counts as success.
+        // NotFound (Tweedehands.net past its daily limit) counts as success.
         [Fact]
         public async Task DeleteContentCountsNotFoundAsSuccess()
         {
