@@ -26,11 +26,11 @@ namespace Engine.NLog
             {
                 if (!lr.Targets.Contains(target)) continue;
 
-                for (int i = (int)LogLevel.Trace.Ordinal; i <= (int)LogLevel.Fatal.Ordinal; i++)
+                for (int i = LogLevel.Trace.Ordinal; i <= LogLevel.Fatal.Ordinal; i++)
                 {
                     lr.DisableLoggingForLevel(LogLevel.FromOrdinal(i));
                 }
-                for (int i = (int)activeLogLevel.Ordinal; i <= (int)LogLevel.Fatal.Ordinal; i++)
+                for (int i = activeLogLevel.Ordinal; i <= LogLevel.Fatal.Ordinal; i++)
                 {
                     lr.EnableLoggingForLevel(LogLevel.FromOrdinal(i));
                 }
