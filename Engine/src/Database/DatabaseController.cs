@@ -465,8 +465,7 @@ namespace Engine.Database
         /// </summary>
         public static IDbConnection GetConnection()
         {
-            var conn = Factory.GetDbConnection(_databaseType, _connectionString);
-            return conn;
+            return Factory.GetDbConnection(_databaseType, _connectionString);
         }
 
         public static List<Account> GetAccounts(long? id = 0)
@@ -815,9 +814,7 @@ WHERE  hash = @HASH
         /// </summary>
         public static IDbConnection GetDefaultDbs()
         {
-            var dbs = Factory.GetDbConnection(_databaseType, _connectionString);
-
-            return dbs;
+            return Factory.GetDbConnection(_databaseType, _connectionString);
         }
 
 
@@ -1173,9 +1170,7 @@ WHERE  hash = @HASH
             }
             else
             {
-                var value = ((SQLiteConnection)dbs).LastInsertRowId;
-
-                return value;
+                return ((SQLiteConnection)dbs).LastInsertRowId;
             }
 
 
@@ -3165,12 +3160,10 @@ ORDER  BY t.id,
                 if (_databaseType == DatabaseType.PostgreSql)
                     sql = sql.Replace("`", "\"");
 
-                var result = dbs.Query<PluginCategory>(sql, new
+                return dbs.Query<PluginCategory>(sql, new
                 {
                     templateid = template.Id
-                });
-
-                return result.ToList();
+                }).ToList();
             }
         }
 
@@ -3183,9 +3176,7 @@ join templateimages ti on ti.ImageId = i.id
 where ti.TemplateId = {template.Id} order by slotnumber;
 ";
 
-            var result = dbs.Query<string>(sql);
-
-            return result.ToList();
+            return dbs.Query<string>(sql).ToList();
         }
 
         public static Template GetTemplate(long id)
