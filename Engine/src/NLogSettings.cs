@@ -7,29 +7,29 @@ namespace Engine
     {
         public static void ChangeLoggingRule(LoggingRule rule, string level)
         {
-            var LogLevel1 = LogLevel.Fatal;
+            var logLevel = LogLevel.Fatal;
             switch (level)
             {
                 case "Fatal":
-                    LogLevel1 = LogLevel.Fatal;
+                    logLevel = LogLevel.Fatal;
                     break;
                 case "Error":
-                    LogLevel1 = LogLevel.Error;
+                    logLevel = LogLevel.Error;
                     break;
                 case "Warn":
-                    LogLevel1 = LogLevel.Warn;
+                    logLevel = LogLevel.Warn;
                     break;
                 case "Info":
-                    LogLevel1 = LogLevel.Info;
+                    logLevel = LogLevel.Info;
                     break;
                 case "Debug":
-                    LogLevel1 = LogLevel.Debug;
+                    logLevel = LogLevel.Debug;
                     break;
                 case "Trace":
-                    LogLevel1 = LogLevel.Trace;
+                    logLevel = LogLevel.Trace;
                     break;
             }
-            ChangeLoggingRule(rule, LogLevel1);
+            ChangeLoggingRule(rule, logLevel);
         }
 
         public static void ChangeLoggingRule(LoggingRule rule, LogLevel level)
