@@ -103,9 +103,9 @@ namespace Engine
                     var total = 0;
                     var index = 0;
 
-                    foreach (var ignored in zip)
+                    foreach (var entry in zip)
                     {
-                        if (((ZipEntry) ignored).Name.Contains(".template"))
+                        if (((ZipEntry) entry).Name.Contains(".template"))
                             total++;
                     }
 
