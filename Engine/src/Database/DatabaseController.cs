@@ -1101,7 +1101,7 @@ WHERE  hash = @HASH
 
                 // callback receives the pages, remaining pages and total pages after each step.
                 // Its result is ignored, and the copy always goes on.
-                var callback2 = new SQLiteBackupCallback((SQLiteConnection source, string sourceName, SQLiteConnection destination, string destinationName, int pages, int remainingPages,
+                var backupCallback = new SQLiteBackupCallback((SQLiteConnection source, string sourceName, SQLiteConnection destination, string destinationName, int pages, int remainingPages,
                                                           int totalPages, bool retry) =>
                 {
                     callback(pages, remainingPages, totalPages);
@@ -1119,7 +1119,7 @@ WHERE  hash = @HASH
 
                     // Copies main onto main in steps of 1000 pages, so a 2500-page database takes
                     // steps of 1000, 1000 and 500.
-                    sourceDb.BackupDatabase(destinationDb, mainDatabase, mainDatabase, 1000, callback2, -1);
+                    sourceDb.BackupDatabase(destinationDb, mainDatabase, mainDatabase, 1000, backupCallback, -1);
                 }
             }
 
