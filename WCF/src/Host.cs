@@ -113,9 +113,9 @@ namespace WCF
                             if (_mut.WaitOne(1000))
                             {
 
-                                foreach (var myrun in _server.GetMessages(Name, User))
+                                foreach (var message in _server.GetMessages(Name, User))
                                 {
-                                    Callback?.IpcCallback(myrun.Message, myrun.Value, myrun.Sender);
+                                    Callback?.IpcCallback(message.Message, message.Value, message.Sender);
                                 }
                                 _mut.ReleaseMutex();
 
