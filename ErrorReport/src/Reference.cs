@@ -1,4 +1,4 @@
-// The message contracts of the file-transfer service reference (the shapes 009's FileTransfer client sends).
+// The message contracts of the file-transfer service reference (the shapes Engine's FileTransfer client sends).
 namespace ErrorReport.serviceTcp {
     
     
