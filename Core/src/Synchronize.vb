@@ -28,18 +28,18 @@ Public Class Synchronize
         ' to Name gives "A > B (P)". An empty Group always gives "C (P)".
         Dim LabelOf =
                     Function(x As PluginCategory) As String
-                        Dim caltext As String = ""
+                        Dim label As String = ""
                         If x.Header <> x.Name Then
-                            caltext = x.Group & " > " & x.Header & " > " & x.Name & " (" & x.Plugin & ")"
+                            label = x.Group & " > " & x.Header & " > " & x.Name & " (" & x.Plugin & ")"
                         Else
-                            caltext = x.Group & " > " & x.Header & " (" & x.Plugin & ")"
+                            label = x.Group & " > " & x.Header & " (" & x.Plugin & ")"
                         End If
 
                         If String.IsNullOrEmpty(x.Group) Then
-                            caltext = x.Name & " (" & x.Plugin & ")"
+                            label = x.Name & " (" & x.Plugin & ")"
                         End If
 
-                        Return caltext
+                        Return label
                     End Function
 
 
@@ -74,8 +74,8 @@ Public Class Synchronize
         Next
 
         ' Keeps the first category seen for each Id, in first-seen order.
-        Dim alcatids As List(Of Integer) = Categories.Select(Function(x) x.Id).Distinct().ToList()
-        Categories = alcatids.Select(Function(x) Categories.Find(Function(xx) xx.Id = x)).ToList()
+        Dim categoryIds As List(Of Integer) = Categories.Select(Function(x) x.Id).Distinct().ToList()
+        Categories = categoryIds.Select(Function(x) Categories.Find(Function(xx) xx.Id = x)).ToList()
 
         ' Distinct so each group is processed once. The list order sets the group number shown in
         ' progress.
@@ -99,16 +99,16 @@ Public Class Synchronize
 
             ' A full sync empties the group, in the database and in memory, before refilling it.
             If Not differential Then
-                For Each conte In group.Content
-                    DatabaseController.DeleteContentFromGroup(conte)
+                For Each oldContent In group.Content
+                    DatabaseController.DeleteContentFromGroup(oldContent)
                 Next
                 group.Content.Clear()
             End If
 
-            Dim ReportProgress = Sub(groupnumber As Object, adnumer As Object)
+            Dim ReportProgress = Sub(groupnumber As Object, adNumber As Object)
                                      If Not IsNothing(Progress) Then
                                          Dim msg As String = ""
-                                         msg = $"Groep {groupnumber} van de {GroupNames.Count} / Ad {adnumer} van de {Ads.Count}"
+                                         msg = $"Groep {groupnumber} van de {GroupNames.Count} / Ad {adNumber} van de {Ads.Count}"
                                          Progress.Invoke(msg)
                                      End If
                                  End Sub
@@ -135,7 +135,7 @@ Public Class Synchronize
 
                     ' The first account whose plugin matches. If there is none, the item is not
                     ' stored.
-                    ContentItem.Account = allAccounts.FirstOrDefault(Function(ppp) ppp.Plugin.Equals(Item.Ad.Plugin))
+                    ContentItem.Account = allAccounts.FirstOrDefault(Function(account) account.Plugin.Equals(Item.Ad.Plugin))
                     ContentItem.Category = Item.Ad
                     ContentItem.Template = Item.Template
 
@@ -238,12 +238,12 @@ Public Class TimeOut
     ''' False once the deadline passes or at once if the timeout is zero or negative. Cancellation
     ''' throws.
     ''' </summary>
-    Public Shared Async Function WaitTask(timeout As TimeSpan, cancel As CancellationToken, Callback2 As Func(Of TimeSpan, Task(Of Boolean))) As Task(Of Boolean)
+    Public Shared Async Function WaitTask(timeout As TimeSpan, cancel As CancellationToken, check As Func(Of TimeSpan, Task(Of Boolean))) As Task(Of Boolean)
         Dim ExpirationTime As DateTime = DateAndTime.Now.Add(timeout)
         While (DateAndTime.Now < ExpirationTime)
             cancel.ThrowIfCancellationRequested()
 
-            If Await Callback2(ExpirationTime.Subtract(DateAndTime.Now)) = True Then
+            If Await check(ExpirationTime.Subtract(DateAndTime.Now)) = True Then
                 Return True
             End If
             Await Task.Delay(500).Log()
