@@ -145,8 +145,8 @@ Public Class CommandLineParser
                 ' The value is the text after the first '=': "/debug=true" gives True, while
                 ' "/debug" or "/debug=yes" gives Nothing.
                 Dim switchValue As Boolean? = False
-                Dim switchName As String = New String(arg.SkipWhile(Function(x) Not x.Equals("="c)).Skip(1).ToArray())
-                If Not Boolean.TryParse(switchName, switchValue) Then
+                Dim switchText As String = New String(arg.SkipWhile(Function(x) Not x.Equals("="c)).Skip(1).ToArray())
+                If Not Boolean.TryParse(switchText, switchValue) Then
                     switchValue = Nothing
                 End If
                 Switches.Add(New CommandlineSwitch With {
