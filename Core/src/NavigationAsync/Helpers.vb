@@ -63,10 +63,10 @@ Namespace NavigationAsync
             Dim html As String = text
             Dim htmlToText As New Engine.HtmlConverter()
             Dim tagsTokeep As List(Of String) = {"UL", "LI"}.ToList
-            Dim reaplcewith As New List(Of Engine.Translate)
-            reaplcewith.Add(New Engine.Translate("P", "P", False))
+            Dim replaceList As New List(Of Engine.Translate)
+            replaceList.Add(New Engine.Translate("P", "P", False))
             htmlToText.TagsToKeep = tagsTokeep
-            htmlToText.ReplaceList = reaplcewith
+            htmlToText.ReplaceList = replaceList
 
 
             htmlToText.HmtlString = html
@@ -147,18 +147,18 @@ Namespace NavigationAsync
             Dim height As String = Await _webview.ExecuteJavascriptWithResult("Math.round(rect.height)", True, token)
             Dim width As String = Await _webview.ExecuteJavascriptWithResult("Math.round(rect.width)", True, token)
             ' A result that is not a number throws FormatException here.
-            Dim x2 As Integer = Convert.ToInt32(left)
+            Dim x As Integer = Convert.ToInt32(left)
             Dim y As Integer = Convert.ToInt32(top)
             Dim w As Integer = Convert.ToInt32(width)
             Dim h As Integer = Convert.ToInt32(height)
-            _log.Trace("x={0} y={1} height={2} width={3}", x2, y, h, w)
+            _log.Trace("x={0} y={1} height={2} width={3}", x, y, h, w)
             _log.Trace("ClickAsync Done")
             Await Task.Delay(200)
 
             ' Clicks the centre of the element using integer division. For example, left 100 and
             ' width 41 give x = 100 + 20 = 120.
-            _webview.Click(x2 + (w \ 2), y + (h \ 2))
-            _log.Trace("Click {0}-{1}", x2 + (w \ 2), y + (h \ 2))
+            _webview.Click(x + (w \ 2), y + (h \ 2))
+            _log.Trace("Click {0}-{1}", x + (w \ 2), y + (h \ 2))
             ' The method returns True whenever it reaches this line. Failures surface as
             ' exceptions instead.
             Return True

@@ -128,7 +128,7 @@ window.scrollBy(0,{1});
 
         Public Async Function WaitUntilExistsAsyncNative(selector As String, token As CancellationToken) As Task(Of Boolean)
 
-            Dim err As String
+            Dim found As String
             ' A NodeList from querySelectorAll without an index counts as missing, the same as
             ' null.
             Dim js As String = " var ell={0}; 
@@ -146,14 +146,14 @@ if(ell === undefined || ell === null){
             Await Task.Delay(200, token)
 
             _log.Trace("WaitUntilExistsNativeAsync {0}", selector)
-            err = Await _webview.ExecuteJavascriptWithResult(js, True, token).Log
+            found = Await _webview.ExecuteJavascriptWithResult(js, True, token).Log
 
             ' Only cancellation ends this loop, so the method never returns False.
-            While err = "0"
+            While found = "0"
 
                 token.ThrowIfCancellationRequested()
                 Await Task.Delay(100, token).Log
-                err = Await _webview.ExecuteJavascriptWithResult(js, True, token).Log
+                found = Await _webview.ExecuteJavascriptWithResult(js, True, token).Log
 
             End While
 
@@ -244,7 +244,7 @@ if(ell === undefined || ell === null){
 
         Public Async Function ClickAsyncNative(selector As String, token As CancellationToken) As Task(Of Boolean)
 
-            Dim err As String
+            Dim found As String
             _log.Trace("ClickAsync {0}", selector)
 
             Await WaitUntilExistsAsyncNative(selector, token).Log
@@ -253,9 +253,9 @@ if(ell === undefined || ell === null){
             Dim js As String = "var ell={0};if(ell){var rect=ell.getBoundingClientRect(); true;} else {false;}"
             js = js.Replace("{0}", selector)
 
-            err = Await _webview.ExecuteJavascriptWithResult(js, True, token)
+            found = Await _webview.ExecuteJavascriptWithResult(js, True, token)
 
-            If err.ToLower.Equals("true") Then
+            If found.ToLower.Equals("true") Then
 
                 ' These scripts read the global rect left by the script above, so they must run
                 ' after it and in the same page context.

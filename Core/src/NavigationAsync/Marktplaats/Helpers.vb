@@ -163,9 +163,9 @@ if(columns.length > 0){
         End Function
 
         Public Async Function AdExistsAsync(id As String) As Task(Of Boolean)
-            Dim e As New Navigation(Me._webview, _cancelToken)
-            e.Navigate("http://www.marktplaats.nl/wijzigAdvertentie/m" & id & ".html")
-            Await e.WaitForFinishAsync().Log()
+            Dim nav As New Navigation(Me._webview, _cancelToken)
+            nav.Navigate("http://www.marktplaats.nl/wijzigAdvertentie/m" & id & ".html")
+            Await nav.WaitForFinishAsync().Log()
             Dim s As String = " var ell = document.querySelector(""#evip .mp-listing-title""); if(ell) { ell.textContent } else { """" }; "
             Dim r As String = Await ExecuteJavascriptWithResult(s, True).Log()
             s = " var ell = document.querySelector(""#title""); if(ell) { ell.textContent } else { """" }; "
@@ -231,22 +231,22 @@ if(element){
 ]]>.Value
 
             Dim nav As New Navigation(Me._webview, token)
-            Dim cbtcs As New TaskCompletionSource(Of Boolean)
-            Dim cb = Function(e1, e2)
+            Dim callbackDone As New TaskCompletionSource(Of Boolean)
+            Dim callback = Function(e1, e2)
                          _log.Trace("Callback of searchbox")
-                         cbtcs.TrySetResult(True)
+                         callbackDone.TrySetResult(True)
                          Return True
                      End Function
 
             ' Cancelling the token cancels the completion source, so the await below throws
             ' instead of waiting forever.
-            Using token.Register(Sub() cbtcs.TrySetCanceled())
+            Using token.Register(Sub() callbackDone.TrySetCanceled())
                 Try
 
                     _log.Trace("Bind myMPChanged")
                     ' Bound before the script is injected and Enter is pressed, so the first
                     ' insertion already finds the callback.
-                    _webview.BindJavascriptCallback("myMPChanged", cb)
+                    _webview.BindJavascriptCallback("myMPChanged", callback)
 
                     Await ExecuteJavascriptWithResult(javascript, True, token)
                     ' The title is HTML-encoded, runs of whitespace become one space, and the ends
@@ -262,7 +262,7 @@ if(element){
                     _log.Trace("Wait for callback")
                     ' No timeout here. If no rows are inserted into the table body, only the token
                     ' ends this wait.
-                    Await cbtcs.Task.Log()
+                    Await callbackDone.Task.Log()
                     _log.Trace("Done")
                 Finally
                     ' Unbinding in Finally lets a later search bind the same callback name again.
@@ -297,7 +297,7 @@ if(element){
         Public Async Function ClickListItem(id As String, title As String, token As CancellationToken) As Task(Of Boolean)
             ' Strips the prefix to get the hidden input's name, e.g. "syi-categories-l2" gives
             ' "l2".
-            Dim zipcode As String = id.Replace("syi-categories-", "")
+            Dim inputName As String = id.Replace("syi-categories-", "")
             _log.Debug("clicklistitem " & id & " " & title)
             ' Called before any :textEquals selector below is used.
             Await InjectTextEquals(token)
@@ -307,18 +307,18 @@ if(element){
             Dim r = Await ExecuteJavascriptWithResult(search & ".attr('data-val')", token)
             Dim orgvalue As String = r
             Await ExecuteJavascriptWithResult(search & ".click()", token)
-            Dim newvalue As String = Await ExecuteJavascriptWithResult(String.Format(Trim(<!--$("input:hidden[name='{0}']").val()-->), zipcode), token)
+            Dim newvalue As String = Await ExecuteJavascriptWithResult(String.Format(Trim(<!--$("input:hidden[name='{0}']").val()-->), inputName), token)
             ' Polls until the hidden input holds the data-val read before the click. It stops
             ' early when there is not exactly one such input or data-val was "undefined".
             Do While Not newvalue.Equals(orgvalue)
-                newvalue = Await ExecuteJavascriptWithResult(String.Format(Trim(<!--$("input:hidden[name='{0}']").val()-->), zipcode), token)
+                newvalue = Await ExecuteJavascriptWithResult(String.Format(Trim(<!--$("input:hidden[name='{0}']").val()-->), inputName), token)
                 Await Task.Delay(20)
-                Dim cnt As String = Await ExecuteJavascriptWithResult(String.Format(Trim(<!--$("input:hidden[name='{0}']").length-->), zipcode), token)
+                Dim cnt As String = Await ExecuteJavascriptWithResult(String.Format(Trim(<!--$("input:hidden[name='{0}']").length-->), inputName), token)
                 If Not cnt.Equals("1") OrElse orgvalue.Equals("undefined") Then Exit Do
             Loop
 
             ' Every level except l2 gets an extra second before the item is clicked again.
-            If zipcode <> "l2" Then
+            If inputName <> "l2" Then
                 Await Task.Delay(1000)
             End If
             Await ExecuteJavascriptWithResult(String.Format(<!--$("#{0}").find(":textEquals('{1}')").click()-->.Value, id, title.EscapeTextBox), token)
