@@ -72,10 +72,8 @@ Namespace NavigationAsync
             htmlToText.HmtlString = html
             htmlToText.convert()
 
-            Dim newText As String = htmlToText.ConvertedHtml
-
             'Many advertisements HEAVILY use the ' symbol which must be escaped
-            Return newText.Replace("'", "\'")
+            Return htmlToText.ConvertedHtml.Replace("'", "\'")
 
         End Function
         Public Function JSonToObject(Of T)(jsonString As String) As T
@@ -331,15 +329,13 @@ Namespace NavigationAsync
             Return Await _webview.ExecuteJavascriptWithResult(script, _cancelToken)
         End Function
         Public Async Function ExecuteJavascriptWithResult(script As String, token As CancellationToken) As Task(Of String)
-            Dim str As String = Await _webview.ExecuteJavascriptWithResult(script, token)
-            Return str
+            Return Await _webview.ExecuteJavascriptWithResult(script, token)
         End Function
         Public Async Function ExecuteJavascriptWithResult(script As String, avoidUndefined As Boolean) As Task(Of String)
             Return Await _webview.ExecuteJavascriptWithResult(script, avoidUndefined, _cancelToken)
         End Function
         Public Async Function ExecuteJavascriptWithResult(script As String, avoidUndefined As Boolean, token As CancellationToken) As Task(Of String)
-            Dim str As String = Await _webview.ExecuteJavascriptWithResult(script, avoidUndefined, token)
-            Return str
+            Return Await _webview.ExecuteJavascriptWithResult(script, avoidUndefined, token)
         End Function
         Private Async Function JavaScriptFunctionExists(functionString As String, token As CancellationToken) As Task(Of Boolean)
             Dim jsString As String = String.Format("typeof {0}== 'function'", functionString)

@@ -42,23 +42,17 @@ Namespace NavigationAsyncNative
         End Sub
 
         Shared Function CreateSelectorNative(id As String) As String
-            Dim attr As String = "document.querySelector(""#{0}"")"
-
-            Return String.Format(attr, id)
+            Return String.Format("document.querySelector(""#{0}"")", id)
         End Function
 
         Shared Function CreateSelectorNative(element As String, attributeName As String, attributeValue As String) As String
-            Dim attr As String = "document.querySelector(""{0}[{1}='{2}']"")"
-
-            Return String.Format(attr, {element, attributeName, attributeValue})
+            Return String.Format("document.querySelector(""{0}[{1}='{2}']"")", {element, attributeName, attributeValue})
         End Function
 
         Shared Function CreateSelectorNative(element As String, attributeName As String, attributeValue As String, index As Integer) As String
             ' For example, ("input", "name", "q", 2) gives
             ' document.querySelectorAll("input[name='q']")[2].
-            Dim attr As String = "document.querySelectorAll(""{0}[{1}='{2}']"")[{3}]"
-
-            Return String.Format(attr, {element, attributeName, attributeValue, index.ToString})
+            Return String.Format("document.querySelectorAll(""{0}[{1}='{2}']"")[{3}]", {element, attributeName, attributeValue, index.ToString})
         End Function
 
         Public Shadows Sub CleanTemporaryImages()
@@ -204,8 +198,7 @@ if(ell === undefined || ell === null){
             End If
 
 
-            Dim trig As String = String.Format("{0}.dispatchEvent(evt);", selector)
-            Await _webview.ExecuteJavascriptWithResult(trig, token)
+            Await _webview.ExecuteJavascriptWithResult(String.Format("{0}.dispatchEvent(evt);", selector), token)
 
             Return True
 
@@ -310,9 +303,7 @@ if(ell === undefined || ell === null){
 
 "
 
-            Dim ending As String = String.Format("ContainsAttribute('{0}','{1}','{2}');", selector, attribute, text)
-
-            js += ending
+            js += String.Format("ContainsAttribute('{0}','{1}','{2}');", selector, attribute, text)
 
             ' Returns the first attribute value that contains text, ignoring case. It returns "0"
             ' when nothing matches or the script throws, for example when an element lacks the
@@ -361,9 +352,7 @@ if(ell === undefined || ell === null){
 
 #Region " ------Keyboard selectbox selection trigger ------ "
 
-            Dim setBox As String = $"{selector}.value = '{value}';"
-
-            Await _webview.ExecuteJavascriptWithResult(setBox, token)
+            Await _webview.ExecuteJavascriptWithResult($"{selector}.value = '{value}';", token)
 
             Await DispatchEventNative(selector, token)
 

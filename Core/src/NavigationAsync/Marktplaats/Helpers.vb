@@ -277,8 +277,7 @@ if(element){
             Dim s = String.Format("typeof {0}== 'function'", functionString)
             Dim r As Boolean
             Try
-                Dim result = Await ExecuteJavascriptWithResult(s, token)
-                Dim resultString As String = result
+                Dim resultString As String = Await ExecuteJavascriptWithResult(s, token)
                 ' Any result other than "undefined" or "False" counts as a function; script errors
                 ' count as absent.
                 If Not resultString.Equals("undefined") AndAlso
@@ -304,8 +303,7 @@ if(element){
             Dim search As String = Trim(<!-- $("#{0}").find(":textEquals('{1}')")-->)
             search = String.Format(search, id, title.EscapeTextBox)
 
-            Dim r = Await ExecuteJavascriptWithResult(search & ".attr('data-val')", token)
-            Dim orgvalue As String = r
+            Dim orgvalue As String = Await ExecuteJavascriptWithResult(search & ".attr('data-val')", token)
             Await ExecuteJavascriptWithResult(search & ".click()", token)
             Dim newvalue As String = Await ExecuteJavascriptWithResult(String.Format(Trim(<!--$("input:hidden[name='{0}']").val()-->), inputName), token)
             ' Polls until the hidden input holds the data-val read before the click. It stops
