@@ -202,7 +202,7 @@ if(columns.length > 0){
                 Throw New Exception("No search box, this shouldn't happen")
             End If
 
-            If Not outerhtml.ToString.Contains("input") Then
+            If Not outerhtml.Contains("input") Then
                 _log.Error("No search box")
                 Throw New Exception("No search box")
             End If
