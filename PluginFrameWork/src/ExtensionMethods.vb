@@ -144,8 +144,7 @@ Public Module ExtensionMethods
     Public Function CancelAfter(Of T)(callback As Func(Of Threading.CancellationToken, Threading.Tasks.Task(Of T)), timeout As TimeSpan, token As Threading.CancellationToken) As Threading.Tasks.Task(Of T)
         ' The timer starts before the callback runs, so time spent inside the callback counts
         ' toward the timeout.
-        Dim forciblyCancel As Threading.CancellationToken = CreateChild(token, timeout)
-        Return callback(forciblyCancel)
+        Return callback(CreateChild(token, timeout))
     End Function
 
     <Extension()> _

@@ -99,8 +99,7 @@ Public Class HtmlHelper
     ''' reference, so "é" becomes "&amp;#233;" and the output is plain ASCII.
     ''' </summary>
     Public Shared Function HtmlEncode(ByVal value As String) As String
-        Dim encode = System.Web.HttpUtility.HtmlEncode(value)
-        Dim chars As Char() = encode.ToCharArray()
+        Dim chars As Char() = System.Web.HttpUtility.HtmlEncode(value).ToCharArray()
         Dim builder As System.Text.StringBuilder = New System.Text.StringBuilder()
 
         For Each element As Char In chars

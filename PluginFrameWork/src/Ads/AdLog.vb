@@ -35,8 +35,7 @@ Namespace Ads
         ''' placement time from the content, and Id, PlaceLogId and TraceLogId stay zero.
         ''' </summary>
         Public Shared Function CreateNew(content As GroupContents, status As Boolean, message As String) As AdLog
-            Dim result As New AdLog With {.GroupName = content.GroupId, .Header = content.Category.Header, .Name = content.Category.Name, .Template = content.Template.Title, .Plugin = content.Category.Plugin, .Status = status, .Message = message, .Placed = content.LastPlaced, .LorvimexGroupId = content.GroupId, .AdId = content.Id}
-            Return result
+            Return New AdLog With {.GroupName = content.GroupId, .Header = content.Category.Header, .Name = content.Category.Name, .Template = content.Template.Title, .Plugin = content.Category.Plugin, .Status = status, .Message = message, .Placed = content.LastPlaced, .LorvimexGroupId = content.GroupId, .AdId = content.Id}
         End Function
     End Class
 End Namespace

@@ -10,8 +10,7 @@ Namespace Ads
         ''' The new item is linked to this group only through GroupId. It is not added to Content.
         ''' </summary>
         Public Function CreateContentItem() As GroupContents
-            Dim result As New GroupContents With {.GroupId = Me.Id}
-            Return result
+            Return New GroupContents With {.GroupId = Me.Id}
         End Function
     End Class
 

@@ -57,8 +57,7 @@ Namespace Ads
         End Property
 
         Public Overrides Function Equals(obj As Object) As Boolean
-            Dim objHashCode As Integer = obj.GetHashCode
-            Return objHashCode.Equals(Me.Id.GetHashCode)
+            Return obj.GetHashCode.Equals(Me.Id.GetHashCode)
         End Function
 
         ''' <summary>
