@@ -41,8 +41,8 @@ Partial Public Class Mainform
 
                     Dim download = updateInfo.FutureReleaseEntry.Version 'Deze versie willen we hebben
 
-                    Await mgr.DownloadReleases(updateInfo.ReleasesToApply, AddressOf ke)
-                    Await mgr.ApplyReleases(updateInfo, AddressOf kg)
+                    Await mgr.DownloadReleases(updateInfo.ReleasesToApply, AddressOf DownloadReleasesProgress)
+                    Await mgr.ApplyReleases(updateInfo, AddressOf ApplyReleasesProgress)
 
                     Await mgr.CreateUninstallerRegistryEntry()
                     Dim notes = rp.GetReleaseNotes(updateInfo.PackageDirectory)

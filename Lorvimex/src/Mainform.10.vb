@@ -210,7 +210,7 @@ Partial Public Class Mainform
 
                     ' Only the Value text of this comment object is used, appended to the hint
                     ' below.
-                    Dim aa = New XComment(vbCrLf &
+                    Dim attributeSteps = New XComment(vbCrLf &
                         "1: Selecteer de plugin." & vbCrLf &
                         "2: Klik toevoegen (blauwe +)." & vbCrLf &
                         "3: Selecteer het Kenmerk uit drop down menu en kies de Waarde." & vbCrLf &
@@ -220,7 +220,7 @@ Partial Public Class Mainform
                         "Vul een Titel in, wijzig de Conditie, Prijs, Levering en Prijstype." & vbCrLf &
                         "Voeg een Advertentietekst toe." & vbCrLf &
                         "Voeg plaatjes toe door op 'Geen afbeelding' te klikken en selecteer een plaatje." & vbCrLf &
-                        "Wanneer de gekozen rubriek kenmerken heeft, voeg die toe:" & vbCrLf & aa.Value
+                        "Wanneer de gekozen rubriek kenmerken heeft, voeg die toe:" & vbCrLf & attributeSteps.Value
 
                     textSize = TextRenderer.MeasureText(Wizard.Properties.Text, font)
                     Wizard.Properties.Offset = New Point(pos.X + textSize.Width \ 2 + 50, pos.Y + 30 + 100)

@@ -85,10 +85,10 @@ Partial Public Class Mainform
             ' Injects the GetUserId helper into the page so the next call can invoke it by name.
             Await Browser2.ExecuteJavascriptWithResult(Core.NavigationAsync.Marktplaats.Helpers.GetUserId(), True, CancelToken.Token)
 
-            Dim userId2 = Await Browser2.ExecuteJavascriptWithResult("GetUserId()", True, CancelToken.Token)
+            Dim userId = Await Browser2.ExecuteJavascriptWithResult("GetUserId()", True, CancelToken.Token)
             ' A user id of "0" ends the setup here, before views, templates or scheduled tasks are
             ' touched.
-            If userId2.Equals("0") Then Return False 'we probably still have to login
+            If userId.Equals("0") Then Return False 'we probably still have to login
 
 
             SetVisiblePage(BrowserTabStrip, False)

@@ -208,7 +208,7 @@ Public Class LayoutManager
     Private Shared _grids As New Dictionary(Of GridView, MemoryStream)
 
     Public Shared Sub LoadGrid(view As GridView, setting As String)
-        Dim str As Stream
+        Dim storedLayout As Stream
         ' The snapshot must be taken before RestoreLayoutFromStream below, or the saved
         ' default would be the stored layout instead of the designed one.
         If Not _grids.ContainsKey(view) Then
@@ -217,9 +217,9 @@ Public Class LayoutManager
             _grids.Add(view, stream)
         End If
 
-        str = Engine.Database.DatabaseController.GetSetting(setting, "", False).ToStream
+        storedLayout = Engine.Database.DatabaseController.GetSetting(setting, "", False).ToStream
         ' An empty setting gives an empty stream, and the view keeps its current layout.
-        If str.Length > 0 Then
+        If storedLayout.Length > 0 Then
             ' Stored layouts saved under another LayoutVersion are refused, so a layout from
             ' an older column set is not applied.
             Dim handler = Sub(sender As Object, e As LayoutAllowEventArgs)
@@ -230,11 +230,11 @@ Public Class LayoutManager
                               End If
                           End Sub
             AddHandler view.BeforeLoadLayout, handler
-            view.RestoreLayoutFromStream(str)
+            view.RestoreLayoutFromStream(storedLayout)
             ' Removing the handler keeps the version check limited to this one load.
             RemoveHandler view.BeforeLoadLayout, handler
         End If
-        str.Dispose()
+        storedLayout.Dispose()
     End Sub
 
     Public Shared Sub SaveGrid(view As GridView, setting As String)
@@ -307,11 +307,11 @@ Public Module DevexpressExtensionMethods
 
     <Extension()>
     Public Function ReadAllText(zip As ZipFile, filename As String) As String
-        Dim zp As ZipEntry = zip.GetEntry(filename)
+        Dim entry As ZipEntry = zip.GetEntry(filename)
         Dim result As String = ""
         ' Disposing the reader also closes the entry's input stream.
-        Using st As StreamReader = New StreamReader(zip.GetInputStream(zp))
-            result = st.ReadToEnd
+        Using reader As StreamReader = New StreamReader(zip.GetInputStream(entry))
+            result = reader.ReadToEnd
         End Using
         Return result
     End Function

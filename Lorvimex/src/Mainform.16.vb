@@ -58,12 +58,12 @@ Partial Public Class Mainform
         Invoke(New AsyncDelegate(Sub() RestoreStatusBar()))
     End Sub
 
-    ' Squirrel's progress callbacks while an update is checked for and downloaded.
-    Private Sub ke(progress As Integer)
+    ' Squirrel's progress callbacks while the releases are downloaded and applied.
+    Private Sub DownloadReleasesProgress(progress As Integer)
         UpdateCheckProgress(progress)
     End Sub
 
-    Private Sub kg(progress As Integer)
+    Private Sub ApplyReleasesProgress(progress As Integer)
         UpdateDownloadProgress(progress)
     End Sub
 

@@ -164,21 +164,21 @@ Partial Public Class Mainform
             ' Accounts of one plugin must therefore be next to each other, or that plugin gets a
             ' second group.
             If entry.pluginName.Equals(previousPluginName) = False Then
-                Dim cat1 = New GalleryItemGroup
-                cat1.Caption = entry.pluginName
+                Dim pluginGroup = New GalleryItemGroup
+                pluginGroup.Caption = entry.pluginName
                 previousPluginName = entry.pluginName
 
-                dropDownAccount.Gallery.Groups.Add(cat1)
+                dropDownAccount.Gallery.Groups.Add(pluginGroup)
 
                 ButtonState(Commands.CreateAd, True)
                 ButtonState(Commands.NavigateToAccount, True)
             End If
-            Dim item1 = New GalleryItem()
-            item1.Caption = entry.Name
-            item1.Tag = entry.account
+            Dim accountItem = New GalleryItem()
+            accountItem.Caption = entry.Name
+            accountItem.Tag = entry.account
             ' The last group is always the one for this entry's plugin, created above or by an
             ' earlier entry.
-            dropDownAccount.Gallery.Groups.Item(dropDownAccount.Gallery.Groups.Count - 1).Items.Add(item1)
+            dropDownAccount.Gallery.Groups.Item(dropDownAccount.Gallery.Groups.Count - 1).Items.Add(accountItem)
         Next
 
         'if it is just loaded

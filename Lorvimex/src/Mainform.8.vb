@@ -32,15 +32,15 @@ Partial Public Class Mainform
     Private Async Sub Mainform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' If the log database cannot be opened, its file is deleted. If it opens, it is unlocked
         ' when locked and then closed, so this check never leaves it open.
-        Dim ret = Database.DatabaseController.OpenDatabase(Database.DatabaseController.LorvimexLogDb)
-        If ret Is Nothing Then
+        Dim logConnection = Database.DatabaseController.OpenDatabase(Database.DatabaseController.LorvimexLogDb)
+        If logConnection Is Nothing Then
             File.Delete(DatabaseController.LorvimexLogDb)
         Else
-            If DatabaseController.IsLocked(ret) Then
-                DatabaseController.UnlockDatabase(ret)
+            If DatabaseController.IsLocked(logConnection) Then
+                DatabaseController.UnlockDatabase(logConnection)
             End If
-            ret.Close()
-            ret.Dispose()
+            logConnection.Close()
+            logConnection.Dispose()
         End If
         ' True asks for initial ownership of the named mutex, and createdMutex is set to whether
         ' this call created it or it already existed.
@@ -58,7 +58,7 @@ Partial Public Class Mainform
             End Try
         End If
 
-        Dim ff As Engine.Chromium.CefBrowser
+        Dim defaultView As Engine.Chromium.CefBrowser
         Try
             Engine.Chromium.ChromiumEngine.Init()
         Catch ex As InvalidOperationException
@@ -76,18 +76,18 @@ Partial Public Class Mainform
         End Try
         ' The view is created after the engine has been initialised, because creating it depends
         ' on that.
-        ff = Await Engine.Chromium.ChromiumEngine.CreateView("default")
-        RecreateView(ff, False)
+        defaultView = Await Engine.Chromium.ChromiumEngine.CreateView("default")
+        RecreateView(defaultView, False)
 
 
         Text = Text & " versie : " & GetApplicationVersion(False)
         InitSkinGallery()
         UserLookAndFeel.Default.SetSkinStyle("Office 2016 Colorful")
-        Dim tee = New List(Of Language) From {
+        Dim languages = New List(Of Language) From {
             New Language("English", "en"),
             New Language("Nederlands", "nl")
         }
-        For Each lanugage As Language In tee
+        For Each lanugage As Language In languages
             cmbLanguage.Properties.Items.Add(lanugage)
         Next
 
@@ -168,10 +168,10 @@ Partial Public Class Mainform
                                 navBarControl.BeginUpdate()
                                 ' First requires the navigation bar to have at least one group,
                                 ' and it throws otherwise.
-                                Dim hhh = navBarControl.Groups.First
+                                Dim firstGroup = navBarControl.Groups.First
                                 Dim NavBar = New NavBarItem(attr.Name)
                                 navBarControl.Items.Add(NavBar)
-                                hhh.ItemLinks.Add(NavBar)
+                                firstGroup.ItemLinks.Add(NavBar)
                                 NavBar.Visible = True
                                 NavBar.LargeImage = large
                                 NavBar.SmallImage = small
@@ -265,10 +265,10 @@ Partial Public Class Mainform
         ' The language is taken from clipboard text first. Failing that, it comes from the first
         ' two letters of the current culture, so "nl-NL" gives "nl". SingleOrDefault leaves
         ' nothing selected when neither matches.
-        cmbLanguage.SelectedItem = tee.Where(Function(x) x.Code = Clipboard.GetText()).SingleOrDefault()
+        cmbLanguage.SelectedItem = languages.Where(Function(x) x.Code = Clipboard.GetText()).SingleOrDefault()
 
         If cmbLanguage.SelectedItem Is Nothing Then
-            cmbLanguage.SelectedItem = tee.Where(Function(x) x.Code = Threading.Thread.CurrentThread.CurrentCulture.Name.Substring(0, 2)).SingleOrDefault()
+            cmbLanguage.SelectedItem = languages.Where(Function(x) x.Code = Threading.Thread.CurrentThread.CurrentCulture.Name.Substring(0, 2)).SingleOrDefault()
         End If
 
         Dim debugMode = False

@@ -89,9 +89,9 @@ Partial Public Class NewTemplate
         ' last name takes its old place.
         Dim index As Integer = pluginNames.FindIndex(Function(x) x = "Marktplaats")
 
-        Dim ie = pluginNames(index)
+        Dim marktplaatsName = pluginNames(index)
         pluginNames(index) = pluginNames(pluginNames.Count - 1)
-        pluginNames(pluginNames.Count - 1) = ie
+        pluginNames(pluginNames.Count - 1) = marktplaatsName
 
         FeaturePlugin.Properties.Items.Clear()
         FeaturePlugin.Properties.Items.AddRange((From x In pluginNames Select x).ToList)

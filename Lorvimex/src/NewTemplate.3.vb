@@ -98,12 +98,12 @@ Partial Public Class NewTemplate
             Return (0).ToString("n2", CultureInfo.CurrentCulture)
         Else
             Dim ciCurr = CultureInfo.CurrentCulture
-            Dim ciNZ = CultureInfo.InvariantCulture
+            Dim ciInvariant = CultureInfo.InvariantCulture
             If fromDatabase Then
-                Dim db = Double.Parse(value, ciNZ)
+                Dim db = Double.Parse(value, ciInvariant)
                 Return db.ToString("n2", ciCurr)
             Else
-                Return Double.Parse(value, ciCurr).ToString("n2", ciNZ)
+                Return Double.Parse(value, ciCurr).ToString("n2", ciInvariant)
             End If
         End If
     End Function

@@ -177,11 +177,11 @@ Partial Public Class NewTemplate
         Dim rowSelected As Integer = view.GetSelectedRows().First
         ' Column order matters: column 0 is the feature name, column 1 the category name, column 2
         ' the plugin passed to the storage.
-        Dim x = view.GetRowCellValue(rowSelected, view.Columns(0))
-        Dim y = view.GetRowCellValue(rowSelected, view.Columns(1))
+        Dim featureName = view.GetRowCellValue(rowSelected, view.Columns(0))
+        Dim categoryName = view.GetRowCellValue(rowSelected, view.Columns(1))
         Dim provider = view.GetRowCellValue(rowSelected, view.Columns(2))
         Dim row = view.SelectedRow(Of PluginFeatureValue)
-        Dim category = template.PluginCategories.FirstOrDefault(Function(a) a.Name = CStr(y))
+        Dim category = template.PluginCategories.FirstOrDefault(Function(a) a.Name = CStr(categoryName))
         Dim edit As ComboBoxEdit = view.ActiveEditor
         Dim template1 = GuiToTemplateSingle(template)
 
@@ -191,7 +191,7 @@ Partial Public Class NewTemplate
         ' Dropdown items are filled only when the template has a category with that name. The list
         ' comes from the plugin's stored categories.
         If Not category Is Nothing Then
-            Dim c = categorieen.First(Function(a) a.Name = CStr(y))
+            Dim c = categorieen.First(Function(a) a.Name = CStr(categoryName))
 
             If view.FocusedColumn.FieldName = "Name" Then
                 edit.Properties.Items.Clear()
@@ -202,7 +202,7 @@ Partial Public Class NewTemplate
                 edit.Properties.Items.Clear()
                 Try
                     ' If no feature matches column 0, the value list stays empty.
-                    Dim value = c.Features.First(Function(a) a.Name = CStr(x)).Values?.ToList
+                    Dim value = c.Features.First(Function(a) a.Name = CStr(featureName)).Values?.ToList
                     edit.Properties.Items.AddRange(value)
                 Catch ex As Exception
 
@@ -233,20 +233,20 @@ Partial Public Class NewTemplate
             ' breaks because reading Description.Text drops tags. Items a, b, c give "%BR%%BR%
             ' *a%BR%", "    *b%BR%", "    *c%BR%%BR%". A single item takes the first branch only,
             ' so it gets no trailing blank line.
-            Dim ns As HtmlNodeCollection = document.DocumentNode.SelectNodes("//li")
-            If Not ns Is Nothing Then
-                For i As Integer = 0 To ns.Count - 1
+            Dim listItems As HtmlNodeCollection = document.DocumentNode.SelectNodes("//li")
+            If Not listItems Is Nothing Then
+                For i As Integer = 0 To listItems.Count - 1
                     Dim newHtml As String = ""
-                    Dim ul As HtmlNode = ns(i)
+                    Dim listItem As HtmlNode = listItems(i)
                     If i = 0 Then
-                        newHtml = "%BR%%BR%    *" & ul.InnerText & "%BR%"
-                    ElseIf i = ns.Count - 1 Then
-                        newHtml = "    *" & ul.InnerText & "%BR%%BR%"
+                        newHtml = "%BR%%BR%    *" & listItem.InnerText & "%BR%"
+                    ElseIf i = listItems.Count - 1 Then
+                        newHtml = "    *" & listItem.InnerText & "%BR%%BR%"
                     Else
-                        newHtml = "    *" & ul.InnerText & "%BR%"
+                        newHtml = "    *" & listItem.InnerText & "%BR%"
                     End If
                     Dim newHtmlNode As HtmlNode = HtmlNode.CreateNode(newHtml)
-                    ul.ParentNode.ReplaceChild(newHtmlNode, ul)
+                    listItem.ParentNode.ReplaceChild(newHtmlNode, listItem)
                 Next
             End If
             Description.HtmlText = document.DocumentNode.WriteTo

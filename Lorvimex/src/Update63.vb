@@ -147,12 +147,12 @@ DELETE FROM ADS WHERE HIDDEN = 0;
       If Not entries.Any Then
         Try
           Directory.Delete(dir)
-        Catch generatedExceptionName As UnauthorizedAccessException
-        Catch generatedExceptionName As DirectoryNotFoundException
+        Catch ex As UnauthorizedAccessException
+        Catch ex As DirectoryNotFoundException
         End Try
 
       End If
-    Catch generatedExceptionName As UnauthorizedAccessException
+    Catch ex As UnauthorizedAccessException
     End Try
   End Sub
 

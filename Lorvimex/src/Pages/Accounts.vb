@@ -117,7 +117,7 @@ Public Class Accounts
             newItem.Name = "New account"
             ' Each clash adds one more prefix: "New account", then "Copy of New account", then
             ' "Copy of Copy of New account".
-            While (_allAccountsBinded.ToList().Exists(Function(group) group.Name.Equals(newItem.Name)))
+            While (_allAccountsBinded.ToList().Exists(Function(account) account.Name.Equals(newItem.Name)))
                 newItem.Name = "Copy of " + newItem.Name
                 newItem.Password = "temp"
             End While

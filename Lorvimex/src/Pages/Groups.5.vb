@@ -49,9 +49,9 @@ Partial Public Class Groups
 			Mainform.SetVisiblePage(Mainform.BrowserTabStrip, True)
 			Mainform.CancelToken = New CancellationTokenSource()
 			Runner.CancelToken = Mainform.CancelToken.Token
-			Dim ib As IWebView = Mainform.Browser2
+			Dim browser As IWebView = Mainform.Browser2
 			Dim groupsToDelete As List(Of Ads.Group) = Me.GetSelectedGroups
-			Await Runner.DeleteContent(New Progress(Of IWebView)(AddressOf ReplaceBrowser), Me.GetSelectedGroups.SelectMany(Function(group) group.Contents).ToList(), (New IWebView() {ib}).ToList(), New Progress(Of ContentResult)(AddressOf jc), Mainform.CancelToken.Token)
+			Await Runner.DeleteContent(New Progress(Of IWebView)(AddressOf ReplaceBrowser), Me.GetSelectedGroups.SelectMany(Function(group) group.Contents).ToList(), (New IWebView() {browser}).ToList(), New Progress(Of ContentResult)(AddressOf DeleteGroupProgress), Mainform.CancelToken.Token)
 		Catch ex As Exception
 			MsgBox(ex.Message)
 		Finally
@@ -79,7 +79,7 @@ Partial Public Class Groups
 		End If
 
 
-		Dim contentResult = Await PlaceGroup(contentToPlay, New Progress(Of ContentResult)(AddressOf jd))
+		Dim contentResult = Await PlaceGroup(contentToPlay, New Progress(Of ContentResult)(AddressOf PlayGroupProgress))
 
 		If Mainform.DebugMode = False Then
 			Mainform.CloseSplash()
@@ -173,7 +173,7 @@ Partial Public Class Groups
 	''' the final report drops it from both lists and adds a log row. Removing an id that is absent
 	''' does nothing, and a duplicated id loses only one copy per call.
 	''' </summary>
-	Private Sub jc(e As ContentResult)
+	Private Sub DeleteGroupProgress(e As ContentResult)
 		Me.gridViewContents.LayoutChanged()
 		If e.Starting Then
 			_adsPendingIds.Remove(e.Content.Id)
@@ -184,7 +184,7 @@ Partial Public Class Groups
 			_adLog?.Add(AdLog.CreateNew(e.Content, e.Result, e.Reason))
 		End If
 	End Sub
-	Private Sub jd(e As ContentResult)
+	Private Sub PlayGroupProgress(e As ContentResult)
 		Me.gridViewContents.LayoutChanged()
 		If e.Starting Then
 			_adsPendingIds.Remove(e.Content.Id)

@@ -211,9 +211,9 @@ Namespace Pages
 
                     ' A copy is taken so that tabs can be removed without changing the collection
                     ' being looped over.
-                    Dim l As List(Of DevExpress.XtraTab.XtraTabPage) = Mainform.BrowserTabStrip.TabPages.ToList
+                    Dim tabPages As List(Of DevExpress.XtraTab.XtraTabPage) = Mainform.BrowserTabStrip.TabPages.ToList
 
-                    For Each tb In l
+                    For Each tb In tabPages
 
                         Try
 

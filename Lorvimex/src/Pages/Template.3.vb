@@ -319,9 +319,9 @@ Partial Public Class Template
     Private Sub PictureBox_MouseUp(sender As Object, e As MouseEventArgs)
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             If sender.image Is Nothing = False Then
-                Dim sform = New PicturePreview
-                sform.PictureEdit1.Image = sender.Image
-                sform.ShowDialog()
+                Dim preview = New PicturePreview
+                preview.PictureEdit1.Image = sender.Image
+                preview.ShowDialog()
             End If
 
         End If

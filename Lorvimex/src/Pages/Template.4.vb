@@ -88,11 +88,11 @@ Partial Public Class Template
 #Disable Warning BC42016
             Try
                 Me.gridTemplatesView.UnselectRow(Me.gridTemplatesView.FocusedRowHandle)
-                Dim testTemplate121 As Ads.Template = Me.AllTemplatesBinded.FirstOrDefault(Function(x) x.Id = selectedTemplateId)
+                Dim selectedTemplate As Ads.Template = Me.AllTemplatesBinded.FirstOrDefault(Function(x) x.Id = selectedTemplateId)
                 ' The string variable is reused to hold the row index found in the bound list,
                 ' which is why the BC42016 conversion warning is disabled around this block. An id
                 ' with no matching template gives an index of -1.
-                selectedTemplateId = Me.AllTemplatesBinded.IndexOf(testTemplate121)
+                selectedTemplateId = Me.AllTemplatesBinded.IndexOf(selectedTemplate)
                 Me.gridTemplatesView.SelectRow(Me.gridTemplatesView.GetRowHandle(selectedTemplateId))
                 Me.gridTemplatesView.FocusedRowHandle = Me.gridTemplatesView.GetRowHandle(selectedTemplateId)
                 Await ShowSelectedTemplate()

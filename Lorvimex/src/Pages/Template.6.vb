@@ -164,7 +164,7 @@ Partial Public Class Template
                         Dim group = Engine.Database.DatabaseController.GetGroups.FirstOrDefault(Function(c) c.Name = "auto_generated_lorvimex_group")
                         Dim content = Engine.Database.DatabaseController.GetGroupContent(group, True)
 
-                        Dim progressS = New Progress(Of ContentResult)(AddressOf contentResultCallback)
+                        Dim progress = New Progress(Of ContentResult)(AddressOf contentResultCallback)
 
                         If Not Mainform.DebugMode Then
                             Mainform.SetVisiblePage(Me, True)
@@ -174,7 +174,7 @@ Partial Public Class Template
                         End If
 
                         Await Task.Delay(10000)
-                        Dim result = Await Groups.PlaceGroup(content, progressS)
+                        Dim result = Await Groups.PlaceGroup(content, progress)
 
                         If Not Mainform.DebugMode Then
                             Mainform.CloseSplash()
