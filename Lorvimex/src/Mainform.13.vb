@@ -66,7 +66,7 @@ Partial Public Class Mainform
         Return True
     End Function
 
-    Private Async Sub BarButtonItem11_ItemClick(sender As Object, e As ItemClickEventArgs) Handles iSynchronizeGroupItems.ItemClick
+    Private Async Sub iSynchronizeGroupItems_ItemClick(sender As Object, e As ItemClickEventArgs) Handles iSynchronizeGroupItems.ItemClick
         Await ButtonClicked(Commands.SynchronizeGroupItemsDifferential)
     End Sub
 

@@ -25,7 +25,7 @@ Partial Public Class Mainform
 
     End Sub
 
-    Private Async Sub iAbout_ItemClick(sender As Object, e As ItemClickEventArgs) Handles Help.ItemClick, btnHelp.ItemClick
+    Private Async Sub HelpPage_ItemClick(sender As Object, e As ItemClickEventArgs) Handles Help.ItemClick, btnHelp.ItemClick
         Await ButtonClicked(Commands.HelpPage)
     End Sub
 

@@ -313,7 +313,7 @@ Partial Public Class Mainform
     End Function
 
 
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Mainform_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' A close from Task Manager is always refused.
         If e.CloseReason = CloseReason.TaskManagerClosing Then
             e.Cancel = True

@@ -384,7 +384,7 @@ Imports PluginFrameWork
         SaveList()
     End Sub
 
-    Private Sub SimpleButton2_Click(sender As Object, e As EventArgs) Handles BtnRemoveSelectedAds.Click
+    Private Sub BtnRemoveSelectedAds_Click(sender As Object, e As EventArgs) Handles BtnRemoveSelectedAds.Click
         Dim results As List(Of MarktplaatsImporter.IdTitle) = GridView1.SelectedRows(Of MarktplaatsImporter.IdTitle)()
         For Each val As MarktplaatsImporter.IdTitle In results
             _adList.Remove(val)

@@ -93,7 +93,7 @@ Partial Public Class NewTemplate
         pb.Image = Nothing
     End Sub
 
-    Private Sub RichEditControl1_EmptyDocumentCreated(sender As Object, e As EventArgs) Handles Description.EmptyDocumentCreated
+    Private Sub Description_EmptyDocumentCreated(sender As Object, e As EventArgs) Handles Description.EmptyDocumentCreated
         ' Every new empty description starts with this paragraph spacing.
         Description.Document.DefaultParagraphProperties.SpacingAfter = 50
     End Sub
