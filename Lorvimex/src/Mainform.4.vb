@@ -118,9 +118,8 @@ Partial Public Class Mainform
     Private Sub txtRetries_LostFocus(sender As System.Object, e As System.EventArgs) Handles txtRetries.LostFocus
         Dim OldNumber As Integer
         If Integer.TryParse(txtRetries.Text, OldNumber) Then
-            Dim Test As String = txtRetries.Text
             Dim NewNumber As Integer = 0
-            If Integer.TryParse(Test, NewNumber) Then
+            If Integer.TryParse(txtRetries.Text, NewNumber) Then
                 If OldNumber < txtRetries.Text Then
                     txtRetries.Text = (OldNumber - 1).ToString
                 End If

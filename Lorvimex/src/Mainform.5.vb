@@ -121,8 +121,7 @@ Partial Public Class Mainform
 
         If result IsNot Nothing Then
             For Each backups In result.Where(Function(x) x.Key.Equals(databaseid))
-                Dim bf As List(Of Core.AutoBackup.BackupFile) = backups.ToList()
-                For Each x In bf
+                For Each x In backups.ToList()
                     If x.Upgrade Then
                         lstBackups.Items.Add(x.BackupDate.ToString("dd-MM-yyyy HH:mm:ss") & " (upgrade)")
                     ElseIf x.Protected Then

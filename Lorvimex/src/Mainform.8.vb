@@ -272,9 +272,8 @@ Partial Public Class Mainform
         End If
 
         Dim debugMode = False
-        Dim str = Environment.GetEnvironmentVariable("LorvimexDebugMode")
         ' Any non-empty value of LorvimexDebugMode shows the debugger button.
-        If Not String.IsNullOrEmpty(str) Then
+        If Not String.IsNullOrEmpty(Environment.GetEnvironmentVariable("LorvimexDebugMode")) Then
             debugMode = True
         End If
 

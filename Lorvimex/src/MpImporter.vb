@@ -336,8 +336,7 @@ Imports PluginFrameWork
     Private Sub XtraTabControl1_SelectedPageChanged(sender As Object, e As DevExpress.XtraTab.TabPageChangedEventArgs) _
         Handles XtraTabControl1.SelectedPageChanged
         BtnScrape.Enabled = False
-        Dim name As String = XtraTabControl1.SelectedTabPage.Name
-        Select Case name
+        Select Case XtraTabControl1.SelectedTabPage.Name
             Case "XtraTabPageAdList"
                 BtnScrape.Enabled = True
         End Select
@@ -355,8 +354,7 @@ Imports PluginFrameWork
     ''' </summary>
     Private Sub SaveList()
         Try
-            Dim json As String = JsonConvert.SerializeObject(_adList)
-            Database.DatabaseController.SavePluginSetting("scrapeList", "marktplaatsImporter", json)
+            Database.DatabaseController.SavePluginSetting("scrapeList", "marktplaatsImporter", JsonConvert.SerializeObject(_adList))
         Catch ex As Exception
         End Try
     End Sub
@@ -369,8 +367,7 @@ Imports PluginFrameWork
                 ' The user is only asked when the stored list has entries. After declining, the
                 ' list stays empty, and SaveList overwrites the stored list with it on dispose.
                 If list.Count > 0 Then
-                    Dim answer As DialogResult = MessageBox.Show(Me, "Er zijn nog ongescrapte advertenties uit een vorige sessie, wil je deze behouden?", "Opgelet", MessageBoxButtons.YesNo)
-                    If answer = DialogResult.Yes Then
+                    If MessageBox.Show(Me, "Er zijn nog ongescrapte advertenties uit een vorige sessie, wil je deze behouden?", "Opgelet", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                         _adList = list
                         RefreshAdData()
                     End If

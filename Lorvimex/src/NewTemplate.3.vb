@@ -100,8 +100,7 @@ Partial Public Class NewTemplate
             Dim ciCurr = CultureInfo.CurrentCulture
             Dim ciInvariant = CultureInfo.InvariantCulture
             If fromDatabase Then
-                Dim db = Double.Parse(value, ciInvariant)
-                Return db.ToString("n2", ciCurr)
+                Return Double.Parse(value, ciInvariant).ToString("n2", ciCurr)
             Else
                 Return Double.Parse(value, ciCurr).ToString("n2", ciInvariant)
             End If
@@ -186,8 +185,7 @@ Partial Public Class NewTemplate
                         template.PluginCategories.Remove(remove)
                     End If
 
-                    Dim pc As PluginCategory = JsonConvert.DeserializeObject(Of PluginCategory)(JsonConvert.SerializeObject(targetCategory))
-                    template.PluginCategories.Add(pc)
+                    template.PluginCategories.Add(JsonConvert.DeserializeObject(Of PluginCategory)(JsonConvert.SerializeObject(targetCategory)))
                 End If
             Else
                 Dim remove = template.PluginCategories.Where(

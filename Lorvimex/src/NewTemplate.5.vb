@@ -30,8 +30,7 @@ Partial Public Class NewTemplate
         If templateImage <> "" Then
             Try
                 Dim bmp As Bitmap
-                Dim file = Database.DatabaseController.GetImage(templateImage)
-                Using ms As New MemoryStream(file)
+                Using ms As New MemoryStream(Database.DatabaseController.GetImage(templateImage))
                     Using img As Image = Image.FromStream(ms)
                         ' Copied for the same reason: ms is disposed on the next lines.
                         bmp = New Bitmap(img)
@@ -89,8 +88,7 @@ Partial Public Class NewTemplate
     Private Sub Clear_Click(sender As Object, e As EventArgs)
         ' Relies on the same order pairing between ClearBoxes and PictureBoxes.
         Dim i = ClearBoxes.ToList().IndexOf(DirectCast(sender, SimpleButton))
-        Dim pb = PictureBoxes.ToList()(i)
-        pb.Image = Nothing
+        PictureBoxes.ToList()(i).Image = Nothing
     End Sub
 
     Private Sub Description_EmptyDocumentCreated(sender As Object, e As EventArgs) Handles Description.EmptyDocumentCreated

@@ -46,11 +46,10 @@ Public Class ScheduledTasks
                 dataDir = System.IO.Path.Combine(dataDir,Database.DatabaseController.GetCurrentProfile().Name)
 
                 '**Hier wordt ervan uitgegaan dat alle taken in de lorvimex root folder passen.
-                Dim allItems = ts.FindAllTasks(New Regex("."), True) _
+                Return ts.FindAllTasks(New Regex("."), True) _
                     .Where(Function(x) x.Folder.Path.Contains("Lorvimex") AndAlso x.Folder.Path.Contains(dataDir)) _
                     .Select(Function(x) x.Name).ToList _
                     .Count
-                Return allItems
 
             End Using
         Catch ex As Exception

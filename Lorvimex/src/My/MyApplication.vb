@@ -24,10 +24,9 @@ Partial Friend Class MyApplication
         AddHandler AppDomain.CurrentDomain.FirstChanceException,
             Sub(source As Object, e2 As FirstChanceExceptionEventArgs)
                 e2.Exception.GetHashCode()
-                Dim tmpEx = e2.Exception
                 ' Keep only the last 5
                 If allExceptions.Count > 4 Then allExceptions.Dequeue()
-                allExceptions.Enqueue(tmpEx)
+                allExceptions.Enqueue(e2.Exception)
             End Sub
     End Sub
     Private allExceptions As New Queue(Of Exception)
@@ -99,8 +98,7 @@ Partial Friend Class MyApplication
             If currentException.StackTrace.Contains("<ThrowAsync>") Then
                 ' This type of exceptions does not bubble up their wrapped inner exceptions
                 ' At least not the most recent ones
-                Dim msg As String = "Unknown async error found. Include last 5 exceptions"
-                errorLog.Append(msg)
+                errorLog.Append("Unknown async error found. Include last 5 exceptions")
                 ' For each queued exception only that exception and its first inner level are
                 ' written; the value returned by the second call is dropped.
                 For Each currExc As Exception In allExceptions

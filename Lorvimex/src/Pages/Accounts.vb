@@ -236,8 +236,7 @@ Public Class Accounts
             ' rejected when any account already uses it, unless it equals the cell's current
             ' value, so re-picking the same site passes.
             If (Database.DatabaseController.GetAccounts(0).Any(Function(x) x.Plugin.Equals(e.Value)) AndAlso (Not e.Value.Equals(GridViewAccounts.FocusedValue))) Then
-                Dim errormsg As String = "U kan maar 1 account per profiel per site gebruiken." & vbCrLf & "Dus maar 1 Marktplaats account, 1 2dehands account etc." & vbCrLf & "Heeft u toch meerdere accounts, zet deze dan in een ander profiel."
-                e.ErrorText = errormsg
+                e.ErrorText = "U kan maar 1 account per profiel per site gebruiken." & vbCrLf & "Dus maar 1 Marktplaats account, 1 2dehands account etc." & vbCrLf & "Heeft u toch meerdere accounts, zet deze dan in een ander profiel."
                 e.Valid = False
             Else
                 ' Runs before the new site is written to the row, so FocusedValue is still the old

@@ -266,8 +266,7 @@ Partial Public Class Groups
             If Not String.IsNullOrEmpty(exportPath) Then
                 ' The comparison ignores case. Any extension other than .CSV, including
                 ' .lorvimexGroup, gets the indented JSON export with the version wrapper.
-                Dim ext As String = Path.GetExtension(exportPath).ToUpper
-                If ext = ".CSV" Then
+                If Path.GetExtension(exportPath).ToUpper = ".CSV" Then
                     ' The CSV holds only the groups. The "1.0" version wrapper goes only into the
                     ' JSON file.
                     csv = New CsvExport(Of PluginFrameWork.Ads.Group)(exportGroups).Export()

@@ -44,8 +44,7 @@ Partial Public Class Groups
                 json = ReadFromFile(filename)
                 Try
                     Dim exportGroup As ExportGroupFile
-                    Dim ext As String = Path.GetExtension(filename).ToUpper
-                    Select Case ext
+                    Select Case Path.GetExtension(filename).ToUpper
                         Case ".CSV"
                             Dim groupImport As New CsvImport(Of Group)
                             exportGroup = New ExportGroupFile("1.0", groupImport.Import(json))

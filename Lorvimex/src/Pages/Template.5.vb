@@ -87,8 +87,7 @@ Partial Public Class Template
         cmbPrice.SelectedIndex = selected.PriceOption
 
         'Vorschau
-        Dim src = CreateHtml(selected.Description)
-        PreviewBrowser.DocumentText = src
+        PreviewBrowser.DocumentText = CreateHtml(selected.Description)
 
         'Bilder holen
         _picLoader = Task.Run(Sub()
