@@ -530,7 +530,7 @@ Partial Public Class Mainform
             result = args.Trim()
         Else
             Dim parameters As NameValueCollection = HttpUtility.ParseQueryString(String.Empty)
-            parameters("commandline") = args.ToString.Trim
+            parameters("commandline") = args.Trim
             result = parameters.ToString()
         End If
         Return result

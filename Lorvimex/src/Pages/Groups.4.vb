@@ -207,7 +207,7 @@ Partial Public Class Groups
 
     Private Sub gridViewContents_RowClick(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowClickEventArgs) Handles gridViewContents.RowClick
         ' A double-click reaches RowClick with Clicks of 2. A single click does nothing.
-        If DirectCast(e, System.Windows.Forms.MouseEventArgs).Clicks >= 2 Then
+        If e.Clicks >= 2 Then
             Dim template As PluginFrameWork.Ads.Template = gridViewContents.SelectedRow(Of GroupContents).Template
             If template IsNot Nothing Then
                 Mainform.SetVisiblePage(Mainform.Template1, False)

@@ -95,7 +95,7 @@ Partial Public Class Template
                                   For index = 0 To selected.Pictures.Count - 1
 
                                       Dim selectedItem = selected.Pictures(index)
-                                      Dim box As PictureEdit = DirectCast(PictureBoxes(index), PictureEdit)
+                                      Dim box As PictureEdit = PictureBoxes(index)
 
                                       ' Checked before and after each slow step, so a cancelled
                                       ' load stops before writing to a box.
