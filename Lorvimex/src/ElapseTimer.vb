@@ -48,10 +48,9 @@ Friend Class ElapseTimer
         _startTime = Date.Now
     End Sub
     Public Function SecondsToTimeString(ByVal seconds As Integer) As String
-        ' TimeSpan counts 100 ns ticks, 10,000,000 per second; the Long literal keeps the product
-        ' from overflowing Integer. Hours drops whole days, so 3725 gives 01:02:05 but 90000 gives
-        ' 01:00:00.
-        Dim ts As New TimeSpan(10000000L * seconds)
+        ' TicksPerSecond is a Long, which keeps the product from overflowing Integer. Hours drops
+        ' whole days, so 3725 gives 01:02:05 but 90000 gives 01:00:00.
+        Dim ts As New TimeSpan(TimeSpan.TicksPerSecond * seconds)
         Return ts.Hours.ToString("00") & ":" & ts.Minutes.ToString("00") & ":" & ts.Seconds.ToString("00")
     End Function
 

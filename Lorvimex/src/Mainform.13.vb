@@ -55,9 +55,9 @@ Partial Public Class Mainform
             Try
                 Await master.ButtonClicked(buttonOrGroup)
             Catch ex As SQLiteException
-                ' 19 is SQLite's constraint-violation code. Other SQLite errors end only that
-                ' listener's call without a notice, and the loop goes on.
-                If ex.ErrorCode = 19 Then
+                ' Other SQLite errors end only that listener's call without a notice, and the loop
+                ' goes on.
+                If ex.ErrorCode = SQLiteErrorCode.Constraint Then
                     MsgBox("Advertentie niet uniek?", MsgBoxStyle.Information, "Constraint error")
                 End If
             End Try

@@ -78,7 +78,7 @@ Partial Public Class NewTemplate
                     Dim val As Nullable(Of Integer) = characterProperties.Underline
                     ' When the selection has no single underline value, Underline is Nothing. The
                     ' comparison is then not True, so the Else branch turns underlining on.
-                    If val = 1 Then
+                    If val = UnderlineType.Single Then
                         characterProperties.Underline = UnderlineType.None
                     Else
                         characterProperties.Underline = UnderlineType.Single

@@ -289,8 +289,8 @@ Partial Public Class Template
                 End Select
             End If
         Catch ex As SQLiteException
-            ' 19 is SQLite's constraint-violation code, shown here as a likely duplicate ad.
-            If ex.ErrorCode = 19 Then
+            ' A constraint violation is shown here as a likely duplicate ad.
+            If ex.ErrorCode = SQLiteErrorCode.Constraint Then
                 MsgBox("Advertentie niet uniek?", , "Constraint error")
             End If
         End Try
