@@ -302,7 +302,7 @@ namespace DevExpress.XtraLayout
         {
             base.OnLayout(e);
             if (_updating > 0 || _root == null || IsDisposed) return;
-            var bounds = Bounds2();
+            var bounds = LayoutSize();
             double sx = bounds.Width > 0 && ClientSize.Width > 0 ? ClientSize.Width / (double)bounds.Width : 1;
             double sy = bounds.Height > 0 && ClientSize.Height > 0 ? Math.Max(1, ClientSize.Height / (double)bounds.Height) : 1;
             var seen = new HashSet<Control>();
@@ -313,7 +313,7 @@ namespace DevExpress.XtraLayout
                 if (!All(_root).Contains(pair.Key)) { pair.Value.Dispose(); _captions.Remove(pair.Key); }
         }
 
-        private Size Bounds2()
+        private Size LayoutSize()
         {
             if (_root.Size.Width > 0 && _root.Size.Height > 0) return _root.Size;
             int w = 0, h = 0;
