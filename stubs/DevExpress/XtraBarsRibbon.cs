@@ -390,7 +390,6 @@ namespace DevExpress.XtraBars.Ribbon
                 if (_building) return;
                 var page = _tabs.SelectedIndex >= 0 && _tabs.SelectedIndex < _shownPages.Count ? _shownPages[_tabs.SelectedIndex] : null;
                 if (page == _selected) return;
-                var prev = _selected;
                 _selected = page;
                 SelectedPageChanging?.Invoke(this, new RibbonPageChangingEventArgs(page));
                 SelectedPageChanged?.Invoke(this, EventArgs.Empty);
