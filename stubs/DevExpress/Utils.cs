@@ -421,8 +421,7 @@ namespace DevExpress.Utils.Menu
             {
                 if (!i.Visible) continue;
                 if (i.BeginGroup && strip.Items.Count > 0) strip.Items.Add(new ToolStripSeparator());
-                var item = i;
-                strip.Items.Add(new ToolStripMenuItem(i.Caption, i.Image, (s, e) => item.RaiseClick()) { Enabled = i.Enabled });
+                strip.Items.Add(new ToolStripMenuItem(i.Caption, i.Image, (s, e) => i.RaiseClick()) { Enabled = i.Enabled });
             }
             return strip;
         }

@@ -472,8 +472,7 @@ namespace DevExpress.XtraGrid.Views.Base
                     IOrderedEnumerable<int> sorted = null;
                     foreach (var c in sorts)
                     {
-                        var col = c;
-                        Func<int, object> key = i => SortKey(GetListValue(i, col));
+                        Func<int, object> key = i => SortKey(GetListValue(i, c));
                         bool desc = c.SortOrder == ColumnSortOrder.Descending;
                         sorted = sorted == null ? (desc ? _order.OrderByDescending(key, SafeComparer.Instance) : _order.OrderBy(key, SafeComparer.Instance))
                                                 : (desc ? sorted.ThenByDescending(key, SafeComparer.Instance) : sorted.ThenBy(key, SafeComparer.Instance));
