@@ -370,8 +370,8 @@ namespace Marktplaats
             _log.Trace("Attempting to handle cookie consent window");
             try
             {
-                var WebSocketJavascript = _webView.GetJavascript(Resources.tools, "tools");
-                await _webView.ExecuteJavascriptWithResult(WebSocketJavascript, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(loginTimeOut)));
+                var toolsJavascript = _webView.GetJavascript(Resources.tools, "tools");
+                await _webView.ExecuteJavascriptWithResult(toolsJavascript, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(loginTimeOut)));
 
                 //Check for cookie dialog
                 await Task.Delay(2000, cancellationToken).Log();
