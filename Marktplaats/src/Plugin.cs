@@ -759,7 +759,7 @@ namespace Marktplaats
                 // You can have multiple carriers active simultanously
                 try
                 {
-                    var dictinary = new Dictionary<Transport, List<string>> {
+                    var carrierLabels = new Dictionary<Transport, List<string>> {
                             { Transport.DHL, new List<string>(){"DHL" } }, 
                             {Transport.PostNL,new List<string>(){"POSTNL" } }, 
                             {Transport.BothCarriers,new List<string>(){ "DHL", "POSTNL" } }, 
@@ -768,7 +768,7 @@ namespace Marktplaats
 
 
 
-                    if (dictinary.TryGetValue(Transport, out List<string> transporteurlabel))
+                    if (carrierLabels.TryGetValue(Transport, out List<string> transporteurlabel))
                     {
                         // Both carriers are unticked first so that only the template's carriers
                         // end up ticked; OwnShipping leaves both off and ticks own shipping. A
@@ -803,7 +803,7 @@ namespace Marktplaats
 
                 try
                 {
-                    var dictionairy = new Dictionary<PacketSize, string> {
+                    var packetSizeLabels = new Dictionary<PacketSize, string> {
                         { PacketSize.SmallPackage,"Klein pakket" },
                         { PacketSize.MediumPackage,"Gemiddeld pakket" },
                         { PacketSize.LargePackage,"Groot pakket" },
@@ -813,7 +813,7 @@ namespace Marktplaats
 
 
 
-                    if (dictionairy.TryGetValue(PacketSize, out string pakkettype))
+                    if (packetSizeLabels.TryGetValue(PacketSize, out string pakkettype))
                     {
 
 
@@ -947,10 +947,10 @@ namespace Marktplaats
                 var prijsinfo = "GetDropdownSelector(['vraagprijs','bieden','Gratis']);";
                 var sel = await _webView.ExecuteJavascriptWithResult(prijsinfo, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(normalTimeOut)));
 
-                string Hoe = String.Empty;
+                string getBestOption = String.Empty;
                 string bestOption;
-                string waaraan = String.Empty;
-                string bool_;
+                string getOptionAlreadySelected = String.Empty;
+                string optionAlreadySelected;
 
                 switch (templatePriceOption)
                 {
@@ -992,20 +992,20 @@ namespace Marktplaats
                 }
 
                 // sel is pasted between double quotes, so it must not hold one itself.
-                Hoe = "GetBestOptionByString(\"" + sel + "\"," + search + ");";
+                getBestOption = "GetBestOptionByString(\"" + sel + "\"," + search + ");";
 
-                bestOption = await _webView.ExecuteJavascriptWithResult(Hoe, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(normalTimeOut)));
+                bestOption = await _webView.ExecuteJavascriptWithResult(getBestOption, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(normalTimeOut)));
                 _log.Trace("Best price option found: " + bestOption);
 
-                waaraan = "OptionAlreadySelected(\"" + sel + "\"," + search + ");";
-                bool_ = await _webView.ExecuteJavascriptWithResult(waaraan, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(normalTimeOut)));
-                _log.Trace("Option already selected: " + bool_);
+                getOptionAlreadySelected = "OptionAlreadySelected(\"" + sel + "\"," + search + ");";
+                optionAlreadySelected = await _webView.ExecuteJavascriptWithResult(getOptionAlreadySelected, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(normalTimeOut)));
+                _log.Trace("Option already selected: " + optionAlreadySelected);
 
 
                 if (!bestOption.Equals("error"))
                 {
                     // The select is only changed when the wanted option is not already chosen.
-                    if (bool_.Equals("True"))
+                    if (optionAlreadySelected.Equals("True"))
                         _log.Trace("Price option already correctly set, skipping");
                     else
                     {
@@ -1149,8 +1149,8 @@ namespace Marktplaats
                 // fight escaping.
                 var base64 = Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(text ?? string.Empty));
 
-                var betext = _webView.GetJavascript(Resources.Helper, "helper");
-                await _webView.ExecuteJavascriptWithResult(betext, cancellationToken);
+                var helper = _webView.GetJavascript(Resources.Helper, "helper");
+                await _webView.ExecuteJavascriptWithResult(helper, cancellationToken);
 
                 // Base64 output holds only letters, digits, +, / and =, none of which need
                 // escaping inside the single quotes.
@@ -1277,15 +1277,15 @@ namespace Marktplaats
             {
                 _log.Trace($"Setting feature: {feature.Name} = {feature.Value}");
 
-                var cbname = await _webView.ExecuteJavascriptWithResult("getTextboxId(" + ToJsString(feature.Name) + ");", true, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(timeoutTime)));
+                var textboxId = await _webView.ExecuteJavascriptWithResult("getTextboxId(" + ToJsString(feature.Name) + ");", true, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(timeoutTime)));
                 // A feature that maps to a text box is filled there and never tried as a modal
                 // option, even when filling fails.
-                if (!String.IsNullOrWhiteSpace(cbname) && cbname != "null")
+                if (!String.IsNullOrWhiteSpace(textboxId) && textboxId != "null")
                 {
-                    var cbnameid = $"document.getElementById({ToJsString(cbname)})";
+                    var textboxSelector = $"document.getElementById({ToJsString(textboxId)})";
                     try
                     {
-                        await _webView.SetTextBoxAsyncNative(cbnameid, feature.Value, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(timeoutTime)));
+                        await _webView.SetTextBoxAsyncNative(textboxSelector, feature.Value, cancellationToken.CreateChild(TimeSpan.FromMilliseconds(timeoutTime)));
                         continue;
                     }
                     catch
