@@ -912,16 +912,14 @@ namespace Marktplaats
                 else
                 {
                     _log.Error("Could not find matching condition option");
-                    var err = "Error SetCondition:";
-                    HandleError(err);
+                    HandleError("Error SetCondition:");
                 }
             }
             catch (Exception ex)
             {
                 // Also reached by the HandleError call in the else branch above, so that failure
                 // arrives with "Error SetCondition:" twice at the start of its message.
-                var context = "Error SetCondition:" + ex.Message;
-                HandleError(context);
+                HandleError("Error SetCondition:" + ex.Message);
             }
 
             return true;
@@ -1058,8 +1056,7 @@ namespace Marktplaats
                 }
                 else
                 {
-                    var context = "Kan prijstype niet invullen";
-                    HandleError(context);
+                    HandleError("Kan prijstype niet invullen");
 
 
                 }
@@ -1923,7 +1920,7 @@ FindTitle(titletofind);
             var countResult = await _webView.ExecuteJavascriptWithResult(countScript, true, token);
 
             int rowCount = 0;
-            if (countResult != null && int.TryParse(countResult.ToString(), out rowCount))
+            if (countResult != null && int.TryParse(countResult, out rowCount))
             {
                 _log.Trace($"Found {rowCount} ads on the page");
                 // With fewer than 10 ads the page shows no search box, so the list is left
