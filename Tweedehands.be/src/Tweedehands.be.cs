@@ -447,9 +447,9 @@ namespace Tweedehands.be
             {
                 //tools
                 var tools = _webView.GetJavascript(Properties.Resources.tools, "tools");
-                await _webView.ExecuteJavascriptWithResult(tools, cancellationToken.CreateChild(milliseconds: 60000));
+                await _webView.ExecuteJavascriptWithResult(tools, cancellationToken.CreateChild(milliseconds: loginTimeOut));
                 await Task.Delay(1000, cancellationToken).Log();
-                var result = await _webView.ExecuteJavascriptWithResult("AcceptCookie();", cancellationToken.CreateChild(milliseconds: 60000));
+                var result = await _webView.ExecuteJavascriptWithResult("AcceptCookie();", cancellationToken.CreateChild(milliseconds: loginTimeOut));
                 if (!result.Equals("CookieButtonClicked"))
                 {
                     Console.WriteLine(@"cookie btn not found ");
