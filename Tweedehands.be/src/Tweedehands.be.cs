@@ -1085,8 +1085,8 @@ namespace Tweedehands.be
             {
                 await _webView.NavigateAsync(category.Url, cancellationToken.CreateChild(milliseconds: normalTimeOut));
 
-                var bs = await _webView.ExecuteJavascriptWithResult("var err=document.querySelector('div.mp-ErrorPage');if(err){'notfound';}else{ 'oke';}", false, cancellationToken.CreateChild(milliseconds: normalTimeOut));
-                if (bs == "notfound")
+                var categoryPage = await _webView.ExecuteJavascriptWithResult("var err=document.querySelector('div.mp-ErrorPage');if(err){'notfound';}else{ 'oke';}", false, cancellationToken.CreateChild(milliseconds: normalTimeOut));
+                if (categoryPage == "notfound")
                 {
                     throw new AdVerificationException("category niet gevonden");
                 }
@@ -1590,7 +1590,7 @@ namespace Tweedehands.be
 
             _log.Debug("Zoeken op genormaliseerde titel: " + title);
 
-            var adex = @"
+            var findTitleScript = @"
 
 // 2dehands is overgestapt op het 'hz-' design system met CSS-modules.
 // We proberen eerst de nieuwe selectors en vallen terug op de oude,
@@ -1700,11 +1700,11 @@ FindTitle(titletofind);
 ";
             // The title goes in through ToJsString, so quotes, backslashes and line breaks in it
             // cannot break out of the script's string literal.
-            adex = adex.Replace("{0}", ToJsString(title));
+            findTitleScript = findTitleScript.Replace("{0}", ToJsString(title));
             // The script returns 'true' only when at least one row matched and had its checkbox
             // ticked. Every matching row is ticked, not just the first, so duplicate listings are
             // all selected.
-            if(await _webView.ExecuteJavascriptWithResult(adex, token) == "true")
+            if(await _webView.ExecuteJavascriptWithResult(findTitleScript, token) == "true")
             {
                 // A match alone is not enough. The delete button must also have turned enabled,
                 // which shows the site registered the tick before DeleteFromSearchAsync presses
