@@ -639,9 +639,7 @@ namespace Tweedehands.be
                 int euros = cents / 100;               // deel in euro's
                 int remainderCents = cents % 100;      // overschot in cent
 
-                string result = $"{euros},{remainderCents:D2}"; // euro's ,  en altijd 2 cijfers voor cents
-
-                return result.ToString();
+                return $"{euros},{remainderCents:D2}"; // euro's ,  en altijd 2 cijfers voor cents
             }
             catch
             {
@@ -803,15 +801,12 @@ namespace Tweedehands.be
                 }
                 else
                 {
-                    var msg = "Error SetCondition:";
-
-                    HandleError(msg);
+                    HandleError("Error SetCondition:");
                 }
             }
             catch (Exception ex)
             {
-                var msg = "Error SetCondition:" + ex.Message;
-                HandleError(msg);
+                HandleError("Error SetCondition:" + ex.Message);
             }
 
             return true;
@@ -945,8 +940,7 @@ namespace Tweedehands.be
                 }
                 else
                 {
-                    string msg = "Kan prijstype niet invullen";
-                    HandleError(msg);
+                    HandleError("Kan prijstype niet invullen");
                 }
 
             }
@@ -1803,7 +1797,7 @@ FindTitle(titletofind);
             var countStr = await _webView.ExecuteJavascriptWithResult(countScript, true, token);
 
             int adCount = 0;
-            if (countStr != null && int.TryParse(countStr.ToString(), out adCount))
+            if (countStr != null && int.TryParse(countStr, out adCount))
             {
                 _log.Trace($"Found {adCount} ads on the page");
 
