@@ -190,8 +190,8 @@ namespace Tweedehands.net
                 await _webView.NavigateAsync(Url, cancellationToken.CreateChild(1000), "plaats_advertentie");
                 await Task.Delay(1000, cancellationToken);
                 await _webView.ExecuteJavascriptWithResult(HelperScript, false, cancellationToken.CreateChild(10000));
-                var readystate = await _webView.ExecuteJavascriptWithResult("CheckLoadError();", true, cancellationToken.CreateChild(10000));
-                if (readystate.Equals("False"))
+                var loadError = await _webView.ExecuteJavascriptWithResult("CheckLoadError();", true, cancellationToken.CreateChild(10000));
+                if (loadError.Equals("False"))
                 {
                     dead = false;
                     break;
@@ -427,8 +427,8 @@ namespace Tweedehands.net
                 
                 cancellationToken.ThrowIfCancellationRequested();
                 
-                var testscript = _webView.GetJavascript(Properties.Resources.ImageScripts, "UploadFinished");
-                await _webView.ExecuteJavascriptWithResult(testscript, cancellationToken);
+                var imageScript = _webView.GetJavascript(Properties.Resources.ImageScripts, "UploadFinished");
+                await _webView.ExecuteJavascriptWithResult(imageScript, cancellationToken);
                 
                 var images = ad.Template.Images;
                 // Duplicate image entries are dropped, keeping the first occurrence in order, so
