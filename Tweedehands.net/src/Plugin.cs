@@ -96,8 +96,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout Login: loginpage not found " + e.Message;
-                HandleError(new AccountException(logText, e));
+                HandleError(new AccountException("Fout Login: loginpage not found " + e.Message, e));
             }
 
             try
@@ -107,8 +106,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout Login: email field " + e.Message;
-                HandleError(new AccountException(logText, e));
+                HandleError(new AccountException("Fout Login: email field " + e.Message, e));
             }
 
             try
@@ -118,8 +116,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout Login: password field " + e.Message;
-                HandleError(new AccountException(logText, e));
+                HandleError(new AccountException("Fout Login: password field " + e.Message, e));
             }
 
             try
@@ -222,11 +219,10 @@ namespace Tweedehands.net
             cancellationToken.ThrowIfCancellationRequested();
             try
             {         
-                var cats = serializedObject;
                 // The category URL holds a JSON list of selections applied in order, e.g. main
                 // category then subcategory; a 1 s pause after each lets the dependent list
                 // reload.
-                var setCatObjects = JsonConvert.DeserializeObject<List<TweedehandsNetSelect>>(cats);
+                var setCatObjects = JsonConvert.DeserializeObject<List<TweedehandsNetSelect>>(serializedObject);
 
                 foreach (var item in setCatObjects)
                 {
@@ -238,8 +234,7 @@ namespace Tweedehands.net
                     }
                     catch (Exception e)
                     {    
-                        var logText = $"Fout FillAsync: Listitem: {item.Text} niet gevonden" + e.Message;
-                        HandleError(logText);
+                        HandleError($"Fout FillAsync: Listitem: {item.Text} niet gevonden" + e.Message);
                     }
                     await Task.Delay(1000,cancellationToken);
                 }
@@ -266,8 +261,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout FillAsync: kan titel niet invullen: " + e.Message;
-                HandleError(logText);
+                HandleError("Fout FillAsync: kan titel niet invullen: " + e.Message);
             }
         }
 
@@ -281,8 +275,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout FillAsync: kan prijs niet invullen: " + e.Message;
-                HandleError(logText);
+                HandleError("Fout FillAsync: kan prijs niet invullen: " + e.Message);
             }
             // On-demand price sets the alternative price select to "n.v.t."; "From" and "Fixed bid
             // possible" both enable the bid checkbox.
@@ -295,8 +288,7 @@ namespace Tweedehands.net
                 }
                 catch (Exception e)
                 {
-                    var logText = "Fout FillAsync: lan prijstype niet invullen " + e.Message;
-                    HandleError(logText);
+                    HandleError("Fout FillAsync: lan prijstype niet invullen " + e.Message);
                 }
             }
             if (templatePriceOption == PriceOption.From || templatePriceOption == PriceOption.Fixed_Bid_Possible)
@@ -308,8 +300,7 @@ namespace Tweedehands.net
                 }
                 catch (Exception e)
                 {
-                    var logText = "Fout FillAsync: kan bieden toestaan niet zetten : " + e.Message;
-                    HandleError(logText);
+                    HandleError("Fout FillAsync: kan bieden toestaan niet zetten : " + e.Message);
                 }
             }
         }
@@ -374,7 +365,7 @@ namespace Tweedehands.net
             
             var templateDescription = _webView.GetAdText(description, footer);
             Engine.HtmlConverter conv = new Engine.HtmlConverter();
-            conv.TagsToKeep = new List<string>() {"UL", "LI"}.ToList();
+            conv.TagsToKeep = new List<string>() {"UL", "LI"};
             conv.ReplaceList = new List<Engine.Translate>() {new Engine.Translate("P", "P", false)};
             conv.HmtlString = templateDescription;
             conv.convert();
@@ -549,8 +540,7 @@ namespace Tweedehands.net
             catch (Exception) 
             {
                 // On failure the page body text is used as the error message.
-                var errorMessage  = "document.body.textContent";
-                HandleError(await _webView.ExecuteJavascriptWithResult(errorMessage, true, cancellationToken.CreateChild(10000)));
+                HandleError(await _webView.ExecuteJavascriptWithResult("document.body.textContent", true, cancellationToken.CreateChild(10000)));
             }
             var script = @"
                                      var ell = document.querySelector('div.confirm');
@@ -571,8 +561,7 @@ namespace Tweedehands.net
             }
             else
             {
-                var info = "Kan plaatsing niet controleren";
-                HandleError(info);
+                HandleError("Kan plaatsing niet controleren");
             }
             await Task.Delay(2000, cancellationToken);
             return true;
@@ -605,8 +594,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout DeleteAsync: mijnadvertentielijst not found " + e.Message;
-                HandleError(logText);
+                HandleError("Fout DeleteAsync: mijnadvertentielijst not found " + e.Message);
             }
 
             try
@@ -616,8 +604,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout DeleteAsync: searchbox " + e.Message;
-                HandleError(new AccountException(logText, e));
+                HandleError(new AccountException("Fout DeleteAsync: searchbox " + e.Message, e));
             }
 
             try
@@ -631,8 +618,7 @@ namespace Tweedehands.net
             }
             catch (Exception e)
             {
-                var logText = "Fout DeleteAsync: searchbutton " + e.Message;
-                HandleError(new AccountException(logText, e));
+                HandleError(new AccountException("Fout DeleteAsync: searchbutton " + e.Message, e));
             }
             
             // The delete URL is built from the matched lowercase title with spaces replaced by
