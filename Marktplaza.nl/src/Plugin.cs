@@ -113,8 +113,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var message = $"Fout Login: error {errorNumber} " + e.Message;
-                HandleError(new AccountException(message, e));
+                HandleError(new AccountException($"Fout Login: error {errorNumber} " + e.Message, e));
             }
             // Only reached without an error, because the catch always throws through HandleError.
             return true;
@@ -147,8 +146,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "Fout FillAsync: new ad page not found " + e.Message;
-                HandleError(error);
+                HandleError("Fout FillAsync: new ad page not found " + e.Message);
             }
             return true;
         }
@@ -182,10 +180,9 @@ namespace Marktplaza.nl
                     }
                     catch (Exception e)
                     {
-                         var error = "Fout FillAsync: listItem click failed " + e.Message;
                          // HandleError throws, so one failed level stops the loop and goes to the
                          // outer catch, which rethrows.
-                         HandleError(error);
+                         HandleError("Fout FillAsync: listItem click failed " + e.Message);
                     }
                     dataLevel++;
                 }
@@ -212,8 +209,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "Fout FillAsync: kan titel niet invullen: " + e.Message;
-                HandleError(error);
+                HandleError("Fout FillAsync: kan titel niet invullen: " + e.Message);
             }
         }
 
@@ -250,8 +246,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "Fout FillAsync: kan prijstype niet invullen: " + e.Message;
-                HandleError(error);
+                HandleError("Fout FillAsync: kan prijstype niet invullen: " + e.Message);
             }
             try
             {
@@ -263,8 +258,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "Fout FillAsync: kan prijs niet invullen: " + e.Message;
-                HandleError(error);
+                HandleError("Fout FillAsync: kan prijs niet invullen: " + e.Message);
             }
         }
 
@@ -294,8 +288,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "Fout FillAsync: kan prijstype niet invullen: " + e.Message;
-                HandleError(error);
+                HandleError("Fout FillAsync: kan prijstype niet invullen: " + e.Message);
             }
         }
 
@@ -325,8 +318,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "Fout FillAsync: kan levering niet invullen: " + e.Message;
-                HandleError(error);
+                HandleError("Fout FillAsync: kan levering niet invullen: " + e.Message);
             }
         }
 
@@ -365,8 +357,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "Fout FillAsync: kan levering niet invullen: " + e.Message;
-                HandleError(error);
+                HandleError("Fout FillAsync: kan levering niet invullen: " + e.Message);
             }
         }
 
@@ -404,8 +395,7 @@ namespace Marktplaza.nl
             }
             catch (Exception e)
             {
-                var error = "probleem: " + e.Message;
-                HandleError(new AccountException(error,e));
+                HandleError(new AccountException("probleem: " + e.Message,e));
             }
             finally
             {
@@ -638,8 +628,7 @@ namespace Marktplaza.nl
         
         private void HandleError(string errorMessage)
         {
-            var ex = new Exception(errorMessage);
-            HandleError(ex);
+            HandleError(new Exception(errorMessage));
         }
 
         /// <summary>
