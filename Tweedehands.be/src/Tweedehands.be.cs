@@ -316,8 +316,7 @@ namespace Tweedehands.be
             }
             catch (Exception ex)
             {
-                var errorInfo = $"Fout Login: error {errorNumber} " + ex.Message;
-                HandleError(new AccountException(errorInfo, ex));
+                HandleError(new AccountException($"Fout Login: error {errorNumber} " + ex.Message, ex));
             }
 
             // A failed post-login step is passed on by the inner catch, so every failure, step 5
