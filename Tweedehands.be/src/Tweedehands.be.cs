@@ -1125,7 +1125,7 @@ namespace Tweedehands.be
 
             foreach (var feature in content.Template.Features)
             {
-                await _webView.ExecuteJavascriptWithResult($"SetFeature({ToJsString(Convert.ToString(feature.Name))},{ToJsString(Convert.ToString(feature.Value))})", true, cancellationToken);
+                await _webView.ExecuteJavascriptWithResult($"SetFeature({ToJsString(feature.Name)},{ToJsString(feature.Value)})", true, cancellationToken);
             }
 
             return true;
