@@ -1671,12 +1671,12 @@ namespace Marktplaats
                     // Eerst kijken of het overzicht al leeg is; anders de
                     // bevestigdialoog wegklikken. Verschijnt er geen dialoog dan
                     // geeft het script false terug en proberen we het opnieuw.
-                    var zoektitle = "var ell = document.querySelector(\".zero-results-filter\"); if(ell) ell.textContent.trim(); else '';";
-                    string target = await _webView.ExecuteJavascriptWithResult(zoektitle, cancellationToken);
+                    var emptyListScript = "var ell = document.querySelector(\".zero-results-filter\"); if(ell) ell.textContent.trim(); else '';";
+                    string emptyListText = await _webView.ExecuteJavascriptWithResult(emptyListScript, cancellationToken);
 
                     // The empty-list text counts as success without a dialog in this round, for
                     // instance when the confirm of an earlier round already emptied the list.
-                    if (target != null && target.Contains("geen advertenties"))
+                    if (emptyListText != null && emptyListText.Contains("geen advertenties"))
                     {
                         return true;
                     }
@@ -1852,25 +1852,25 @@ FindTitle(titletofind);
 
             // A click toggles the box: if the row was already ticked, this first click clears it
             // and the loop below ticks it again.
-            var script = $"{lookup} if(cb) cb.click();";
-            await _webView.ExecuteJavascriptWithResult(script, token);
+            var clickScript = $"{lookup} if(cb) cb.click();";
+            await _webView.ExecuteJavascriptWithResult(clickScript, token);
 
-            var script2 = $"{lookup} cb ? cb.checked.toString() : 'false';";
-            var bool1 = await _webView.ExecuteJavascriptWithResult(script2, false, token);
+            var checkedScript = $"{lookup} cb ? cb.checked.toString() : 'false';";
+            var cbChecked = await _webView.ExecuteJavascriptWithResult(checkedScript, false, token);
             // There is no retry limit: the loop ends when the box reads checked or the token is
             // cancelled. The one-second pause ignores the token, so cancelling takes up to a
             // second plus one script round.
-            while (!bool1.ToLower().Equals("true"))
+            while (!cbChecked.ToLower().Equals("true"))
             {
                 await Task.Delay(1000);
-                await _webView.ExecuteJavascriptWithResult(script, token);
-                bool1 = await _webView.ExecuteJavascriptWithResult(script2, false, token);
+                await _webView.ExecuteJavascriptWithResult(clickScript, token);
+                cbChecked = await _webView.ExecuteJavascriptWithResult(checkedScript, false, token);
                 token.ThrowIfCancellationRequested();
             }
-            _log.Debug("checked = {0}", bool1);
+            _log.Debug("checked = {0}", cbChecked);
 
-            var script3 = "var btn = document.querySelector('button[data-testid=\"delete-ads-button\"]') || document.querySelector('#verkopen-delete'); btn ? (!btn.disabled).toString() : 'false';";
-            var result = await _webView.ExecuteJavascriptWithResult(script3, true, token);
+            var deleteEnabled = "var btn = document.querySelector('button[data-testid=\"delete-ads-button\"]') || document.querySelector('#verkopen-delete'); btn ? (!btn.disabled).toString() : 'false';";
+            var result = await _webView.ExecuteJavascriptWithResult(deleteEnabled, true, token);
             _log.Debug("Delete button active: {0}", result);
             return result.ToLower() == "true";
         }
