@@ -75,7 +75,7 @@ End Class
 
 
 ''' <summary>
-''' Set HmtlString, TagsToKeep and ReplaceList before calling convert, because FormatHtml uses both
+''' Set HtmlString, TagsToKeep and ReplaceList before calling convert, because FormatHtml uses both
 ''' lists on every node. Read ConvertedHtml only after convert.
 ''' </summary>
 Public Class HtmlConverter
@@ -96,7 +96,7 @@ Public Class HtmlConverter
         End Set
     End Property
 
-    WriteOnly Property HmtlString As String
+    WriteOnly Property HtmlString As String
         Set(value As String)
             _hmtlString = value
         End Set

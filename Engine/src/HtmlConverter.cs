@@ -86,7 +86,7 @@ namespace Engine
         private string _convertedHtml;
         public event ConvertReadyEventHandler ConvertReady;
 
-        public string HmtlString
+        public string HtmlString
         {
             set => _hmtlString = value;
         }

@@ -333,7 +333,7 @@ namespace Marktplaza.nl
                 {
                     new Engine.Translate("P", "P")
                 },
-                HmtlString = html
+                HtmlString = html
             };
             formatter.convert();
             var styledText = formatter.ConvertedHtml;

@@ -367,7 +367,7 @@ namespace Tweedehands.net
             Engine.HtmlConverter conv = new Engine.HtmlConverter();
             conv.TagsToKeep = new List<string>() {"UL", "LI"};
             conv.ReplaceList = new List<Engine.Translate>() {new Engine.Translate("P", "P", false)};
-            conv.HmtlString = templateDescription;
+            conv.HtmlString = templateDescription;
             conv.convert();
             var convertedHtml = conv.ConvertedHtml;
             // The converted HTML is flattened to one line with quotes escaped, because it is

@@ -69,7 +69,7 @@ Namespace NavigationAsync
             htmlToText.ReplaceList = replaceList
 
 
-            htmlToText.HmtlString = html
+            htmlToText.HtmlString = html
             htmlToText.convert()
 
             'Many advertisements HEAVILY use the ' symbol which must be escaped

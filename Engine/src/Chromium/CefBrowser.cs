@@ -669,7 +669,7 @@ setOption(""ADSCANVALUE"");
             Replacelist.Add(new Translate("P", "P", false));
             conv.TagsToKeep = tagsToKeep;
             conv.ReplaceList = Replacelist;
-            conv.HmtlString = text;
+            conv.HtmlString = text;
             conv.convert();
             return conv.ConvertedHtml.Replace("'", "'");
         }

@@ -169,7 +169,7 @@ Partial Public Class Template
 
         htmlConverter.TagsToKeep = tagsToKeep
         htmlConverter.ReplaceList = replaceList
-        htmlConverter.HmtlString = input
+        htmlConverter.HtmlString = input
         htmlConverter.convert()
         ' The converted body sits inside a fixed page whose style forces 12px black Arial on every
         ' element.
