@@ -549,16 +549,11 @@ namespace Marktplaats
         }
 
         /// <summary>
-        /// Quotes get a backslash before the 60-character cut, so each quote costs one character of
-        /// room: He said "hi" (title) becomes He said \"hi\" [title]. Round brackets become square
-        /// ones; the title match used when deleting evens them out again.
+        /// Round brackets become square ones, so He said "hi" (title) becomes He said "hi" [title];
+        /// the title match used when deleting evens them out again. Quotes are typed as they are.
         /// </summary>
         public string FixTitle(string title)
         {
-            //aanhalingstekens escapen met een backslash
-            title = title.Replace(@"""", @"\""");
-            title = title.Replace(@"'", @"\'");
-
             //dubbele spaties niet
             title = Regex.Replace(title, @"\s+", " ");
 
@@ -1075,7 +1070,7 @@ namespace Marktplaats
             _log.Trace("Setting title: " + title);
             try
             {
-                title = FixTitle(title).Replace("\\\"", "\"").Replace("\\'", "'");
+                title = FixTitle(title);
                 _log.Trace("Fixed title: " + title);
 
                 var titleSelector = _webView.CreateSelectorNative("INPUT", "id", "title_nl-NL");

@@ -514,10 +514,8 @@ namespace Tweedehands.be
 
         public string FixTitle(string title)
         {
-            // The quotes are escaped with a backslash. SetTitle removes it again before typing, and
-            // the title-matching script strips it so older ads can still be found.
-            title = title.Replace("\"", "\\\"");
-            title = title.Replace("'", "\\'");
+            // Quotes are typed as they are; the title-matching script strips the backslash that older
+            // ads have before them, so those can still be found.
             title = Regex.Replace(title, @"\s+", " ");
             title = title.Replace("(", "[");
             title = title.Replace(")", "]");
@@ -533,8 +531,8 @@ namespace Tweedehands.be
             if (title == null)
                 return string.Empty;
 
-            // The title is normalised here just as in FixTitle, apart from the escaping and
-            // bracket swap. Those are undone inside the matching script.
+            // The title is normalised here just as in FixTitle, apart from the bracket swap. That
+            // is undone inside the matching script, as is the escaping of older ads' quotes.
             title = title.Resolve();
             title = System.Text.RegularExpressions.Regex.Replace(title, @"\s+", " ");
             return title.Trim();
@@ -954,7 +952,7 @@ namespace Tweedehands.be
         {
             try
             {
-                title = FixTitle(title).Replace("\\\"", "\"").Replace("\\'", "'");
+                title = FixTitle(title);
 
                 var input = _webView.CreateSelectorNative("INPUT", "id", "title_nl-BE");
                 await _webView.SetTextBoxAsyncNative(input, title, cancellationToken.CreateChild(milliseconds: normalTimeOut));
@@ -1813,7 +1811,7 @@ FindTitle(titletofind);
 
             var t = TitleToFind(title);
             // Brackets and quotes are swapped for spaces because FixTitle turned ( ) into [ ] and
-            // escaped quotes when placing. The page's filter would otherwise miss the listing.
+            // older ads have escaped quotes. The page's filter would otherwise miss the listing.
             t = Regex.Replace(t, @"[()\[\]""']", " ");
             t = Regex.Replace(t, @"\s+", " ").Trim();
 
