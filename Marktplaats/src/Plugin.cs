@@ -623,6 +623,7 @@ namespace Marktplaats
             {
                 ChangeAdMarktToRegular(cancellationToken)
             };
+            await Task.WhenAll(tasks);
 
             _log.Debug("Disabling DirectBuy option");
             await DisableDirectBuy(cancellationToken);
@@ -2003,7 +2004,7 @@ FindTitle(titletofind);
             if (await _webView.ElementExistsAsyncNative("document.querySelector(\"#aurora-ad-type\")", cancellationToken))
             {
                 _log.Trace("Admarkt element found, checking state");
-                var result = await _webView.ExecuteJavascriptWithResult("document.querySelector(\"#aurora-ad-type:checked\").length", cancellationToken);
+                var result = await _webView.ExecuteJavascriptWithResult("document.querySelectorAll(\"#aurora-ad-type:checked\").length", cancellationToken);
                 if (result == "0")
                 {
                     _log.Debug("Admarkt not checked, waiting 3 seconds for possible Ajax update");
@@ -2011,7 +2012,7 @@ FindTitle(titletofind);
                     await Task.Delay(TimeSpan.FromSeconds(3), cancellationToken);
 
                     // Check again
-                    result = await _webView.ExecuteJavascriptWithResult("document.querySelector(\"#aurora-ad-type:checked\").length", cancellationToken);
+                    result = await _webView.ExecuteJavascriptWithResult("document.querySelectorAll(\"#aurora-ad-type:checked\").length", cancellationToken);
                     if (result == "0")
                     {
                         _log.Info("Switching from admarkt to regular ad");
