@@ -447,6 +447,7 @@ namespace Tweedehands.net
             catch(Exception e)
             {
                 Trace.WriteLine(e.Message);
+                _uploadError = true;
             }
             finally
             {
@@ -790,7 +791,7 @@ namespace Tweedehands.net
             if (catObject == null)
                 return 0.0;
             // A comma decimal such as "2,50" becomes 2.50; an unparsable price gives 0.
-            double.TryParse(catObject.Price.Replace(",", "."), out var fPrice);
+            double.TryParse(catObject.Price.Replace(",", "."), NumberStyles.Float | NumberStyles.AllowThousands, CultureInfo.InvariantCulture, out var fPrice);
             return fPrice;
         }
 
