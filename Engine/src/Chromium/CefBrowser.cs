@@ -716,6 +716,10 @@ setOption(""ADSCANVALUE"");
                 // the wait fails.
                 task.SetResult(true);
                 await Task.WhenAll(imageTask, waitTask);
+                if (!imageTask.Result)
+                {
+                    return false;
+                }
             }
             catch (Exception e)
             {
@@ -750,9 +754,19 @@ setOption(""ADSCANVALUE"");
                     // The handler must be set before the click that opens the file dialog, and it
                     // answers with this file.
                     this.DialogHandler = new TempFileDialogHandler(newFilename, tcs);
-                    await ClickAsyncNative(selector, cancelToken);
-                    await tcs.Task.Log();
+                    if (!await ClickAsyncNative(selector, cancelToken))
+                    {
+                        tcs.TrySetResult(false);
+                    }
+                    using (cancelToken.Register(() => tcs.TrySetCanceled()))
+                    {
+                        await tcs.Task.Log();
+                    }
                     this.DialogHandler = null;
+                    if (!tcs.Task.Result)
+                    {
+                        return false;
+                    }
 
                 }
                 await complete.Log();
@@ -781,7 +795,7 @@ setOption(""ADSCANVALUE"");
             // Snippets are separated by //$SNIPPET. A chunk is chosen when, from its third
             // character, it holds the snippet name (case-insensitive) followed by CRLF. The first
             // match wins, and no match gives an empty string.
-            string js = java.Split("//$SNIPPET").Where(x => x.ToLower().Substring(2,snippet.Length+2).Equals(snippet.ToLower() + "\r\n")).FirstOrDefault();
+            string js = java.Split("//$SNIPPET").Where(x => x.Length >= snippet.Length + 4 && x.ToLower().Substring(2,snippet.Length+2).Equals(snippet.ToLower() + "\r\n")).FirstOrDefault();
             if (!(string.IsNullOrEmpty(js)))
             {
                 js = js.Trim();
@@ -790,7 +804,7 @@ setOption(""ADSCANVALUE"");
                 List<string> jslines = js.Split("\r\n".ToCharArray()).ToList();
                 // When a row of ten slashes follows the header, the header line and the empty
                 // entry after it are removed.
-                if (jslines[2].Substring(0, 10).Equals("".PadRight(10,'/')))
+                if (jslines[2].Length >= 10 && jslines[2].Substring(0, 10).Equals("".PadRight(10,'/')))
                 {
                     jslines.RemoveAt(0);
                     jslines.RemoveAt(0);
