@@ -88,14 +88,18 @@ namespace Engine.Database
                             fileList.Enqueue(new ConnectionConfigLine() { ConnectionString = db, Key = key });
                         }
                     }
-                    mutex.ReleaseMutex();
                     return fileList;
                 }
                 catch (Exception) {
                     File.Delete(DatabaseHistoryFile());
                 }
+                finally {
+                    mutex.ReleaseMutex();
+                    mutex.Dispose();
+                }
             }
             else {
+                mutex.Dispose();
                 throw new Exception("DatabaseHistory Locked");
             }
             return null;
