@@ -129,9 +129,11 @@ namespace Engine
                 {
                     s += (node.InnerHtml);
                 }
-                else if (node.Name.Equals("br"))
+                else
                 {
-                    s += (node.OuterHtml.ToUpper());
+                    if (node.Name.Equals("br"))
+                        s += (node.OuterHtml.ToUpper());
+                    s += FormatHtml(node);
                 }
             if (s.Length > 0 && HtmlNode.HasAttributes)
             {
@@ -152,8 +154,6 @@ namespace Engine
             var s = Tagtext(HtmlNode);
 
             var Tagname = HtmlNode.Name.ToUpper();
-            foreach (var node in HtmlNode.ChildNodes)
-                s += FormatHtml(node);
 
             if (_tagstokeep.Contains(Tagname))
                 s = string.Format("<{0}>{1}</{0}>", Tagname, s);
