@@ -107,7 +107,7 @@ namespace Engine
             finally
             {
                 replacedBrowser.Report(null);
-                await Task.Delay(1000, _cancellationToken);
+                await Task.Delay(1000, CancellationToken.None);
                 foreach (var key in pluginBrowsers.Keys)
                 {
                     ChromiumEngine.DeleteView(key);
