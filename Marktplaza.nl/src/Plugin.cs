@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Data;
+using System.Globalization;
 using System.Linq;
 using System.Runtime.CompilerServices;
 using System.Runtime.ExceptionServices;
@@ -462,8 +463,12 @@ namespace Marktplaza.nl
                 }
                 else
                 {
+                    // The page change is awaited so the result is only checked after the user has
+                    // pressed the button.
+                    var waitManual = _webView.WaitForFinishAsync(cancellationToken);
                     await _webView.ScrollIntoFocusAsyncNative("document.querySelector('button[value=Live]')",
                         cancellationToken.CreateChild(15000));
+                    await waitManual;
                 }
 
                 await Task.Delay(1000, cancellationToken);
@@ -483,9 +488,9 @@ namespace Marktplaza.nl
 
                 errorMessage = "finalcheck failed";
                 var url = await _webView.ExecuteJavascriptWithResult("document.URL",true,cancellationToken.CreateChild(15000));
-                // The placed ad is recorded only when the current URL contains "advertenties".
-                // Otherwise nothing is stored and the daily counter is not raised.
-                if (url.Contains("advertenties"))
+                // The placed ad is recorded only when the current URL contains "advertenties" and is
+                // not the form page. Otherwise nothing is stored and the daily counter is not raised.
+                if (url.Contains("advertenties") && !url.Contains("/account/advertenties/plaatsen"))
                 {
                     await Task.Delay(2000, cancellationToken);
                     await _webView.NavigateAsync(Protocol + Domain +"/account/advertenties", cancellationToken.CreateChild(15000), "advertenties");
@@ -620,7 +625,7 @@ namespace Marktplaza.nl
             {
                 // Commas are turned into dots before parsing. A value that cannot be parsed gives
                 // 0.
-                double.TryParse(cat.Price.Replace(",", "."), out var price);
+                double.TryParse(cat.Price.Replace(",", "."), NumberStyles.Float | NumberStyles.AllowThousands, CultureInfo.InvariantCulture, out var price);
                 return price;
             }
            return 0.0;
