@@ -153,9 +153,15 @@ Public Class CommandLineParser
                                 .Name = New String(arg.Skip(_switchOperator.Length).TakeWhile(Function(x) Not x.Equals("="c)).ToArray),
                                 .Value = switchValue})
             Else
-                ' A plain token is a value of the latest argument, and a doubled operator
+                ' A plain token is a value of the latest argument, and a leading doubled operator
                 ' collapses to one, so "--x" passes the literal value "-x".
-                Arguments.Last.Values.Add(arg.Replace(New String(_switchOperator, 2), _switchOperator).Replace(New String(_commandOperator, 2), _commandOperator))
+                Dim argValue As String = arg
+                If argValue.StartsWith(New String(_switchOperator, 2)) Then
+                    argValue = argValue.Substring(_switchOperator.Length)
+                ElseIf argValue.StartsWith(New String(_commandOperator, 2)) Then
+                    argValue = argValue.Substring(_commandOperator.Length)
+                End If
+                Arguments.Last.Values.Add(argValue)
             End If
 
         Next
@@ -177,7 +183,7 @@ Public Class CommandLineParser
 
     Public Function GetSingleArgumentValue(ByVal name As String) As String
         Dim arg = Arguments.Where(Function(x) x.Name.Equals(name, StringComparison.CurrentCultureIgnoreCase)).FirstOrDefault
-        Return arg.Values.FirstOrDefault
+        Return If(arg Is Nothing, Nothing, arg.Values.FirstOrDefault)
     End Function
 
     Public Function ContainsSwitch(ByVal name As String) As Boolean
