@@ -30,6 +30,8 @@ namespace CefSharp.WinForms
         public event EventHandler<FrameLoadEndEventArgs> FrameLoadEnd;
 
         public string Address { get; private set; }
+        public bool IsBrowserInitialized => IsHandleCreated;
+        public bool IsLoading { get; private set; }
         public IJavascriptObjectRepository JavascriptObjectRepository { get; } = new ObjectRepository();
         public IDialogHandler DialogHandler { get; set; }
         public IJsDialogHandler JsDialogHandler { get; set; }
@@ -42,6 +44,7 @@ namespace CefSharp.WinForms
         public void LoadUrl(string url)
         {
             Address = url;
+            IsLoading = true;
             // A newer load replaces one whose events have not been raised yet.
             var load = Interlocked.Increment(ref _loads);
             Task.Run(async () =>
@@ -50,6 +53,7 @@ namespace CefSharp.WinForms
                 if (load != Volatile.Read(ref _loads) || IsDisposed)
                     return;
                 AddressChanged?.Invoke(this, new AddressChangedEventArgs(_browser, url));
+                IsLoading = false;
                 FrameLoadEnd?.Invoke(this, new FrameLoadEndEventArgs(_browser, new Frame(url)));
             });
         }

@@ -35,7 +35,8 @@ Public Class Navigation
     End Sub
 
     Function IsDocumentReady() As Boolean
-        Return CType(WebView, System.Windows.Forms.Control).IsAccessible
+        Dim browser = CType(WebView, CefSharp.WinForms.ChromiumWebBrowser)
+        Return browser.IsBrowserInitialized AndAlso Not browser.IsLoading
     End Function
 
     ''' <summary>
@@ -59,14 +60,14 @@ Public Class Navigation
     Public Function GetJavascript(ByVal java As String, ByVal snippet As String, ByVal ParamArray args() As Object) As String
         ' Chunks come from splitting on "//$SNIPPET"; a chunk matches when, from its third
         ' character on, it reads the snippet name and then CRLF, ignoring case.
-        Dim methodSnippet = (From x In Split(java, "//$SNIPPET") Where x.ToLower.Substring(2, snippet.Length + 2).Equals(snippet.ToLower & vbCrLf)).FirstOrDefault
+        Dim methodSnippet = (From x In Split(java, "//$SNIPPET") Where x.Length >= snippet.Length + 4 AndAlso x.ToLower.Substring(2, snippet.Length + 2).Equals(snippet.ToLower & vbCrLf)).FirstOrDefault
         If Not String.IsNullOrEmpty(methodSnippet) Then
             methodSnippet = methodSnippet.Trim
             Dim lines = Split(methodSnippet, vbCrLf).ToList
             ' A line of ten slashes right after the name line marks a banner, so the name line and
             ' the banner are both dropped.
-            Dim firstLine = lines.Item(1)
-            If firstLine.Substring(0, 10).Equals(New String("/"c, 10)) Then
+            Dim firstLine = If(lines.Count > 1, lines.Item(1), String.Empty)
+            If firstLine.StartsWith(New String("/"c, 10), StringComparison.Ordinal) Then
                 lines.RemoveAt(0)
                 lines.RemoveAt(0)
             End If
@@ -115,7 +116,6 @@ Public Class Navigation
 
     Public Async Function EnsureTaskWithScriptsAsync(Of T)(ByVal tsk As Task(Of T), ByVal injectScripts As Action) As Task(Of T)
         injectScripts.Invoke
-        Await tsk.Log()
 
         Dim domTask = Me.WaitForFinishAsync
         Dim finishedTask = Await Task.WhenAny(tsk, domTask).Log()
@@ -124,9 +124,9 @@ Public Class Navigation
         If finishedTask.Id = domTask.Id Then
             domTask.Dispose()
             injectScripts.Invoke
-            Return tsk.Result
+            Return Await tsk.Log()
         Else
-            Return tsk.Result
+            Return Await tsk.Log()
         End If
     End Function
 End Class
