@@ -289,9 +289,14 @@ Public Class HtmlHelper
 
         ctmp = System.Web.HttpUtility.HtmlEncode(value).ToCharArray()
 
-        For Each ch As Char In ctmp
+        For i As Integer = 0 To ctmp.Length - 1
+            Dim ch As Char = ctmp(i)
             ' Non-ASCII characters become decimal references, e.g. "é" (233) becomes "&#233;".
-            If (AscW(ch) > 127) Then
+            If Char.IsLowSurrogate(ch) AndAlso i > 0 AndAlso Char.IsHighSurrogate(ctmp(i - 1)) Then
+                Continue For
+            ElseIf Char.IsHighSurrogate(ch) AndAlso i + 1 < ctmp.Length AndAlso Char.IsLowSurrogate(ctmp(i + 1)) Then
+                sEncode.Append("&#" & Char.ConvertToUtf32(ch, ctmp(i + 1)) & ";")
+            ElseIf (AscW(ch) > 127) Then
                 sEncode.Append("&#" & AscW(ch) & ";")
             Else
                 sEncode.Append(ch)
