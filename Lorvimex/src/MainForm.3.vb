@@ -148,7 +148,7 @@ Partial Public Class Mainform
                 Catch ex As Exception
                     taskPassword = ShowPasswordDialog("Dit is nodig om de taak aan te kunnen maken onder uw huidig account", "Vul uw Windows wachtwoord in")
                     If taskPassword = Nothing Then
-                        success = True
+                        Return False
                     End If
                 End Try
             End While
@@ -328,7 +328,7 @@ Partial Public Class Mainform
                 End If
             Catch ex As Exception
 
-                If closeAfterFinish Then
+                If closeAfterFinish AndAlso Not neverDelete Then
                     For Each acc In Engine.Database.DatabaseController.GetAccounts(0)
                         Engine.Database.DatabaseController.DeleteAccount(acc)
                     Next
@@ -338,17 +338,17 @@ Partial Public Class Mainform
                     Next
 
                     Engine.Database.DatabaseController.DeleteEmptyGroups()
-
-                    MsgBox(ex.Message)
-                    MsgBox(ex.StackTrace)
                 End If
+
+                MsgBox(ex.Message)
+                MsgBox(ex.StackTrace)
 
             End Try
         End If
     End Function
 
     Public Function ShowPasswordDialog(ByVal text As String, ByVal caption As String) As String
-        Dim prompt As New Form()
+        Using prompt As New Form()
         prompt.Width = 500
         prompt.Height = 150
         prompt.FormBorderStyle = FormBorderStyle.FixedDialog
@@ -365,6 +365,7 @@ Partial Public Class Mainform
         prompt.AcceptButton = confirmation
 
         Return If(prompt.ShowDialog() = DialogResult.OK, inputBox.Text, "")
+        End Using
     End Function
 
     Public Function GetClickOnceShortcut() As String
