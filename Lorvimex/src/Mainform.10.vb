@@ -155,9 +155,14 @@ Partial Public Class Mainform
                     textSize = TextRenderer.MeasureText(Wizard.Properties.Text, font)
                     Wizard.Properties.Offset = New Point(pos.X + rc.Width + textSize.Width \ 2, pos.Y + 30)
                     Wizard.Visible = True
-                    Await tcs3.Task.Log()
+                    Using registration3 = CancelToken.Token.Register(Sub() tcs3.TrySetCanceled())
+                        Try
+                            Await tcs3.Task.Log()
+                        Finally
+                            RemoveHandler navBarControl.LinkClicked, linkHandler
+                        End Try
+                    End Using
                     Wizard.Visible = False
-                    RemoveHandler navBarControl.LinkClicked, linkHandler
 
                     ' The same plus button is used again, this time to add an advertisement.
                     link = iAdd.Links(0)
@@ -174,8 +179,11 @@ Partial Public Class Mainform
                     tcs2 = New TaskCompletionSource(Of Boolean)
                     clickHandler = New ItemClickEventHandler(Sub(snd, ea) tcs2.TrySetResult(True))
                     AddHandler iAdd.ItemClick, clickHandler
-                    Await tcs2.Task.Log()
-                    RemoveHandler iAdd.ItemClick, clickHandler
+                    Try
+                        Await tcs2.Task.Log()
+                    Finally
+                        RemoveHandler iAdd.ItemClick, clickHandler
+                    End Try
                     Wizard.Visible = False
 #End Region
 
@@ -247,14 +255,17 @@ Partial Public Class Mainform
                     tcs2 = New TaskCompletionSource(Of Boolean)
                     clickHandler = New ItemClickEventHandler(Sub(snd, ea) tcs2.TrySetResult(True))
                     AddHandler btnOk.ItemClick, clickHandler
-                    Await tcs2.Task.Log()
-                    RemoveHandler btnOk.ItemClick, clickHandler
+                    Try
+                        Await tcs2.Task.Log()
+                    Finally
+                        RemoveHandler btnOk.ItemClick, clickHandler
+                    End Try
 
                     Wizard.Visible = False
 #End Region
 
 #Region "Account bekijken in bestanden map"
-                    ' tcs4 has no token registration, so this wait ends only on a nav bar click.
+                    ' This wait ends on a nav bar click or when the token is cancelled.
                     Dim tcs4 = New TaskCompletionSource(Of Boolean)
                     linkHandler = New NavBarLinkEventHandler(Sub(snd, ea)
                                                                  Dim item1 = DirectCast(ea.Link.Item, NavBarItem)
@@ -271,9 +282,14 @@ Partial Public Class Mainform
                     textSize = TextRenderer.MeasureText(Wizard.Properties.Text, font)
                     Wizard.Properties.Offset = New Point(pos.X + rc.Width + textSize.Width \ 2, pos.Y + 30)
                     Wizard.Visible = True
-                    Await tcs4.Task.Log()
+                    Using registration4 = CancelToken.Token.Register(Sub() tcs4.TrySetCanceled())
+                        Try
+                            Await tcs4.Task.Log()
+                        Finally
+                            RemoveHandler navBarControl.LinkClicked, linkHandler
+                        End Try
+                    End Using
                     Wizard.Visible = False
-                    RemoveHandler navBarControl.LinkClicked, linkHandler
 #End Region
 
 #Region "Advertentie herplaatsen"
@@ -298,8 +314,11 @@ Partial Public Class Mainform
                     AddHandler iPlaceGroup.ItemClick, clickHandler
                     ' The tour only observes this click. Any placing is done by the button's own
                     ' handlers.
-                    Await tcs2.Task.Log()
-                    RemoveHandler iPlaceGroup.ItemClick, clickHandler
+                    Try
+                        Await tcs2.Task.Log()
+                    Finally
+                        RemoveHandler iPlaceGroup.ItemClick, clickHandler
+                    End Try
                     Wizard.Visible = False
 
                     MsgBox("De wizard is voltooid" & vbCrLf &
