@@ -19,8 +19,8 @@ Partial Public Class Mainform
     Inherits DevExpress.XtraBars.Ribbon.RibbonForm
 
     ''' <summary>
-    ''' Returns True even when a step throws, because the catch below swallows it; False comes only
-    ''' from a user id of "0".
+    ''' Returns False when a step throws, because the catch below returns False, or when the user id
+    ''' is "0".
     ''' </summary>
     Public Async Function ZeroConfigScrapeMarktplaats(loginCallback As Action(Of Boolean)) As Task(Of Boolean)
         Try
@@ -122,6 +122,7 @@ Partial Public Class Mainform
                 RefreshUiAfterDatabaseOpen()
             End If
         Catch ex As Exception
+            Return False
         Finally
             ' Runs on every exit, including the early Return False and swallowed exceptions.
             iStop.Enabled = False
