@@ -277,7 +277,7 @@ Public Module DevexpressExtensionMethods
                 Exit For
             End If
         Next
-        Return New Drawing.Rectangle(bounds.Left, top, bounds.Width, top + 50)
+        Return New Drawing.Rectangle(bounds.Left, top, bounds.Width, 50)
     End Function
 
 
