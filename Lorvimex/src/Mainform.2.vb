@@ -138,7 +138,7 @@ Partial Public Class Mainform
             Case Commands.DeleteGroup
                 iDeleteAdsFromSite.Enabled = enabled
             Case Commands.CreateAd
-                Me.iCreateAd.Enabled = True
+                Me.iCreateAd.Enabled = enabled
             Case Commands.NavigateToAccount
                 Me.iNavAccount.Enabled = enabled
             ' While a run is active (enabled True), PlaceAd and EditAd stay disabled whatever the
@@ -267,10 +267,11 @@ Partial Public Class Mainform
     Private Sub WriteConsoleStubs(path As String)
         Dim resourceName = "Lorvimex.SquirrelStub.exe"
         ' The stub must be embedded under exactly this name.
-        Dim s = Me.GetType().Assembly.GetManifestResourceStream(resourceName)
-        Dim b = New Byte(CInt(s.Length)) {}
-        s.Read(b, 0, CInt(s.Length))
-        File.WriteAllBytes(IO.Path.Combine(path, "BelvaVel.exe"), b)
+        Using s = Me.GetType().Assembly.GetManifestResourceStream(resourceName)
+            Dim b = New Byte(CInt(s.Length) - 1) {}
+            s.Read(b, 0, CInt(s.Length))
+            File.WriteAllBytes(IO.Path.Combine(path, "BelvaVel.exe"), b)
+        End Using
     End Sub
 
     ''' <summary>
