@@ -227,9 +227,12 @@ Partial Public Class Mainform
                 Dim server As Integer = random.Next(0, nistServers.Length)
                 Dim nistServer As String = nistServers(server)
 
-                Dim reader As New StreamReader(New TcpClient(nistServer, 13).GetStream())
-                answer = reader.ReadToEnd()
-                reader.Close()
+                Using client As New TcpClient(nistServer, 13)
+                    Using reader As New StreamReader(client.GetStream())
+                        answer = reader.ReadToEnd()
+                        reader.Close()
+                    End Using
+                End Using
 
                 ' The NIST reply starts with a newline, so fields sit at fixed columns: MJD at
                 ' 1–5, two-digit year at 7–8, then month, day and time. A length above 47 keeps
