@@ -80,7 +80,7 @@ Partial Public Class Mainform
 
                     ' Backups can only be moved when the database id parses. Guid.Parse throws on
                     ' a missing id, and the outer Catch then shows the message.
-                    Dim filessize = files.Sum(Function(x) New FileInfo(x).Length) + dbsize * 1000
+                    Dim filessize = files.Sum(Function(x) New FileInfo(x).Length) + dbsize
                     ' A move on the same drive is a rename and needs no extra space, so the space
                     ' check applies only when the path roots differ.
                     If Not Path.GetPathRoot(currentpath).Equals(Path.GetPathRoot(FolderBrowserDialog1.SelectedPath)) Then
