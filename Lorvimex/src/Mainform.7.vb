@@ -82,6 +82,7 @@ Partial Public Class Mainform
     ''' </summary>
     Private Async Function PlaceGroup() As Task
         CancelToken = New CancellationTokenSource()
+        Runner.CancelToken = CancelToken.Token
 
         ' Stop is usable only while the group run is in progress.
         iStop.Enabled = True
