@@ -73,6 +73,7 @@ Partial Public Class Mainform
             & "Probeer uw virusscanner te sluiten of Lorvimex te whitelisten." & vbCrLf _
             & "Raadpleeg hiervoor de documentatie van uw scanner.", MsgBoxStyle.Critical, msg)
             LorvimexClose(False)
+            Exit Sub
         End Try
         ' The view is created after the engine has been initialised, because creating it depends
         ' on that.
