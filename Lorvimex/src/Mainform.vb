@@ -385,8 +385,8 @@ Partial Public Class Mainform
     End Sub
 
     Private Sub Stop_ItemClick(sender As Object, e As ItemClickEventArgs) Handles iStop.ItemClick
-        AddHandler TaskScheduler.UnobservedTaskException,
-            Sub(sender1 As Object, e1 As UnobservedTaskExceptionEventArgs) MsgBox("Uncatched cancel")
+        RemoveHandler TaskScheduler.UnobservedTaskException, AddressOf OnUnobservedCancel
+        AddHandler TaskScheduler.UnobservedTaskException, AddressOf OnUnobservedCancel
 
         Try
             ' Exceptions from cancelling are ignored so the button is still disabled.
@@ -394,6 +394,10 @@ Partial Public Class Mainform
         Catch ex As Exception
         End Try
         iStop.Enabled = False
+    End Sub
+
+    Private Sub OnUnobservedCancel(sender1 As Object, e1 As UnobservedTaskExceptionEventArgs)
+        MsgBox("Uncatched cancel")
     End Sub
 
     Public Sub AddRibbonChild(child As IMainRibbonListener)
