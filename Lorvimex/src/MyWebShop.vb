@@ -24,6 +24,7 @@ Partial Public Class MyWebShop
 
     Private Sub BtnRemoveHidden_Click(sender As Object, e As EventArgs) Handles BtnRemoveHidden.Click
 
+        If ProductPages Is Nothing Then Return
         Dim listNoHidden As List(Of PageItem) = New List(Of PageItem)
         For Each item In ProductPages
 
@@ -276,6 +277,8 @@ Partial Public Class MyWebShop
 
 
         Dim items = New List(Of Article)
+
+        If ProductPages Is Nothing Then Return items
 
         ' A failure on one page is swallowed and the loop continues with the next page.
         For Each page As PageItem In ProductPages
