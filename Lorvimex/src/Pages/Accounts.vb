@@ -138,7 +138,7 @@ Public Class Accounts
             ' The new item is always last in the list, so its list index is Count - 1.
             GridViewAccounts.FocusedRowHandle = GridViewAccounts.GetRowHandle(_allAccountsBinded.Count - 1)
         Catch ex As Exception
-            MsgBox("Name not unique")
+            MsgBox(ex.Message)
         End Try
         CheckButtonStatus()
     End Sub
@@ -238,9 +238,9 @@ Public Class Accounts
             If (Database.DatabaseController.GetAccounts(0).Any(Function(x) x.Plugin.Equals(e.Value)) AndAlso (Not e.Value.Equals(GridViewAccounts.FocusedValue))) Then
                 e.ErrorText = "U kan maar 1 account per profiel per site gebruiken." & vbCrLf & "Dus maar 1 Marktplaats account, 1 2dehands account etc." & vbCrLf & "Heeft u toch meerdere accounts, zet deze dan in een ander profiel."
                 e.Valid = False
-            Else
+            ElseIf Not Object.Equals(e.Value, GridViewAccounts.FocusedValue) Then
                 ' Runs before the new site is written to the row, so FocusedValue is still the old
-                ' site. This also runs when the same site is picked again. Only Plugin is set on
+                ' site. This is skipped when the same site is picked again. Only Plugin is set on
                 ' this account.
                 Database.DatabaseController.DeleteLinkedCategories(New Ads.Account With {.Plugin = GridViewAccounts.FocusedValue})
                 Database.DatabaseController.DeleteEmptyGroups()
