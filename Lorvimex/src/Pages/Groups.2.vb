@@ -122,7 +122,8 @@ Partial Public Class Groups
                 DatabaseController.UpdatePlace(CType(gridViewContents.GetRow(e.RowHandle), GroupContents))
                 CheckButtonStatus()
             Case "LastPlaced"
-                Dim content = gridViewContents.SelectedRow(Of GroupContents)
+                Dim content = CType(gridViewContents.GetRow(e.RowHandle), GroupContents)
+                content.LastPlaced = e.Value
                 DatabaseController.UpdateContentInGroup(content)
                 ' A cleared LastPlaced cell deletes the stored placement info for that hash; any
                 ' other value rewrites it with the row's current URL and message.
@@ -270,10 +271,10 @@ Partial Public Class Groups
         Dim ToGroup As Group = Mainform.BarEditItem1.EditValue
         ' With no target group chosen in the ribbon, nothing is copied.
         If Not IsNothing(ToGroup) Then
-            For Each content In gridViewContents.SelectedRows(Of GroupContents)
-                ' Each selected item gets the target group's id before it is stored and added to
-                ' that group's Content.
-                content.GroupId = ToGroup.Id
+            For Each source In gridViewContents.SelectedRows(Of GroupContents)
+                ' A copy of each selected item is stored under the target group's id (storing gives
+                ' it its own Id) and added to that group's Content.
+                Dim content As New GroupContents With {.GroupId = ToGroup.Id, .Place = source.Place, .Account = source.Account, .Category = source.Category, .Template = source.Template, .SHA512Hash = source.SHA512Hash, .Message = source.Message}
                 DatabaseController.AddContentToGroup(content)
                 ToGroup.Content.Add(content)
             Next
