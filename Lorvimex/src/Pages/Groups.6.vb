@@ -152,6 +152,7 @@ Namespace Pages
             browserCount2 = Engine.Runner.CalculateBrowsers(contents.Count, browserCount2)
 
             Dim current As String = ChromiumEngine.GetView("default").CurrentUrl
+            Dim placed As Boolean = True
 
             Using status As New StatusBar
 
@@ -202,6 +203,8 @@ Namespace Pages
                     Await Runner.PlaceContent(content, browsers, contentResult, progress, progressBrowser, Nothing, Mainform.CancelToken.Token)
 
                 Catch ex As Exception
+                    logger.Error(ex, "Placing content failed")
+                    placed = False
 
                 Finally
 
@@ -254,7 +257,7 @@ Namespace Pages
 
             End Using
 
-            Return True
+            Return placed
         End Function
 
 #End Region
