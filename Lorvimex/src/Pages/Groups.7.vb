@@ -74,9 +74,10 @@ Partial Public Class Groups
                         Next
 
                         ' GetTempFileName creates an empty file on disk; it is deleted after the
-                        ' upload call returns.
+                        ' upload call returns or fails.
                         Dim tempfile = Path.GetTempFileName
 
+                        Try
                         Using status As New StatusBar
                             ' The comment dialog is shown modally before packing; its text box
                             ' content is sent along with the upload.
@@ -95,12 +96,13 @@ Partial Public Class Groups
                                                                                                                         End Sub), CancellationToken.None)
                             Engine.ObjectSerializer.UploadAdPack(tempfile, My.Forms.AdReport.TextBox1.Text)
                         End Using
-
+                        Finally
                         File.Delete(tempfile)
+                        End Try
 
                         MessageBox.Show("Bedankt. We gaan ermee aan de slag")
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message)
                     End Try
 
             End Select
