@@ -80,7 +80,7 @@ Partial Public Class Groups
         ' Layouts are saved only at runtime, because in the designer there are no user layouts to
         ' keep. This runs before the components and the base control are disposed, so the grid
         ' views still hold their current columns and sizes when they are read.
-        If Not DesignMode Then
+        If disposing AndAlso Not DesignMode Then
             ' Each key names one grid's saved layout, so each grid needs its own distinct key.
             LayoutManager.SaveGrid(gridViewAds, "groups.gridViewAds")
             LayoutManager.SaveGrid(gridViewContents, "groups.gridViewContents")
