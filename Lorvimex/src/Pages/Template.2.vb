@@ -19,8 +19,8 @@ Partial Public Class Template
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Save the layout before the components are disposed, while the grid view still holds it.
-        ' This is skipped in the designer but also runs when disposing is False.
-        If Not Me.DesignMode Then
+        ' This is skipped in the designer and when disposing is False.
+        If disposing AndAlso Not Me.DesignMode Then
             LayoutManager.SaveGrid(gridTemplatesView, "templates.gridTemplatesView")
         End If
         Try
