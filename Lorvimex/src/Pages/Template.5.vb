@@ -104,15 +104,15 @@ Partial Public Class Template
                                       ' Filepath wins over Url, and Url over an in-memory Image;
                                       ' each picture uses only one source.
                                       If Not IsNothing(selectedItem.Filepath) Then
-                                          box.Tag = selectedItem.Filepath
+                                          box.Invoke(New Action(Sub() If Not cancel.IsCancellationRequested Then box.Tag = selectedItem.Filepath))
                                           cancel.ThrowIfCancellationRequested()
                                           Dim image = Lorvimex.Global.GetImage(selectedItem.Filepath)
                                           cancel.ThrowIfCancellationRequested()
-                                          box.Image = image
+                                          box.Invoke(New Action(Sub() If Not cancel.IsCancellationRequested Then box.Image = image))
 
                                       ElseIf Not IsNothing(selectedItem.Url) Then
                                           ' For a Url only the Tag is set; no image is shown.
-                                          box.Tag = selectedItem.Url
+                                          box.Invoke(New Action(Sub() If Not cancel.IsCancellationRequested Then box.Tag = selectedItem.Url))
                                           cancel.ThrowIfCancellationRequested()
                                       ElseIf Not IsNothing(selectedItem.Image) Then
 
@@ -124,9 +124,9 @@ Partial Public Class Template
                                               selectedItem.Image.Save(fs, selectedItem.Image.RawFormat)
                                           End Using
 
-                                          box.Tag = temp
+                                          box.Invoke(New Action(Sub() If Not cancel.IsCancellationRequested Then box.Tag = temp))
                                           cancel.ThrowIfCancellationRequested()
-                                          box.Image = selectedItem.Image
+                                          box.Invoke(New Action(Sub() If Not cancel.IsCancellationRequested Then box.Image = selectedItem.Image))
                                       End If
 
                                   Next
