@@ -128,6 +128,7 @@ Partial Public Class Template
                                 Catch ex As Exception
                                     ' Any failure while reading or storing shows this message and
                                     ' rolls back the database.
+                                    Mainform.CloseSplash()
                                     MsgBox("Corrupt file" & Environment.NewLine & ex.Message)
                                     Engine.Database.DatabaseController.Rollback()
                                 End Try
@@ -206,9 +207,11 @@ Partial Public Class Template
                             MsgBox(ex.Message)
                         Finally
                             ' The temporary group is deleted whether or not the deletion
-                            ' succeeded. Single throws if no group, or more than one group, has
-                            ' this name.
-                            Engine.Database.DatabaseController.DeleteGroup(Engine.Database.DatabaseController.GetGroups.Single(Function(c) c.Name = "auto_generated_lorvimex_group"))
+                            ' succeeded. Every group with this name is deleted, and nothing is
+                            ' deleted if no group has this name.
+                            For Each g In Engine.Database.DatabaseController.GetGroups.Where(Function(c) c.Name = "auto_generated_lorvimex_group").ToList()
+                                Engine.Database.DatabaseController.DeleteGroup(g)
+                            Next
 
                             Mainform.navBarControl.Enabled = True
                             Mainform.SetVisiblePage(Me, False)
@@ -230,13 +233,14 @@ Partial Public Class Template
                     Case = Commands.HelpPage
                         LorvimexHelp.LaunchHelpPage(LorvimexHelp.HelpTopic.Ads)
                     Case = Commands.ReportAd
+                        Dim tempPath As String = Nothing
                         Try
 
                         Dim adLabels As Double
                         Me._selectedTemplates = gridTemplatesView.SelectedRows(Of PluginFrameWork.Ads.Template)()
                         ' GetTempFileName creates an empty file. The pack is written into it and
                         ' the file is deleted after the upload.
-                        Dim tempPath = Path.GetTempFileName()
+                        tempPath = Path.GetTempFileName()
                         adLabels = 0
                         ' The report dialog is shown first because its TextBox1 text is sent with
                         ' the uploaded pack.
@@ -250,7 +254,10 @@ Partial Public Class Template
 
                         MessageBox.Show("Bedankt. We gaan ermee aan de slag")
                         Catch ex As Exception
-
+                            Mainform.CloseSplash()
+                            MsgBox(ex.Message)
+                        Finally
+                            If tempPath IsNot Nothing Then File.Delete(tempPath)
                         End Try
                     Case = Commands.AdPackImport
 
