@@ -43,7 +43,10 @@ Public Class SQL
             Return
 
         ElseIf txtSQL.Text.StartsWith("marktplaatsid=") Then
-            Core.MarktplaatsImporter.Id = CInt(Regex.Match(txtSQL.Text, "[0-9]+").ToString)
+            Dim marktplaatsId As Integer
+            If Integer.TryParse(Regex.Match(txtSQL.Text, "[0-9]+").ToString, marktplaatsId) Then
+                Core.MarktplaatsImporter.Id = marktplaatsId
+            End If
             Return
 
         ElseIf txtSQL.Text.ToLower.Contains("notakenmessage") Then
