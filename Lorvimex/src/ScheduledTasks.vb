@@ -10,6 +10,7 @@ Imports PluginFrameWork.Ads
 Public Class ScheduledTasks
     Dim allItems As List(Of String)
     Dim allRunningItems As List(Of String)
+    Dim convertSucceeded As Boolean
     Dim _log As New NlogExtender(NLog.LogManager.GetCurrentClassLogger())
 
     Sub New()
@@ -84,7 +85,7 @@ Public Class ScheduledTasks
             Debug.Print(ex.ToString)
             MsgBox(ex.Message)
         End Try
-        If allRunningItems.Count > 0 Then
+        If allRunningItems IsNot Nothing AndAlso allRunningItems.Count > 0 Then
             MsgBox(allRunningItems.First)
         End If
     End Sub
@@ -124,6 +125,7 @@ Public Class ScheduledTasks
 
     Public Sub ConvertScheduledTasks()
         _log.Reset()
+        convertSucceeded = False
 
         Try
             Using ts As New TaskService
@@ -188,7 +190,8 @@ Public Class ScheduledTasks
 
                         Else
                             _log.Info("Delete task")
-                            ts.RootFolder.DeleteTask(t.Name, False)
+                            ts.RootFolder.DeleteTask(t.Path, False)
+                            Continue For
                         End If
                     End If
 
@@ -209,6 +212,7 @@ Public Class ScheduledTasks
 
 
             End Using
+            convertSucceeded = True
         Catch ex As Exception
             Debug.Print(ex.ToString)
             MsgBox(ex.Message)
@@ -253,13 +257,14 @@ Public Class ScheduledTasks
 
             If (Not success) Then
                 passwordBackup = Mainform.ShowPasswordDialog("Dit is nodig om de taak aan te kunnen maken onder uw huidig account", "Vul uw Windows wachtwoord in")
+                If String.IsNullOrEmpty(passwordBackup) Then Exit While
             End If
         End While
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ConvertScheduledTasks()
-        MsgBox("Gelukt")
+        If convertSucceeded Then MsgBox("Gelukt")
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
