@@ -11,7 +11,7 @@ Public Class frmLog
         Dim log = DatabaseController.GetPlaceLogs(False)
 
         ' Flattens every placement's ad logs into one row set.
-        Dim logdata = log.SelectMany(Function(x) x.AdLogs.ToList)
+        Dim logdata = log.SelectMany(Function(x) x.AdLogs.ToList).ToList()
 
         ' The grid view sorts rows newest first by Placed.
         Me.GridControl1.DataSource = logdata
