@@ -47,7 +47,7 @@ Public Module ExtensionMethods
     End Function
 
     Private Function GetString(ByVal bytes As Byte()) As String
-        Dim chars As Char() = New Char((CInt(((CDbl(bytes.Length) / CDbl(2)) - 1)))) {}
+        Dim chars As Char() = New Char((((bytes.Length + 1) \ 2) - 1)) {}
         System.Buffer.BlockCopy(bytes, 0, chars, 0, bytes.Length)
         Return New String(chars)
     End Function
