@@ -252,6 +252,17 @@ namespace CsTests
                 Assert.Equal(new[] { 1024, 1024 }, new[] { resized.Width, resized.Height });
         }
 
+        // As GetAdText converts an ad text: the words of a bold part stay where they stand.
+        [Fact]
+        public void AdTextKeepsItsWordOrder()
+        {
+            var conv = new HtmlConverter { TagsToKeep = new List<string> { "UL", "LI" }, ReplaceList = new List<Translate> { new Translate("P", "P") },
+                HtmlString = "<html><body><p>Red <b>city</b> bike</p></body></html>" };
+            conv.convert();
+
+            Assert.Equal("<P>Red city bike", conv.ConvertedHtml);
+        }
+
         [Fact]
         public void ScheduledTasksAreOneCollection()
         {
