@@ -134,6 +134,28 @@ namespace CsTests
             Assert.Equal("1234,00", normalize.Invoke(null, new object[] { "€ 1.234" }));
         }
 
+        // The category price "2,50" reads as 2.5 whatever the program's culture: on a Dutch system, where the
+        // dot is the thousands mark, it is not 250.
+        [Theory]
+        [InlineData("Tweedehands.net", "[{\"Text\":\"Auto's\",\"Id\":\"autos\"}]")]
+        [InlineData("Marktplaza.nl", "[{\"Text\":\"Auto's\",\"DataNr\":\"4\",\"Children\":false}]")]
+        public async Task CategoryPriceIsReadTheSameUnderADutchCulture(string name, string category)
+        {
+            var view = await ChromiumEngine.CreateView("price " + name);
+            var culture = Thread.CurrentThread.CurrentCulture;
+            try
+            {
+                var plugin = Plugins.CreateInstance(name, view);
+                Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("nl-NL");
+                Assert.Equal(2.5, plugin.GetPriceForCategory(category));
+            }
+            finally
+            {
+                Thread.CurrentThread.CurrentCulture = culture;
+                ChromiumEngine.DeleteView("price " + name);
+            }
+        }
+
         // Each plug-in logs in first (on the stand-in that ends in the 30-second login timeout, reported
         // as a "Login" result). The first ad tries the login once more inside its own time; the second
         // ad of the same account reaches the credits check, which stops it.
