@@ -102,8 +102,13 @@ Public Class HtmlHelper
         Dim chars As Char() = System.Web.HttpUtility.HtmlEncode(value).ToCharArray()
         Dim builder As System.Text.StringBuilder = New System.Text.StringBuilder()
 
-        For Each element As Char In chars
-            If AscW(element) > 127 Then
+        For i As Integer = 0 To chars.Length - 1
+            Dim element As Char = chars(i)
+            If Char.IsLowSurrogate(element) AndAlso i > 0 AndAlso Char.IsHighSurrogate(chars(i - 1)) Then
+                Continue For
+            ElseIf Char.IsHighSurrogate(element) AndAlso i + 1 < chars.Length AndAlso Char.IsLowSurrogate(chars(i + 1)) Then
+                builder.Append("&#" & Char.ConvertToUtf32(element, chars(i + 1)) & ";")
+            ElseIf AscW(element) > 127 Then
                 builder.Append("&#" & AscW(element) & ";")
             Else
                 builder.Append(element)
