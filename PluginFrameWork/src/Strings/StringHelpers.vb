@@ -57,7 +57,7 @@ Namespace Strings
 
         Private Function GetString(bytes As Byte()) As String
             ' Reverses GetBytes, turning every two bytes back into one char.
-            Dim chars As Char() = New Char(bytes.Length / 2 - 1) {}
+            Dim chars As Char() = New Char((bytes.Length + 1) \ 2 - 1) {}
             System.Buffer.BlockCopy(bytes, 0, chars, 0, bytes.Length)
             Return New String(chars)
         End Function
