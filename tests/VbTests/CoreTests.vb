@@ -131,4 +131,13 @@ Public Class CoreTests
             ChromiumEngine.DeleteView("core-test")
         End Try
     End Function
+
+    <Fact>
+    Public Sub CommandLineKeepsDoubledOperatorsInsideValues()
+        ' As a scheduled task's arguments: only a leading doubled operator is an escape.
+        Dim parser As New CommandLineParser With {.CommandLine = "placegroup -groupname a--b --c -database ""C:\db--1\lorvimex.db"""}
+        parser.Parse()
+        Assert.Equal({"a--b", "-c"}, parser.GetArgument("groupname").Values)
+        Assert.Equal("C:\db--1\lorvimex.db", parser.GetSingleArgumentValue("database"))
+    End Sub
 End Class
