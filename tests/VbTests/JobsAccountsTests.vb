@@ -232,6 +232,20 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
+    Public Sub TourStopEndsTheAdvertisementStep()
+        Using host = MainformHost.Open()
+            ' With a Marktplaats (default) account the tour skips the account steps and waits at 'Advertenties'.
+            DatabaseController.AddAccount(New Account With {.Name = "jan@example.nl", .Plugin = "Marktplaats"})
+            host.Click(host.Form.cmdWizard)
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.Wizard.Visible AndAlso f.Wizard.Properties.Text.StartsWith("We beginnen"))))
+            ' Stop ends this step too: the hint goes away.
+            host.Click(host.Form.iStop)
+            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) f.Wizard.Visible)))
+            GetType(TaskScheduler).GetField("_unobservedTaskException", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, Nothing)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DonateSendLogHelpTourAndLicenceInfo()
         Dim host = MainformHost.Open()
         ' Donate credits: no public key of the licence server, nothing is asked or sent.
