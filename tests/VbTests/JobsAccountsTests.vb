@@ -79,6 +79,23 @@ Public Class JobsAccountsTests
         End Using
     End Sub
 
+    ' Picking the same site again for an account is no change: the ads' categories of that site stay.
+    <Fact>
+    Public Sub AccountSameSiteAgainKeepsTheCategories()
+        Using host = MainformHost.Open()
+            host.Run(Sub(f) f.navItemAccount.Links(0).PerformClick())
+            host.Click(host.Form.iAdd)
+            Assert.True(host.WaitFor(Function() DatabaseController.GetAccounts(0).Count = 1))
+            Dim site = DatabaseController.GetAccounts(0)(0).Plugin
+            Dim template As New Template With {.Title = "Fiets", .Price = "12", .Description = "", .Extra = "", .GroupName = "", .CPC = "", .DailyBudget = "", .TotalBudget = ""}
+            template.PluginCategories.Add(New PluginCategory With {.Name = "Fietsen", .Header = "Sport", .Group = "Fietsen", .Plugin = site})
+            DatabaseController.AddTemplate(template)
+            host.Run(Sub(f) EditCell(f.Accounts1.GridAccounts, 0, "Plugin", site))
+            Assert.Equal(site, DatabaseController.GetAccounts(0)(0).Plugin)
+            Assert.Single(DatabaseController.GetPluginCategoriesFromTemplate(template))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ProfileRenameAndActivate()
         Using host = MainformHost.Open()
