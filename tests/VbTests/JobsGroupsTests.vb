@@ -139,6 +139,24 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
+    ' cmdCopyGroupContent stores a copy in the group picked in the ribbon: deleting the source ad afterwards
+    ' (iContentDelete) leaves the copy.
+    <Fact>
+    Public Sub CopiedAdStaysWhenTheSourceIsDeleted()
+        Using host = OpenHost()
+            NewGroup("Fietsen")
+            DatabaseController.CreateGroup(New Group With {.Name = "Huis"})
+            Dim page = GroupsPage(host)
+            host.Run(Sub(f) f.BarEditItem1.EditValue = DirectCast(page.gridGroups.DataSource, List(Of Group))(1))
+            SelectRows(host, page.gridViewContents, 0)
+            host.Click(host.Form.cmdCopyGroupContent)
+            Assert.True(host.WaitFor(Function() Contents("Huis").Count = 1))
+            host.Click(host.Form.iContentDelete)
+            Assert.True(host.WaitFor(Function() Contents("Fietsen").Count = 1))
+            Assert.Equal({"Fiets"}, Contents("Huis").Select(Function(c) c.Template.Title))
+        End Using
+    End Sub
+
     ' Export the selected group as .lorvimexGroup (JSON) and .csv, import each ("Nee": all as new, the group
     ' of that name replaced), then a corrupt file.
     <Fact>
