@@ -6,7 +6,7 @@ Partial Class Accounts
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If Not Me.DesignMode Then
+        If disposing AndAlso Not Me.DesignMode Then
             LayoutManager.SaveGrid(GridViewAccounts, "accounts.gridViewAccounts")
         End If
         Try
