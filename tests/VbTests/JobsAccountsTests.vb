@@ -263,6 +263,24 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
+    Public Sub ScheduledTaskRepairDeletesATaskWhoseDatabaseIsGone()
+        Using host = MainformHost.Open()
+            DatabaseController.AddAccount(New Account With {.Name = "jan@example.nl", .Plugin = "Marktplaats"})
+            DatabaseController.SaveSetting("windowsPassword", "geheim", False)
+            host.Click(host.Form.iListTasks)
+            Dim window = DirectCast(host.WaitForDialog(), ScheduledTasks)
+            host.Run(Sub(f) window.Button3.PerformClick())
+            ' The task's database is gone and no copy is found: the repair deletes the task (it lies in a subfolder).
+            Dim dupes = TaskAction("Lorvimex-Dupes (Default)")
+            dupes.Arguments = dupes.Arguments.Replace(host.DatabaseFile, "Weg/weg.db")
+            host.Form.BeginInvoke(New Action(Sub() window.Button1.PerformClick()))
+            Assert.Equal("Gelukt", Dialog(host))
+            Assert.Null(New TS.TaskService().FindTask("Lorvimex-Dupes (Default)"))
+            host.Run(Sub(f) window.Close())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DonateSendLogHelpTourAndLicenceInfo()
         Dim host = MainformHost.Open()
         ' Donate credits: no public key of the licence server, nothing is asked or sent.
