@@ -10,11 +10,16 @@ namespace Engine
         {
             StringBuilder sb = new StringBuilder();
             char[] characters = HttpUtility.HtmlEncode(value).ToCharArray();
-            foreach (char c in characters)
-                if (Microsoft.VisualBasic.Strings.AscW(c) > 127)
+            for (int i = 0; i < characters.Length; i++)
+            {
+                char c = characters[i];
+                if (char.IsHighSurrogate(c) && i + 1 < characters.Length && char.IsLowSurrogate(characters[i + 1]))
+                    sb.Append("&#" + char.ConvertToUtf32(c, characters[++i]) + ";");
+                else if (Microsoft.VisualBasic.Strings.AscW(c) > 127)
                     sb.Append("&#" + Microsoft.VisualBasic.Strings.AscW(c) + ";");
                 else
                     sb.Append(c);
+            }
 
             return sb.ToString();
         }
