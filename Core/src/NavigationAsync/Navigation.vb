@@ -124,10 +124,8 @@ Public Class Navigation
         If finishedTask.Id = domTask.Id Then
             domTask.Dispose()
             injectScripts.Invoke
-            Return Await tsk.Log()
-        Else
-            Return Await tsk.Log()
         End If
+        Return Await tsk.Log()
     End Function
 End Class
 
