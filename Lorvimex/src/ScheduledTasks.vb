@@ -10,7 +10,6 @@ Imports PluginFrameWork.Ads
 Public Class ScheduledTasks
     Dim allItems As List(Of String)
     Dim allRunningItems As List(Of String)
-    Dim convertSucceeded As Boolean
     Dim _log As New NlogExtender(NLog.LogManager.GetCurrentClassLogger())
 
     Sub New()
@@ -123,9 +122,8 @@ Public Class ScheduledTasks
         End Try
     End Sub
 
-    Public Sub ConvertScheduledTasks()
+    Public Function ConvertScheduledTasks() As Boolean
         _log.Reset()
-        convertSucceeded = False
 
         Try
             Using ts As New TaskService
@@ -146,7 +144,7 @@ Public Class ScheduledTasks
 
                 If allRunningItems.Count > 0 Then
                     MsgBox(allRunningItems.First)
-                    Exit Sub
+                    Return False
                 End If
 
                 For Each strTask In allItems
@@ -212,12 +210,13 @@ Public Class ScheduledTasks
 
 
             End Using
-            convertSucceeded = True
+            Return True
         Catch ex As Exception
             Debug.Print(ex.ToString)
             MsgBox(ex.Message)
         End Try
-    End Sub
+        Return False
+    End Function
 
 
     Public Sub UpdateTask(service As TaskService, task As Task)
@@ -263,8 +262,7 @@ Public Class ScheduledTasks
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        ConvertScheduledTasks()
-        If convertSucceeded Then MsgBox("Gelukt")
+        If ConvertScheduledTasks() Then MsgBox("Gelukt")
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
