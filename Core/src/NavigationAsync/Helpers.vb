@@ -72,8 +72,8 @@ Namespace NavigationAsync
             htmlToText.HtmlString = html
             htmlToText.convert()
 
-            'Many advertisements HEAVILY use the ' symbol which must be escaped
-            Return htmlToText.ConvertedHtml.Replace("'", "\'")
+            ' Returned unescaped: SetTextBoxAsync encodes the text for its script itself.
+            Return htmlToText.ConvertedHtml
 
         End Function
         Public Function JSonToObject(Of T)(jsonString As String) As T
@@ -223,9 +223,9 @@ Namespace NavigationAsync
 
             ' Clicking first waits for the box, scrolls it into view and focuses it.
             Await ClickAsync(selector, token).Log
-            ' The text goes inside single quotes unchanged, so callers must escape apostrophes
-            ' first, as GetAdText does. No change event is dispatched here.
-            Dim script As String = String.Format(selector & ".val('{0}')", text)
+            ' The text is encoded as a JavaScript string, so apostrophes, backslashes and line
+            ' breaks arrive unchanged. No change event is dispatched here.
+            Dim script As String = String.Format(selector & ".val('{0}')", System.Web.HttpUtility.JavaScriptStringEncode(text))
             Debug.WriteLine(script)
             Await _webview.ExecuteJavascriptWithResult(script, token)
 

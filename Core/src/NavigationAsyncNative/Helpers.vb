@@ -210,10 +210,10 @@ if(ell === undefined || ell === null){
         ''' </summary>
         Public Async Function SetTextBoxAsyncNative(selector As String, text As String, token As CancellationToken) As Task(Of Boolean)
 
-            ' text goes between single quotes without escaping, so it must not contain a single
-            ' quote or a line break.
+            ' text is encoded as a JavaScript string, so apostrophes and line breaks arrive
+            ' unchanged.
             Dim script As String = "var ell={0}; if(ell) ell.value ='{1}';"
-            script = String.Format(script, selector, text)
+            script = String.Format(script, selector, System.Web.HttpUtility.JavaScriptStringEncode(text))
 
             Try
                 Await WaitUntilExistsAsyncNative(selector, token)
@@ -303,7 +303,7 @@ if(ell === undefined || ell === null){
 
 "
 
-            js += String.Format("ContainsAttribute('{0}','{1}','{2}');", selector, attribute, text)
+            js += String.Format("ContainsAttribute('{0}','{1}','{2}');", System.Web.HttpUtility.JavaScriptStringEncode(selector), System.Web.HttpUtility.JavaScriptStringEncode(attribute), System.Web.HttpUtility.JavaScriptStringEncode(text))
 
             ' Returns the first attribute value that contains text, ignoring case. It returns "0"
             ' when nothing matches or the script throws, for example when an element lacks the

@@ -249,11 +249,11 @@ if(element){
                     _webview.BindJavascriptCallback("myMPChanged", callback)
 
                     Await ExecuteJavascriptWithResult(javascript, True, token)
-                    ' The title is HTML-encoded, runs of whitespace become one space, and the ends
-                    ' are trimmed, e.g. "  red   bike " becomes "red bike".
-                    Dim safeTitle As String = HtmlHelper.HtmlEncode(title)
+                    ' Runs of whitespace become one space, the ends are trimmed, e.g. "  red   bike "
+                    ' becomes "red bike", and the title is then encoded as a JavaScript string.
+                    Dim safeTitle As String = title
                     safeTitle = Regex.Replace(safeTitle, "\s+", " ")
-                    safeTitle = safeTitle.Trim
+                    safeTitle = System.Web.HttpUtility.JavaScriptStringEncode(safeTitle.Trim)
                     _log.Trace("Press enter and search")
                     Await ExecuteJavascriptWithResult($"document.querySelector(""#filter-query.query"").value=""{ safeTitle }"";", token).Log()
                     Await _nativeHelper.ClickAsyncNative("document.querySelector(""#filter-query.query"")", token).Log()
