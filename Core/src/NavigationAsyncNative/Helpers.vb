@@ -293,7 +293,7 @@ if(ell === undefined || ell === null){
 				for(let i=0;i < elements.length;i++){
 					ell =  elements[i];
 					let value = ell.getAttribute(attribute);
-					if(value.toLowerCase().indexOf(text.toLowerCase()) !== -1){
+					if(value !== null && value.toLowerCase().indexOf(text.toLowerCase()) !== -1){
 						return value;
 						break; 
 					}
@@ -305,9 +305,9 @@ if(ell === undefined || ell === null){
 
             js += String.Format("ContainsAttribute('{0}','{1}','{2}');", System.Web.HttpUtility.JavaScriptStringEncode(selector), System.Web.HttpUtility.JavaScriptStringEncode(attribute), System.Web.HttpUtility.JavaScriptStringEncode(text))
 
-            ' Returns the first attribute value that contains text, ignoring case. It returns "0"
-            ' when nothing matches or the script throws, for example when an element lacks the
-            ' attribute.
+            ' Returns the first attribute value that contains text, ignoring case. Elements that
+            ' lack the attribute are skipped. It returns "0" when nothing matches or the script
+            ' throws.
             Dim textValue As Object
             Try
                 textValue = Await _webview.ExecuteJavascriptWithResult(js, True, token)
