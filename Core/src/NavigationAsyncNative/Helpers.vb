@@ -404,12 +404,12 @@ setOption('ADSCANVALUE');
 
             -->"
 
-            ' The select is read as arr[0], so the selector must use querySelector for this
-            ' rewrite to yield a list.
-            Dim query As String = selector.Replace("querySelector", "querySelectorAll")
+            ' The select is read as arr[0], so the element the selector yields (by querySelector
+            ' or an indexed querySelectorAll) is put in a list, empty when nothing matched.
+            Dim query As String = $"[{selector}].filter(Boolean)"
 
             js = js.Replace("ADSCANSELECTOR", query)
-            js = js.Replace("ADSCANVALUE", value)
+            js = js.Replace("ADSCANVALUE", System.Web.HttpUtility.JavaScriptStringEncode(value))
 
             Await _webview.ExecuteJavascriptWithResult(js, token)
 
