@@ -23,10 +23,10 @@ namespace Engine
 
             foreach (var file in files)
             {
-                var assembly = Assembly.LoadFrom(file);
-
                 try
                 {
+                    var assembly = Assembly.LoadFrom(file);
+
                     foreach (var type in assembly.GetTypes())
                     {
                         PluginAttribute attribute = (PluginAttribute)Attribute.GetCustomAttribute(type, typeof(PluginAttribute));

@@ -220,6 +220,19 @@ namespace CsTests
             Assert.True(File.Exists(Path.ChangeExtension(file, null) + " - FolderPlugin.db"));
         }
 
+        // A native library beside the plug-in in its folder is passed over.
+        [Fact]
+        public void PluginsAreFoundBesideANativeLibrary()
+        {
+            var folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "lvx-plugins-" + Guid.NewGuid().ToString("N"))).FullName;
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "libsqlite3mc.so"), Path.Combine(folder, "sqlite3.dll"));
+            File.Copy(typeof(FolderPlugin).Assembly.Location, Path.Combine(folder, "FolderPlugin.dll"));
+
+            Plugins.DiscoverAndStoreStatic(folder);
+
+            Assert.Equal(new[] { "FolderPlugin" }, Plugins.GetPluginNames());
+        }
+
         [Fact]
         public async Task BrowserViewsNavigateOnTheirEvents()
         {
