@@ -85,7 +85,7 @@ namespace Engine
             }
         }
 
-        public static async Task<bool> RetryAsync(Task del, int numberOfRetries, int msPause, bool throwExceptions)
+        public static async Task<bool> RetryAsync(Func<Task> del, int numberOfRetries, int msPause, bool throwExceptions)
         {
             int counter = 0;
             while (true)
@@ -94,7 +94,7 @@ namespace Engine
                 {
                     Math.Max(Interlocked.Increment(ref counter), counter - 1);
 
-                    await del;
+                    await del();
 
                     return true;
                 }

@@ -233,6 +233,15 @@ namespace CsTests
             Assert.Equal(new[] { "FolderPlugin" }, Plugins.GetPluginNames());
         }
 
+        // A task that fails once is started again and then succeeds.
+        [Fact]
+        public async Task RetryAsyncStartsTheTaskAgain()
+        {
+            var tries = 0;
+            Assert.True(await Actions.RetryAsync(async () => { await Task.Yield(); if (++tries == 1) throw new IOException("busy"); }, 2, 0, false));
+            Assert.Equal(2, tries);
+        }
+
         [Fact]
         public async Task BrowserViewsNavigateOnTheirEvents()
         {
