@@ -112,13 +112,17 @@ namespace WCF
 
                             if (_mut.WaitOne(1000))
                             {
-
-                                foreach (var message in _server.GetMessages(Name, User))
+                                try
                                 {
-                                    Callback?.IpcCallback(message.Message, message.Value, message.Sender);
+                                    foreach (var message in _server.GetMessages(Name, User))
+                                    {
+                                        Callback?.IpcCallback(message.Message, message.Value, message.Sender);
+                                    }
                                 }
-                                _mut.ReleaseMutex();
-
+                                finally
+                                {
+                                    _mut.ReleaseMutex();
+                                }
                             }
 
                             if (_quitting)
