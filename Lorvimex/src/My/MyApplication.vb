@@ -31,8 +31,8 @@ Partial Friend Class MyApplication
     End Sub
     Private allExceptions As New Queue(Of Exception)
     Private Sub MyApplication_UnhandledException(sender As Object, e As ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
-        ' Silently ignore some exceptions (some exceptions cannot be catched, and this will be called for those silent crashes
-        If e.Exception.GetType.IsAssignableFrom(GetType(EndOfStreamException)) Then
+        ' Silently ignore an end-of-stream exception (some exceptions cannot be catched, and this will be called for those silent crashes
+        If TypeOf e.Exception Is EndOfStreamException Then
             ' Leaving ExitApplication False keeps the application running, and no log, dialog,
             ' e-mail or telemetry is produced for this exception.
             e.ExitApplication = False
