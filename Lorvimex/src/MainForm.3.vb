@@ -74,11 +74,11 @@ Partial Public Class Mainform
                 td.Actions.Add(taskActionInfo)
 
                 Dim taskSaved As Boolean = False
-                Dim taskPassword As String = Engine.Database.DatabaseController.GetSetting("windowsPassword", Nothing, False)
+                Dim taskPassword As String = GetWindowsPassword("windowsPassword")
                 While Not taskSaved
                     Try
                         ts.RootFolder.RegisterTaskDefinition(taskName, td, Microsoft.Win32.TaskScheduler.TaskCreation.CreateOrUpdate, taskUser, taskPassword, Microsoft.Win32.TaskScheduler.TaskLogonType.Password, Nothing)
-                        Engine.Database.DatabaseController.SaveSetting("windowsPassword", taskPassword, False)
+                        SaveWindowsPassword("windowsPassword", taskPassword)
                         taskSaved = True
                     Catch ex As Exception
                         taskPassword = ShowPasswordDialog("Dit is nodig om de taak aan te kunnen maken onder uw huidig account", "Vul uw Windows wachtwoord in")
@@ -117,7 +117,7 @@ Partial Public Class Mainform
         Dim taskActionInfo = New Microsoft.Win32.TaskScheduler.ExecAction(ScheduledTasks.GetApplicationShortcut(), GetCommandLineArguments(sb.ToString), Path.GetDirectoryName(ScheduledTasks.GetApplicationShortcut().Replace("""", "")))
         Dim success As Boolean = False
 
-        Dim taskPassword As String = Engine.Database.DatabaseController.GetSetting("windowsPassword", Nothing, False)
+        Dim taskPassword As String = GetWindowsPassword("windowsPassword")
         Using ts As New Microsoft.Win32.TaskScheduler.TaskService
             Dim td = ts.NewTask
             td.Settings.Priority = System.Diagnostics.ProcessPriorityClass.Normal
@@ -143,7 +143,7 @@ Partial Public Class Mainform
             While Not success
                 Try
                     ts.RootFolder.RegisterTaskDefinition(taskDescription, td, Microsoft.Win32.TaskScheduler.TaskCreation.CreateOrUpdate, CurrentName, taskPassword, Microsoft.Win32.TaskScheduler.TaskLogonType.Password, Nothing)
-                    Engine.Database.DatabaseController.SaveSetting("windowsPassword", taskPassword, False)
+                    SaveWindowsPassword("windowsPassword", taskPassword)
                     success = True
                 Catch ex As Exception
                     taskPassword = ShowPasswordDialog("Dit is nodig om de taak aan te kunnen maken onder uw huidig account", "Vul uw Windows wachtwoord in")
@@ -180,7 +180,7 @@ Partial Public Class Mainform
         Dim taskActionInfo_player = New Microsoft.Win32.TaskScheduler.ExecAction(ScheduledTasks.GetApplicationShortcut(), GetCommandLineArguments(sb.ToString), Path.GetDirectoryName(ScheduledTasks.GetApplicationShortcut().Replace("""", "")))
 
         Dim deleteSettings As Boolean = False
-        Dim taskPassword As String = Engine.Database.DatabaseController.GetSetting("windowsPassword", Nothing, False)
+        Dim taskPassword As String = GetWindowsPassword("windowsPassword")
         If Not closeAfterFinish OrElse MsgBox("Wilt u de Advertenties als 'taak' instellen in Windows? U hoeft dan niets meer te doen en uw advertenties worden na het verlopen automatisch herplaatst", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Try
                 Using ts = New Microsoft.Win32.TaskScheduler.TaskService()
@@ -210,7 +210,7 @@ Partial Public Class Mainform
                     While Not taskSaveAccepted
                         Try
                             ts.RootFolder.RegisterTaskDefinition(taskName_player, td, Microsoft.Win32.TaskScheduler.TaskCreation.CreateOrUpdate, taskUser, taskPassword, Microsoft.Win32.TaskScheduler.TaskLogonType.Password, Nothing)
-                            Engine.Database.DatabaseController.SaveSetting("windowsPassword", taskPassword, False)
+                            SaveWindowsPassword("windowsPassword", taskPassword)
                             taskSaveAccepted = True
                         Catch ex As Exception
                             taskPassword = ShowPasswordDialog("Dit is nodig om de taak aan te kunnen maken onder uw huidig account", "Vul uw Windows wachtwoord in")
@@ -275,7 +275,7 @@ Partial Public Class Mainform
                         While Not taskSaveAccepted
                             Try
                                 ts.RootFolder.RegisterTaskDefinition(taskName_scraper, td, Microsoft.Win32.TaskScheduler.TaskCreation.CreateOrUpdate, taskUser, taskPassword, Microsoft.Win32.TaskScheduler.TaskLogonType.Password, Nothing)
-                                Engine.Database.DatabaseController.SaveSetting("windowsPassword", taskPassword, False)
+                                SaveWindowsPassword("windowsPassword", taskPassword)
                                 taskSaveAccepted = True
                             Catch ex As Exception
                                 taskSaveAccepted = True
@@ -367,6 +367,22 @@ Partial Public Class Mainform
         Return If(prompt.ShowDialog() = DialogResult.OK, inputBox.Text, "")
         End Using
     End Function
+
+    ''' <summary>
+    ''' The Windows password is kept protected for the current Windows user (ProtectedData); a stored value that
+    ''' can't be unprotected (none, or an old plain one) counts as none.
+    ''' </summary>
+    Public Shared Function GetWindowsPassword(ByVal name As String) As String
+        Try
+            Return Encoding.UTF8.GetString(Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(Engine.Database.DatabaseController.GetSetting(name, Nothing, False)), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    Public Shared Sub SaveWindowsPassword(ByVal name As String, ByVal password As String)
+        Engine.Database.DatabaseController.SaveSetting(name, Convert.ToBase64String(Security.Cryptography.ProtectedData.Protect(Encoding.UTF8.GetBytes(password), Nothing, Security.Cryptography.DataProtectionScope.CurrentUser)), False)
+    End Sub
 
     Public Function GetClickOnceShortcut() As String
 

@@ -220,8 +220,8 @@ Public Class ScheduledTasks
 
 
     Public Sub UpdateTask(service As TaskService, task As Task)
-        Dim password = Database.DatabaseController.GetSetting("windowsPassword", Nothing, False)
-        Dim passwordBackup = Database.DatabaseController.GetSetting("windowsPassword-" & task.Definition.Principal.UserId, Nothing, False)
+        Dim password = Mainform.GetWindowsPassword("windowsPassword")
+        Dim passwordBackup = Mainform.GetWindowsPassword("windowsPassword-" & task.Definition.Principal.UserId)
         Dim success = False
         While Not success
             Try
@@ -233,8 +233,8 @@ Public Class ScheduledTasks
                         password,
                         TaskLogonType.Password,
                         Nothing)
-                Database.DatabaseController.SaveSetting("windowsPassword", password, False)
-                Database.DatabaseController.SaveSetting("windowsPassword-" & task.Definition.Principal.UserId, password, False)
+                Mainform.SaveWindowsPassword("windowsPassword", password)
+                Mainform.SaveWindowsPassword("windowsPassword-" & task.Definition.Principal.UserId, password)
                 success = True
             Catch ex As Exception
                 Try
@@ -246,7 +246,7 @@ Public Class ScheduledTasks
                         passwordBackup,
                             TaskLogonType.Password,
                             Nothing)
-                    Database.DatabaseController.SaveSetting("windowsPassword-" & task.Definition.Principal.UserId, passwordBackup, False)
+                    Mainform.SaveWindowsPassword("windowsPassword-" & task.Definition.Principal.UserId, passwordBackup)
                     success = True
                 Catch ex2 As Exception
                     success = False

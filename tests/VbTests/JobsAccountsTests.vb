@@ -217,7 +217,9 @@ Public Class JobsAccountsTests
                          prompt.Controls.OfType(Of Button)().Single().PerformClick()
                      End Sub)
             Assert.Contains("taak aangemaakt", Dialog(host))
-            Assert.Equal("geheim", DatabaseController.GetSetting("windowsPassword"))
+            ' It is kept protected for this Windows user (ProtectedData), not as plain text.
+            Assert.NotEqual("geheim", DatabaseController.GetSetting("windowsPassword"))
+            Assert.Equal("geheim", Mainform.GetWindowsPassword("windowsPassword"))
             Assert.Contains("placegroup -groupname Tuin Huis -database """ & host.DatabaseFile & """", TaskAction("placegroup Tuin Huis").Arguments)
             ' BelvaVel takes the task's command line and runs up to the licence check, which refuses (no licence can be had).
             Assert.Contains("public_key.xml", BelvaVel(TaskAction("placegroup Tuin Huis").Arguments))
@@ -266,7 +268,7 @@ Public Class JobsAccountsTests
     Public Sub ScheduledTaskRepairDeletesATaskWhoseDatabaseIsGone()
         Using host = MainformHost.Open()
             DatabaseController.AddAccount(New Account With {.Name = "jan@example.nl", .Plugin = "Marktplaats"})
-            DatabaseController.SaveSetting("windowsPassword", "geheim", False)
+            Mainform.SaveWindowsPassword("windowsPassword", "geheim")
             host.Click(host.Form.iListTasks)
             Dim window = DirectCast(host.WaitForDialog(), ScheduledTasks)
             host.Run(Sub(f) window.Button3.PerformClick())
