@@ -54,6 +54,7 @@ Partial Public Class Mainform
                 Await Nav.WaitForFinishAsync(CancelToken.Token, "", Nothing)
                 Await Task.Delay(2000)
                 accountName = Await Nav.ExecuteJavascriptWithResult(New XComment("document.querySelectorAll(""[data-role=mymp-login] span"")[1].textContent").Trim(), False, Runner.CancelToken)
+                account = New Account With {.Name = accountName, .Plugin = "Marktplaats"}
                 If accountName Is Nothing OrElse Not accountName.Equals("Inloggen") Then Exit Do
             Loop
 
@@ -78,7 +79,7 @@ Partial Public Class Mainform
             End If
 
             'create account
-            If Engine.Database.DatabaseController.GetAccounts(0).FirstOrDefault(Function(x) x.Plugin = "PluginMarktplaats" AndAlso x.Name = account.Name) Is Nothing Then
+            If Engine.Database.DatabaseController.GetAccounts(0).FirstOrDefault(Function(x) x.Plugin = account.Plugin AndAlso x.Name = account.Name) Is Nothing Then
                 Engine.Database.DatabaseController.AddAccount(account)
             End If
 
@@ -102,7 +103,7 @@ Partial Public Class Mainform
                 End Using
             End Using
 
-            Dim templates As List(Of Template)
+            Dim templates As List(Of Template) = Engine.Database.DatabaseController.GetTemplates()
             Synchronize.SynchronizeGroupItems(templates, False, Nothing, "")
 
             If Not _startWizardCommandLine Then
