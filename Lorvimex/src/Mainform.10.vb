@@ -21,7 +21,7 @@ Partial Public Class Mainform
 
     ''' <summary>
     ''' Runs the first-run tour one step at a time. Each step shows the hint, waits for the matching
-    ''' click and then moves on. It always returns True, whether the tour finished, was cancelled or
+    ''' action and then moves on. It always returns True, whether the tour finished, was cancelled or
     ''' failed.
     ''' </summary>
     Private Async Function StartWizard() As Task(Of Boolean)
@@ -207,9 +207,17 @@ Partial Public Class Mainform
                     textSize = TextRenderer.MeasureText(Wizard.Properties.Text, font)
                     Wizard.Properties.Offset = New Point(pos.X + textSize.Width \ 2 + 50, pos.Y + 30 + 100)
                     Wizard.Visible = True
-                    ' This await completes as soon as the thread pool runs it. It does not wait
-                    ' for any click.
-                    Await Task.Run(Function() Task.FromResult(True), CancelToken.Token).Log()
+                    ' This step waits until the user picks a category in one of the editor's
+                    ' category pickers.
+                    tcs2 = New TaskCompletionSource(Of Boolean)
+                    Dim valueHandler As EventHandler = Sub(snd, ea) tcs2.TrySetResult(True)
+                    Dim categoryPickers = NewTemplate1.LayoutControl1.Controls.OfType(Of SearchLookUpEdit)().ToList()
+                    categoryPickers.ForEach(Sub(picker) AddHandler picker.EditValueChanged, valueHandler)
+                    Try
+                        Await tcs2.Task.Log()
+                    Finally
+                        categoryPickers.ForEach(Sub(picker) RemoveHandler picker.EditValueChanged, valueHandler)
+                    End Try
 
                     Wizard.Visible = False
                     ' The grid stays read-only for the rest of the tour and is restored in
@@ -233,7 +241,14 @@ Partial Public Class Mainform
                     textSize = TextRenderer.MeasureText(Wizard.Properties.Text, font)
                     Wizard.Properties.Offset = New Point(pos.X + textSize.Width \ 2 + 50, pos.Y + 30 + 100)
                     Wizard.Visible = True
-                    Await Task.Run(Function() Task.FromResult(True), CancelToken.Token).Log()
+                    ' This step waits until the user fills in a title, the first thing the hint asks.
+                    tcs2 = New TaskCompletionSource(Of Boolean)
+                    AddHandler NewTemplate1.Title.EditValueChanged, valueHandler
+                    Try
+                        Await tcs2.Task.Log()
+                    Finally
+                        RemoveHandler NewTemplate1.Title.EditValueChanged, valueHandler
+                    End Try
 
                     Wizard.Visible = False
 #End Region

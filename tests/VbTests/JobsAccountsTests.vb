@@ -264,6 +264,31 @@ Public Class JobsAccountsTests
         End Using
     End Sub
 
+    ' The tour a new user gets (the program starts it with no account): in the new ad's editor it waits for a
+    ' category to be picked, then for a title, before it asks to save.
+    <Fact>
+    Public Sub TourWaitsForTheCategoryAndTheTitle()
+        Using host = MainformHost.Open()
+            Dim hint = Function(text As String) host.WaitFor(Function() host.Run(Function(f) f.Wizard.Visible AndAlso f.Wizard.Properties.Text.StartsWith(text)))
+            Dim stays = Function(text As String) Not host.WaitFor(Function() Not host.Run(Function(f) f.Wizard.Properties.Text.StartsWith(text)), 1000)
+            Assert.True(hint("U moet eerst een account"))
+            host.Run(Sub(f) f.navItemAccount.Links(0).PerformClick())
+            Assert.True(hint("Nieuw account toevoegen"))
+            host.Click(host.Form.iAdd)
+            Assert.True(hint("We beginnen"))
+            host.Run(Sub(f) f.navItemTemplate.Links(0).PerformClick())
+            Assert.True(hint("Nu gaan we"))
+            host.Click(host.Form.iAdd)
+            Assert.True(hint("We gaan de advertentie aan een rubriek koppelen"))
+            Assert.True(stays("We gaan de advertentie"))
+            host.Run(Sub(f) f.NewTemplate1.LayoutControl1.Controls.OfType(Of DevExpress.XtraEditors.SearchLookUpEdit)().Single().SelectedIndex = 0)
+            Assert.True(hint("Vul een Titel in"))
+            Assert.True(stays("Vul een Titel in"))
+            host.Run(Sub(f) f.NewTemplate1.Title.Text = "Fiets")
+            Assert.True(hint("Als u tevreden bent"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ScheduledTaskRepairDeletesATaskWhoseDatabaseIsGone()
         Using host = MainformHost.Open()
