@@ -158,10 +158,6 @@ namespace BelvaVel.ConsoleActions
                 _log.Debug("No ProfileId specified, reverting to default");
                 ProfileId = Engine.Database.DatabaseController.GetProfileId();
             }
-            else
-            {
-                ProfileId = Engine.Database.DatabaseController.GetProfileId();
-            }
             
             _log.Debug($"ProfileId = {ProfileId}");
             Engine.Database.DatabaseController.SetProfileId(ProfileId.Value);
