@@ -200,13 +200,8 @@ namespace Marktplaza.nl
         {
             try
             {
-                // Backslashes are doubled before quotes are escaped, so the backslashes added for
-                // quotes are not doubled again. For example, it's becomes it\'s.
-                var secureTitle = title.Replace("\\",  "\\\\").Replace("'", "\\'");
                 var selector = "document.getElementById('Input_Title')";
-               // Truncation happens after escaping, so the added escape characters count toward
-               // the 100 characters.
-               await _webView.SetTextBoxAsyncNative(selector,secureTitle.TakeFirst(100), cancellationToken.CreateChild(20000));
+               await _webView.SetTextBoxAsyncNative(selector,title.TakeFirst(100), cancellationToken.CreateChild(20000));
             }
             catch (Exception e)
             {
@@ -500,7 +495,7 @@ namespace Marktplaza.nl
                     await _webView.ExecuteJavascriptWithResult(script,cancellationToken.CreateChild(15000));                    
                     await Task.Delay(3000, cancellationToken);
                     
-                    // Escaped the same way as the title, because it is placed inside a
+                    // Backslashes and quotes are escaped, because the title is placed inside a
                     // single-quoted script argument.
                     var secureTitle = content.Template.Title.Replace("\\", "\\\\").Replace("'", "\\'");
                     // The result of the title lookup becomes LastPlacedUrl, which DeleteAsync

@@ -253,11 +253,8 @@ namespace Tweedehands.net
 
             try
             {
-                // Backslashes are doubled before quotes are escaped; reversing the order would
-                // double the backslash added for each quote.
-                string Input = title.Replace("\\", "\\\\").Replace("'", "\\'");
                 var selector = _webView.CreateSelectorNative("titel");
-                await _webView.SetTextBoxAsyncNative(selector, Input, cancellationToken.CreateChild(20000));
+                await _webView.SetTextBoxAsyncNative(selector, title, cancellationToken.CreateChild(20000));
             }
             catch (Exception e)
             {

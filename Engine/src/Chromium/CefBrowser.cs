@@ -342,7 +342,7 @@ namespace Engine.Chromium
         public async Task<bool> SetTextBoxAsyncNative(string selector, string text, CancellationToken token)
         {
             string script = "var ell={0}; if(ell) ell.value ='{1}';";
-            script = string.Format(script, selector, text);
+            script = string.Format(script, selector, System.Web.HttpUtility.JavaScriptStringEncode(text));
             try
             {
                 await WaitUntilExistsAsyncNative(selector, token);
