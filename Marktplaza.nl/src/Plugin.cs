@@ -340,8 +340,9 @@ namespace Marktplaza.nl
             styledText = styledText.Replace("\r\n", "");
             styledText = styledText.Replace("\r", "");
             styledText = styledText.Replace("\n","");
-            // Escapes single quotes so they do not end the SetEditorText argument.
-            styledText = styledText.Replace("'", "\\'");
+            // Escapes backslashes, then single quotes, so they do not end or change the SetEditorText
+            // argument.
+            styledText = styledText.Replace("\\", "\\\\").Replace("'", "\\'");
             styledText = styledText.Resolve("");
 
 

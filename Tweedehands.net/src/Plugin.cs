@@ -374,7 +374,7 @@ namespace Tweedehands.net
             convertedHtml = convertedHtml.Replace("\r\n", "");
             convertedHtml = convertedHtml.Replace("\r", "");
             convertedHtml = convertedHtml.Replace("\n", "");
-            convertedHtml = convertedHtml.Replace("'", "\\'");
+            convertedHtml = convertedHtml.Replace("\\", "\\\\").Replace("'", "\\'");
             convertedHtml = convertedHtml.Resolve();
             
             var counter = 0;
