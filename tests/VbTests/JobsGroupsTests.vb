@@ -357,6 +357,24 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
+    ' btnReportAd on a group's ad: closing the comment dialog (AdReport) reports nothing; Versturen packs and
+    ' uploads, which ends in a message (here the upload's error: the test domain has no endpoint for its client).
+    <Fact>
+    Public Sub ReportAdOnlyWhenSent()
+        Using host = OpenHost()
+            NewGroup("Fietsen")
+            SelectRows(host, GroupsPage(host).gridViewContents, 0)
+            For Each reply In {DialogResult.Cancel, DialogResult.OK}
+                ClickLater(host, host.Form.btnReportAd)
+                Assert.IsType(Of AdReport)(host.WaitForDialog())
+                Answer(host, reply)
+                Dim message = host.WaitForDialog(3000)
+                Assert.Equal(reply = DialogResult.OK, message IsNot Nothing)
+                If message IsNot Nothing Then Answer(host, DialogResult.OK)
+            Next
+        End Using
+    End Sub
+
     ' cmdPlayerWizard: after "Ja" it empties accounts, templates and groups and drives the built-in browser to
     ' the login page; on the stand-in's empty pages it ends there by itself, with no account and nothing imported.
     <Fact>

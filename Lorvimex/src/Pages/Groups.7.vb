@@ -74,14 +74,15 @@ Partial Public Class Groups
                         Next
 
                         ' GetTempFileName creates an empty file on disk; it is deleted after the
-                        ' upload call returns or fails.
+                        ' upload call returns or fails, or when the comment dialog is closed.
                         Dim tempfile = Path.GetTempFileName
 
                         Try
                         Using status As New StatusBar
                             ' The comment dialog is shown modally before packing; its text box
-                            ' content is sent along with the upload.
-                            My.Forms.AdReport.ShowDialog(My.Forms.Mainform)
+                            ' content is sent along with the upload. Closing it without sending
+                            ' reports nothing.
+                            If My.Forms.AdReport.ShowDialog(My.Forms.Mainform) <> DialogResult.OK Then Exit Select
                             Await Engine.ObjectSerializer.PackAds(templates, tempfile, New Progress(Of AdImportExportCallback)(Sub(e)
                                                                                                                             ' Example: Current 3 of Total 8 gives 37.5, shown as
                                                                                                                             ' "38%".
