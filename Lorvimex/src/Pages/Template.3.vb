@@ -269,7 +269,7 @@ Partial Public Class Template
         If e.Column.FieldName.Equals("MarktplazaBe") Then
             Dim row = DirectCast(e.Row, PluginFrameWork.Ads.Template)
             If e.IsGetData Then
-                Dim item = row.PluginCategories.FirstOrDefault(Function(x) x.Plugin.Equals("Marktplaza.nl") = True)
+                Dim item = row.PluginCategories.FirstOrDefault(Function(x) x.Plugin.Equals("Marktplaza.be") = True)
                 If item Is Nothing = False Then
                     e.Value = New PluginCategory With {.Name = item.Name, .Group = item.Group, .Header = item.Header}
                 End If
@@ -278,7 +278,7 @@ Partial Public Class Template
         If e.Column.FieldName.Equals("MarktplazaNl") Then
             Dim row = DirectCast(e.Row, PluginFrameWork.Ads.Template)
             If e.IsGetData Then
-                Dim item = row.PluginCategories.FirstOrDefault(Function(x) x.Plugin.Equals("Marktplaza.be") = True)
+                Dim item = row.PluginCategories.FirstOrDefault(Function(x) x.Plugin.Equals("Marktplaza.nl") = True)
                 If item Is Nothing = False Then
                     e.Value = New PluginCategory With {.Name = item.Name, .Group = item.Group, .Header = item.Header}
                 End If
