@@ -127,9 +127,9 @@ Partial Public Class NewTemplate
                 ' with no description keep Nothing.
                 If Not origDesciption Is Nothing AndAlso Not origDesciption.Equals(newDescription) Then
                     tmp.Description = newDescription
-                    ' The visible editor is updated only when it shows a single template rather
-                    ' than the multiple-rows placeholder.
-                    If Not Description.Text = My.Resources.MultipleRows Then
+                    ' The visible editor is updated only when it shows this template rather
+                    ' than another one or the multiple-rows placeholder.
+                    If Not Description.Text = My.Resources.MultipleRows AndAlso tmp Is Templates(Math.Max(_currentTemplate, 0)) Then
                         Description.HtmlText = newDescription
                     End If
                 End If

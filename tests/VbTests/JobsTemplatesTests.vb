@@ -238,6 +238,38 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
+    ' The grid's Marktplaza.nl and Marktplaza.be columns show each site's own category. In the editor on two
+    ' templates, Next shows the first: BtnReplace changes both descriptions and btnOk keeps each its own.
+    <Fact>
+    Public Sub MarktplazaColumnsAndReplaceWithOneShown()
+        Using host = Open(Ad("Fiets"), Ad("Stoel"))
+            Dim fiets = Stored("Fiets")
+            For Each site In {"Marktplaza.nl", "Marktplaza.be"}
+                DatabaseController.AddAccount(New Account With {.Name = "verkoper", .Password = "pw", .Plugin = site})
+                fiets.PluginCategories.Add(New PluginCategory With {.Name = "Fietsen " & site, .Plugin = site})
+            Next
+            DatabaseController.UpdateTemplate(fiets)
+            host.Run(Sub(f) f.navItemTemplate.Links(0).PerformClick())
+            SelectRows(host, "Fiets")
+            Assert.Equal({"Fietsen Marktplaza.nl", "Fietsen Marktplaza.be"}, host.Run(Function(f) {"MarktplazaNl", "MarktplazaBe"}.
+                Select(Function(c) f.Template1.gridTemplatesView.GetRowCellDisplayText(f.Template1.gridTemplatesView.FocusedRowHandle, c)).ToArray()))
+
+            SelectRows(host, "Fiets", "Stoel")
+            host.Click(host.Form.iTemplateEdit)
+            Assert.True(EditorOpen(host))
+            host.Click(host.Form.NewTemplate1.btnNext)
+            host.Click(host.Form.NewTemplate1.BtnReplace)
+            Dim replace = TryCast(host.WaitForDialog(), TemplateReplaceDescriptionText)
+            host.Run(Sub(f)
+                         replace.txtOldValue.Text = "Mooie"
+                         replace.txtNewValue.Text = "Nette"
+                     End Sub)
+            Answer(host, "OK")
+            host.Click(host.Form.btnOk)
+            Assert.True(host.WaitFor(Function() DatabaseController.GetTemplates().All(Function(t) t.Description.Contains("Nette " & t.Title))))
+        End Using
+    End Sub
+
     ' iAdpackExport packs the selected templates (features, picture) into the .adpack named in the save dialog;
     ' iAdpackImport on a new database adds them; Cancel in the open dialog (the mistake) imports nothing.
     <Fact>
