@@ -187,13 +187,13 @@ Partial Public Class NewTemplate
         Dim categorieen = storageHelper.GetPluginObjects(Of PluginCategory)(True)
 
         ' Dropdown items are filled only when the template has a category with that name. The list
-        ' comes from the plugin's stored categories.
+        ' comes from the plugin's stored categories and stays empty when they lack that name.
         If Not category Is Nothing Then
-            Dim c = categorieen.First(Function(a) a.Name = CStr(categoryName))
+            Dim c = categorieen.FirstOrDefault(Function(a) a.Name = CStr(categoryName))
 
             If view.FocusedColumn.FieldName = "Name" Then
                 edit.Properties.Items.Clear()
-                edit.Properties.Items.AddRange(c?.Features.Select(Function(f) f.Name).ToList)
+                edit.Properties.Items.AddRange(If(c?.Features.Select(Function(f) f.Name).ToList, New List(Of String)))
             End If
 
             If view.FocusedColumn.FieldName = "Value" Then
