@@ -536,6 +536,7 @@ Imports PluginFrameWork
     End Function
 
     Private Async Sub GridControl1_DoubleClick(sender As Object, e As EventArgs) Handles GridControl1.DoubleClick
+        If GridView1.SelectedRowsCount = 0 Then Return
         Dim selectedRow As Integer = GridView1.GetSelectedRows().First
         Dim value = GridView1.GetRowCellValue(selectedRow, "Id")
         SetStatus($"Navigeren naar advertentie {value}")
@@ -549,6 +550,7 @@ Imports PluginFrameWork
     End Sub
 
     Private Async Sub GridControlDuplicates_DoubleClick(sender As Object, e As EventArgs) Handles GridControlDuplicates.DoubleClick
+        If GridView3.SelectedRowsCount = 0 Then Return
         Dim selectedRow As Integer = GridView3.GetSelectedRows().First
         ' Interpolation turns a missing cell value into an empty string.
         Dim value As String = $"{GridView3.GetRowCellValue(selectedRow, "MarktplaatsId")}"
