@@ -270,6 +270,20 @@ Public Class JobsTemplatesTests
         End Using
     End Sub
 
+    ' btnReportAd on a template: closing the comment dialog (AdReport) reports nothing, so no splash or message follows.
+    <Fact>
+    Public Sub ReportAdNotWhenClosed()
+        Using host = Open(Ad("Fiets"))
+            SelectRows(host, "Fiets")
+            host.Click(host.Form.btnReportAd)
+            Dim report = host.WaitForDialog()
+            Assert.IsType(Of AdReport)(report)
+            host.Run(Sub(f) report.DialogResult = DialogResult.Cancel)
+            Assert.True(host.WaitFor(Function() Not host.Run(Function(f) report.Visible)))
+            Assert.Null(host.WaitForDialog(3000))
+        End Using
+    End Sub
+
     ' iAdpackExport packs the selected templates (features, picture) into the .adpack named in the save dialog;
     ' iAdpackImport on a new database adds them; Cancel in the open dialog (the mistake) imports nothing.
     <Fact>

@@ -243,8 +243,8 @@ Partial Public Class Template
                         tempPath = Path.GetTempFileName()
                         adLabels = 0
                         ' The report dialog is shown first because its TextBox1 text is sent with
-                        ' the uploaded pack.
-                        AdReport.ShowDialog(Mainform)
+                        ' the uploaded pack. Closing it without sending reports nothing.
+                        If AdReport.ShowDialog(Mainform) <> DialogResult.OK Then Exit Select
                         Mainform.ShowSplash(Nothing)
                         Await ObjectSerializer.PackAds(Me._selectedTemplates, tempPath, New Progress(Of AdImportExportCallback)(New Action(Of Engine.AdImportExportCallback)(Sub(callback) adLabels += 1)), Threading.CancellationToken.None)
                         Engine.ObjectSerializer.UploadAdPack(tempPath, AdReport.TextBox1.Text)
