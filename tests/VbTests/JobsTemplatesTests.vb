@@ -83,6 +83,18 @@ Public Class JobsTemplatesTests
         Return host.WaitFor(Function() host.Run(Function(f) f.Template1.AllTemplatesBinded?.Count = count))
     End Function
 
+    ' BtnReplace in the editor turns "Mooie" into "Nette" in the descriptions; btnOk saves.
+    Private Shared Sub ReplaceAndSave(host As MainformHost)
+        host.Click(host.Form.NewTemplate1.BtnReplace)
+        Dim replace = TryCast(host.WaitForDialog(), TemplateReplaceDescriptionText)
+        host.Run(Sub(f)
+                     replace.txtOldValue.Text = "Mooie"
+                     replace.txtNewValue.Text = "Nette"
+                 End Sub)
+        Answer(host, "OK")
+        host.Click(host.Form.btnOk)
+    End Sub
+
     ' iAdd opens the editor, btnOk saves; after a template saved with an empty title (the mistake) the next new
     ' one is proposed as "Copy of " (CreateNewTemplate keeps titles unique); btnCancel stores nothing.
     <Fact>
@@ -226,14 +238,7 @@ Public Class JobsTemplatesTests
             SelectRows(host, "Fiets", "Stoel")
             host.Click(host.Form.iTemplateEdit)
             Assert.True(EditorOpen(host))
-            host.Click(host.Form.NewTemplate1.BtnReplace)
-            Dim replace = TryCast(host.WaitForDialog(), TemplateReplaceDescriptionText)
-            host.Run(Sub(f)
-                         replace.txtOldValue.Text = "Mooie"
-                         replace.txtNewValue.Text = "Nette"
-                     End Sub)
-            Answer(host, "OK")
-            host.Click(host.Form.btnOk)
+            ReplaceAndSave(host)
             Assert.True(host.WaitFor(Function() DatabaseController.GetTemplates().All(Function(t) t.Description.Contains("Nette " & t.Title) AndAlso Not t.Description.Contains("Mooie"))))
         End Using
     End Sub
@@ -258,14 +263,7 @@ Public Class JobsTemplatesTests
             host.Click(host.Form.iTemplateEdit)
             Assert.True(EditorOpen(host))
             host.Click(host.Form.NewTemplate1.btnNext)
-            host.Click(host.Form.NewTemplate1.BtnReplace)
-            Dim replace = TryCast(host.WaitForDialog(), TemplateReplaceDescriptionText)
-            host.Run(Sub(f)
-                         replace.txtOldValue.Text = "Mooie"
-                         replace.txtNewValue.Text = "Nette"
-                     End Sub)
-            Answer(host, "OK")
-            host.Click(host.Form.btnOk)
+            ReplaceAndSave(host)
             Assert.True(host.WaitFor(Function() DatabaseController.GetTemplates().All(Function(t) t.Description.Contains("Nette " & t.Title))))
         End Using
     End Sub
