@@ -211,7 +211,7 @@ Partial Public Class Mainform
                     ' category pickers.
                     tcs2 = New TaskCompletionSource(Of Boolean)
                     Dim valueHandler As EventHandler = Sub(snd, ea) tcs2.TrySetResult(True)
-                    Dim categoryPickers = NewTemplate1.LayoutControl1.Controls.OfType(Of SearchLookUpEdit)().ToList()
+                    Dim categoryPickers = NewTemplate1.lookups.ToList()
                     categoryPickers.ForEach(Sub(picker) AddHandler picker.EditValueChanged, valueHandler)
                     Try
                         Await tcs2.Task.Log()

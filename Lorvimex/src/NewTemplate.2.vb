@@ -40,7 +40,7 @@ Partial Public Class NewTemplate
     End Sub
 
     Private Property LayoutItems As List(Of DevExpress.XtraLayout.LayoutItem) = New List(Of DevExpress.XtraLayout.LayoutItem)()
-    Dim lookups As List(Of SearchLookUpEdit) = New List(Of SearchLookUpEdit)
+    Friend lookups As List(Of SearchLookUpEdit) = New List(Of SearchLookUpEdit)
     Private Sub IMainRibbonListener_Load() Implements IMainRibbonListener.Load
 
         Title.Properties.NullText = "[Vul hier uw advertentietitel in]"
