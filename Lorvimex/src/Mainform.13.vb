@@ -55,10 +55,12 @@ Partial Public Class Mainform
             Try
                 Await master.ButtonClicked(buttonOrGroup)
             Catch ex As SQLiteException
-                ' Other SQLite errors end only that listener's call without a notice, and the loop
+                ' Other SQLite errors end only that listener's call with their message, and the loop
                 ' goes on.
                 If ex.ErrorCode = SQLiteErrorCode.Constraint Then
                     MsgBox("Advertentie niet uniek?", MsgBoxStyle.Information, "Constraint error")
+                Else
+                    MsgBox(ex.Message)
                 End If
             End Try
         Next

@@ -140,7 +140,8 @@ Public Class JobsGroupsTests
     End Sub
 
     ' cmdCopyGroupContent stores a copy in the group picked in the ribbon: deleting the source ad afterwards
-    ' (iContentDelete) leaves the copy.
+    ' (iContentDelete) leaves the copy. A SQLite error other than a constraint (a trigger reading a missing table)
+    ' is shown.
     <Fact>
     Public Sub CopiedAdStaysWhenTheSourceIsDeleted()
         Using host = OpenHost()
@@ -151,6 +152,10 @@ Public Class JobsGroupsTests
             SelectRows(host, page.gridViewContents, 0)
             host.Click(host.Form.cmdCopyGroupContent)
             Assert.True(host.WaitFor(Function() Contents("Huis").Count = 1))
+            DatabaseController.Execute("CREATE TRIGGER Fails BEFORE DELETE ON GroupItems BEGIN DELETE FROM Missing; END")
+            ClickLater(host, host.Form.iContentDelete)
+            Assert.Contains("no such table", Answer(host, DialogResult.OK))
+            DatabaseController.Execute("DROP TRIGGER Fails")
             host.Click(host.Form.iContentDelete)
             Assert.True(host.WaitFor(Function() Contents("Fietsen").Count = 1))
             Assert.Equal({"Fiets"}, Contents("Huis").Select(Function(c) c.Template.Title))

@@ -283,7 +283,8 @@ Public Class JobsTemplatesTests
     End Sub
 
     ' iAdpackExport packs the selected templates (features, picture) into the .adpack named in the save dialog;
-    ' iAdpackImport on a new database adds them; Cancel in the open dialog (the mistake) imports nothing.
+    ' iAdpackImport on a new database adds them; Cancel in the open dialog (the mistake) imports nothing; a SQLite
+    ' error other than a constraint (a trigger reading a missing table) is shown.
     <Fact>
     Public Sub ExportAndImportAdPack()
         Dim pack = Path.Combine(Path.GetTempPath(), "lvx-" & Guid.NewGuid().ToString("N") & ".adpack")
@@ -294,6 +295,12 @@ Public Class JobsTemplatesTests
             Assert.True(host.WaitFor(Function() File.Exists(pack) AndAlso Not host.Run(Function(f) Application.OpenForms.Count > 1)))
         End Using
         Using host = Open()
+            DatabaseController.Execute("CREATE TRIGGER Fails BEFORE INSERT ON Images BEGIN DELETE FROM Missing; END")
+            host.Click(host.Form.iAdpackImport)
+            Answer(host, pack)
+            Assert.True(host.WaitFor(Function() MainformHost.DialogText(host.WaitForDialog()).Contains("no such table")), "shown")
+            Answer(host, "OK")
+            DatabaseController.Execute("DROP TRIGGER Fails")
             For Each reply In {"Cancel", pack}
                 host.Click(host.Form.iAdpackImport)
                 Answer(host, reply)

@@ -14,7 +14,7 @@ Partial Public Class Template
 
     ''' <summary>
     ''' Runs the ribbon command only when _ribbon(Me) passes. Every path returns True except
-    ''' PlaceGroup, which returns the placing result.
+    ''' PlaceGroup, which returns the placing result, and a caught SQLite error, which returns False.
     ''' </summary>
     Public Async Function ButtonClicked(button As Commands) As Threading.Tasks.Task(Of Boolean) Implements IMainRibbonListener.ButtonClicked
         Try
@@ -296,12 +296,16 @@ Partial Public Class Template
                 End Select
             End If
         Catch ex As SQLiteException
-            ' A constraint violation is shown here as a likely duplicate ad.
+            ' A constraint violation is shown here as a likely duplicate ad, any other error with its
+            ' message, and the command reports failure.
             If ex.ErrorCode = SQLiteErrorCode.Constraint Then
                 MsgBox("Advertentie niet uniek?", , "Constraint error")
+            Else
+                MsgBox(ex.Message)
             End If
+            Return False
         End Try
-        ' Reached by every command except PlaceGroup, including after a caught SQLiteException.
+        ' Reached by every command except PlaceGroup, unless a SQLiteException was caught.
         Return Await Task.FromResult(True).Log()
     End Function
 
