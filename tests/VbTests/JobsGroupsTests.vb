@@ -162,6 +162,31 @@ Public Class JobsGroupsTests
         End Using
     End Sub
 
+    ' A double-click on an ad opens the templates page with its template focused, also with that grid sorted by
+    ' title, descending (its header clicked twice).
+    <Fact>
+    Public Sub DoubleClickedAdFocusesItsTemplate()
+        Using host = OpenHost()
+            NewGroup("Fietsen")
+            Dim view = host.Form.Template1.gridTemplatesView
+            host.Run(Sub(f)
+                         f.SetVisiblePage(f.Template1)
+                         Dim title = f.Template1.gridTemplates.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is f.Template1.colTitle).Index
+                         For i = 1 To 2
+                             GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.Template1.gridTemplates,
+                                 {New DataGridViewCellMouseEventArgs(title, -1, 2, 2, New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))})
+                         Next
+                     End Sub)
+            Assert.Equal("Stoel", host.Run(Function(f) DirectCast(view.GetRow(0), Template).Title))
+            Dim page = GroupsPage(host)
+            SelectRows(host, page.gridViewContents, 0)
+            host.Run(Sub(f) GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(page.gridContent,
+                {New DataGridViewCellMouseEventArgs(0, 0, 2, 2, New MouseEventArgs(MouseButtons.Left, 2, 2, 2, 0))}))
+            Assert.True(host.WaitFor(Function() host.Run(Function(f) f.Template1.Visible)))
+            Assert.Equal("Fiets", host.Run(Function(f) DirectCast(view.GetRow(view.FocusedRowHandle), Template).Title))
+        End Using
+    End Sub
+
     ' Export the selected group as .lorvimexGroup (JSON) and .csv, import each ("Nee": all as new, the group
     ' of that name replaced), then a corrupt file.
     <Fact>

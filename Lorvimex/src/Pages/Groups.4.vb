@@ -221,7 +221,7 @@ Partial Public Class Groups
                     Mainform.Template1.gridTemplatesView.UnselectRow(s)
                 Next
                 Mainform.Template1.gridTemplatesView.SelectRow(Mainform.Template1.gridTemplatesView.GetRowHandle(index))
-                Mainform.Template1.gridTemplatesView.FocusedRowHandle = index
+                Mainform.Template1.gridTemplatesView.FocusedRowHandle = Mainform.Template1.gridTemplatesView.GetRowHandle(index)
                 Mainform.navBarControl.SelectedLink = Mainform.navItemTemplate.Links(0)
 
             End If
