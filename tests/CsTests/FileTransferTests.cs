@@ -38,6 +38,12 @@ namespace CsTests
             var mail = File.ReadAllText(Received("mail").Single());
             Assert.Contains("To: crash.reports@example.com\nFrom: Lorvimex Errors\nSubject: Lorvimex (With comment)", mail);
             Assert.EndsWith("PC 1.0.0\r\nIt crashed", mail);
+
+            var attachment = Path.GetTempFileName();
+            File.WriteAllText(attachment, "report");
+            Common.SendEmail("Lorvimex", "me@example.com", "Rapport", "body", attachment);
+            var sent = Received("mail").Single(f => File.ReadAllText(f).Contains("Rapport"));
+            Assert.Equal("report", File.ReadAllText(Path.ChangeExtension(sent, ".dat")));
         }
 
         [Fact]

@@ -227,7 +227,8 @@ namespace Engine.Database
 
             try {
                 var fileTransfer = new FileTransferLibraryClient("NetTcpBinding_IFileTransferLibrary");
-                fileTransfer.SendMail(body,displayName,subject,emailTo,new MemoryStream());
+                using (var stream = string.IsNullOrEmpty(attachment) ? (Stream)new MemoryStream() : File.OpenRead(attachment))
+                    fileTransfer.SendMail(body,displayName,subject,emailTo,stream);
             }
             catch (Exception) {
 
