@@ -169,19 +169,17 @@ Public Class JobsGroupsTests
         Using host = OpenHost()
             NewGroup("Fietsen")
             Dim view = host.Form.Template1.gridTemplatesView
-            host.Run(Sub(f)
-                         f.SetVisiblePage(f.Template1)
-                         Dim title = f.Template1.gridTemplates.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is f.Template1.colTitle).Index
-                         For i = 1 To 2
-                             GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.Template1.gridTemplates,
-                                 {New DataGridViewCellMouseEventArgs(title, -1, 2, 2, New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))})
-                         Next
-                     End Sub)
+            Dim title = host.Run(Function(f)
+                                     f.SetVisiblePage(f.Template1)
+                                     Return f.Template1.gridTemplates.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Tag Is f.Template1.colTitle).Index
+                                 End Function)
+            For i = 1 To 2
+                host.ClickCell(host.Form.Template1.gridTemplates, title, -1)
+            Next
             Assert.Equal("Stoel", host.Run(Function(f) DirectCast(view.GetRow(0), Template).Title))
             Dim page = GroupsPage(host)
             SelectRows(host, page.gridViewContents, 0)
-            host.Run(Sub(f) GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(page.gridContent,
-                {New DataGridViewCellMouseEventArgs(0, 0, 2, 2, New MouseEventArgs(MouseButtons.Left, 2, 2, 2, 0))}))
+            host.ClickCell(page.gridContent, 0, 0, 2)
             Assert.True(host.WaitFor(Function() host.Run(Function(f) f.Template1.Visible)))
             Assert.Equal("Fiets", host.Run(Function(f) DirectCast(view.GetRow(view.FocusedRowHandle), Template).Title))
         End Using

@@ -138,8 +138,7 @@ Public Class JobsTemplatesTests
             Assert.Equal("Kleur", Stored("Fiets").Features.Single().Name)
 
             SelectRows(host, "Stoel")
-            host.Run(Sub(f) GetType(DataGridView).GetMethod("OnCellMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.Template1.gridTemplates,
-                {New DataGridViewCellMouseEventArgs(0, f.Template1.gridTemplatesView.FocusedRowHandle, 2, 2, New MouseEventArgs(MouseButtons.Left, 2, 2, 2, 0))}))
+            host.ClickCell(host.Form.Template1.gridTemplates, 0, host.Run(Function(f) f.Template1.gridTemplatesView.FocusedRowHandle), 2)
             Assert.True(EditorOpen(host))
             host.Run(Sub(f) f.NewTemplate1.Price.Text = "25")
             host.Click(host.Form.btnOk)

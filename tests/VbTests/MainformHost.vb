@@ -155,6 +155,13 @@ Public NotInheritable Class MainformHost
                                     End Sub))
     End Sub
 
+    ''' <summary>A left click on a grid's cell (row -1: its column header) as the DataGridView raises it; clicks 2 is a
+    ''' double-click.</summary>
+    Public Sub ClickCell(grid As DataGridView, column As Integer, row As Integer, Optional clicks As Integer = 1)
+        Run(Sub(f) GetType(DataGridView).GetMethod(If(row < 0, "OnColumnHeaderMouseClick", "OnCellMouseClick"), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid,
+            {New DataGridViewCellMouseEventArgs(column, row, 2, 2, New MouseEventArgs(MouseButtons.Left, clicks, 2, 2, 0))}))
+    End Sub
+
     ''' <summary>Calls a Mainform method by name (private handlers too) on the form's thread; a returned Task is awaited.</summary>
     Public Function [Call](name As String, ParamArray args As Object()) As Object
         Dim method = GetType(Mainform).GetMethods(BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).
